@@ -1,0 +1,185 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmCRUD_Paises
+    Inherits System.Windows.Forms.Form
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
+    'Se puede modificar usando el Diseñador de Windows Forms.  
+    'No lo modifique con el editor de código.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmCRUD_Paises))
+        Me.ErrorIcono = New System.Windows.Forms.ErrorProvider(Me.components)
+        Me.btSalir = New System.Windows.Forms.Button()
+        Me.btBorrar = New System.Windows.Forms.Button()
+        Me.btEditar = New System.Windows.Forms.Button()
+        Me.btNuevo = New System.Windows.Forms.Button()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.dgvListado = New System.Windows.Forms.DataGridView()
+        Me.txtBuscar = New System.Windows.Forms.TextBox()
+        Me.lblCantRegistros = New System.Windows.Forms.Label()
+        CType(Me.ErrorIcono, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.dgvListado, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'ErrorIcono
+        '
+        Me.ErrorIcono.ContainerControl = Me
+        '
+        'btSalir
+        '
+        Me.btSalir.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btSalir.FlatAppearance.BorderColor = System.Drawing.Color.Silver
+        Me.btSalir.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btSalir.Image = CType(resources.GetObject("btSalir.Image"), System.Drawing.Image)
+        Me.btSalir.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.btSalir.Location = New System.Drawing.Point(564, 12)
+        Me.btSalir.Name = "btSalir"
+        Me.btSalir.Size = New System.Drawing.Size(60, 42)
+        Me.btSalir.TabIndex = 67
+        Me.btSalir.Tag = "NO"
+        Me.btSalir.Text = "Salir"
+        Me.btSalir.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.btSalir.UseVisualStyleBackColor = True
+        '
+        'btBorrar
+        '
+        Me.btBorrar.FlatAppearance.BorderColor = System.Drawing.Color.Silver
+        Me.btBorrar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btBorrar.Image = CType(resources.GetObject("btBorrar.Image"), System.Drawing.Image)
+        Me.btBorrar.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.btBorrar.Location = New System.Drawing.Point(136, 9)
+        Me.btBorrar.Name = "btBorrar"
+        Me.btBorrar.Size = New System.Drawing.Size(60, 42)
+        Me.btBorrar.TabIndex = 66
+        Me.btBorrar.Tag = "NO"
+        Me.btBorrar.Text = "Borrar"
+        Me.btBorrar.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.btBorrar.UseVisualStyleBackColor = True
+        '
+        'btEditar
+        '
+        Me.btEditar.FlatAppearance.BorderColor = System.Drawing.Color.Silver
+        Me.btEditar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btEditar.Image = CType(resources.GetObject("btEditar.Image"), System.Drawing.Image)
+        Me.btEditar.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.btEditar.Location = New System.Drawing.Point(73, 9)
+        Me.btEditar.Name = "btEditar"
+        Me.btEditar.Size = New System.Drawing.Size(60, 42)
+        Me.btEditar.TabIndex = 65
+        Me.btEditar.Tag = "NO"
+        Me.btEditar.Text = "Abrir"
+        Me.btEditar.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.btEditar.UseVisualStyleBackColor = True
+        '
+        'btNuevo
+        '
+        Me.btNuevo.FlatAppearance.BorderColor = System.Drawing.Color.Silver
+        Me.btNuevo.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btNuevo.Image = CType(resources.GetObject("btNuevo.Image"), System.Drawing.Image)
+        Me.btNuevo.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.btNuevo.Location = New System.Drawing.Point(10, 9)
+        Me.btNuevo.Name = "btNuevo"
+        Me.btNuevo.Size = New System.Drawing.Size(60, 42)
+        Me.btNuevo.TabIndex = 64
+        Me.btNuevo.Tag = "NO"
+        Me.btNuevo.Text = "Nuevo"
+        Me.btNuevo.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.btNuevo.UseVisualStyleBackColor = True
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Location = New System.Drawing.Point(11, 60)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(40, 13)
+        Me.Label3.TabIndex = 63
+        Me.Label3.Text = "Buscar"
+        '
+        'dgvListado
+        '
+        Me.dgvListado.AccessibleRole = System.Windows.Forms.AccessibleRole.ScrollBar
+        Me.dgvListado.AllowUserToAddRows = False
+        Me.dgvListado.AllowUserToDeleteRows = False
+        Me.dgvListado.AllowUserToOrderColumns = True
+        Me.dgvListado.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgvListado.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
+        Me.dgvListado.AutoSizeRowsMode = System.Windows.Forms.DataGridViewAutoSizeRowsMode.AllCells
+        Me.dgvListado.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.dgvListado.Location = New System.Drawing.Point(12, 83)
+        Me.dgvListado.Name = "dgvListado"
+        Me.dgvListado.ReadOnly = True
+        Me.dgvListado.RowHeadersVisible = False
+        Me.dgvListado.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.dgvListado.Size = New System.Drawing.Size(612, 526)
+        Me.dgvListado.TabIndex = 61
+        '
+        'txtBuscar
+        '
+        Me.txtBuscar.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtBuscar.Location = New System.Drawing.Point(57, 57)
+        Me.txtBuscar.Name = "txtBuscar"
+        Me.txtBuscar.Size = New System.Drawing.Size(567, 20)
+        Me.txtBuscar.TabIndex = 62
+        '
+        'lblCantRegistros
+        '
+        Me.lblCantRegistros.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lblCantRegistros.Location = New System.Drawing.Point(520, 612)
+        Me.lblCantRegistros.Name = "lblCantRegistros"
+        Me.lblCantRegistros.Size = New System.Drawing.Size(104, 23)
+        Me.lblCantRegistros.TabIndex = 69
+        Me.lblCantRegistros.Text = "# Registros: 0"
+        Me.lblCantRegistros.TextAlign = System.Drawing.ContentAlignment.TopRight
+        '
+        'frmCRUD_Paises
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(640, 642)
+        Me.Controls.Add(Me.lblCantRegistros)
+        Me.Controls.Add(Me.btSalir)
+        Me.Controls.Add(Me.btBorrar)
+        Me.Controls.Add(Me.btEditar)
+        Me.Controls.Add(Me.btNuevo)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.dgvListado)
+        Me.Controls.Add(Me.txtBuscar)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "frmCRUD_Paises"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Catálogo SAT - Países"
+        CType(Me.ErrorIcono, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.dgvListado, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents ErrorIcono As System.Windows.Forms.ErrorProvider
+    Friend WithEvents btSalir As System.Windows.Forms.Button
+    Friend WithEvents btBorrar As System.Windows.Forms.Button
+    Friend WithEvents btEditar As System.Windows.Forms.Button
+    Friend WithEvents btNuevo As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents dgvListado As System.Windows.Forms.DataGridView
+    Friend WithEvents txtBuscar As System.Windows.Forms.TextBox
+    Friend WithEvents lblCantRegistros As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,139 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmEditarMetodoDePago
+    Inherits System.Windows.Forms.Form
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
+    'Se puede modificar usando el Diseñador de Windows Forms.  
+    'No lo modifique con el editor de código.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmEditarMetodoDePago))
+        Me.chkGenera_CxC = New System.Windows.Forms.CheckBox()
+        Me.txtMetodo = New System.Windows.Forms.TextBox()
+        Me.txtCodigo = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.btSalir = New System.Windows.Forms.Button()
+        Me.btAceptar = New System.Windows.Forms.Button()
+        Me.SuspendLayout()
+        '
+        'chkGenera_CxC
+        '
+        Me.chkGenera_CxC.AutoSize = True
+        Me.chkGenera_CxC.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkGenera_CxC.Location = New System.Drawing.Point(321, 68)
+        Me.chkGenera_CxC.Name = "chkGenera_CxC"
+        Me.chkGenera_CxC.Size = New System.Drawing.Size(174, 17)
+        Me.chkGenera_CxC.TabIndex = 23
+        Me.chkGenera_CxC.Text = "Genera Cuenta por Cobrar"
+        Me.chkGenera_CxC.UseVisualStyleBackColor = True
+        '
+        'txtMetodo
+        '
+        Me.txtMetodo.Location = New System.Drawing.Point(122, 95)
+        Me.txtMetodo.Name = "txtMetodo"
+        Me.txtMetodo.Size = New System.Drawing.Size(373, 20)
+        Me.txtMetodo.TabIndex = 22
+        '
+        'txtCodigo
+        '
+        Me.txtCodigo.Location = New System.Drawing.Point(122, 69)
+        Me.txtCodigo.Name = "txtCodigo"
+        Me.txtCodigo.Size = New System.Drawing.Size(100, 20)
+        Me.txtCodigo.TabIndex = 21
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(16, 98)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(100, 13)
+        Me.Label2.TabIndex = 20
+        Me.Label2.Text = "Método de Pago"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(70, 72)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(46, 13)
+        Me.Label1.TabIndex = 19
+        Me.Label1.Text = "Código"
+        '
+        'btSalir
+        '
+        Me.btSalir.FlatAppearance.BorderColor = System.Drawing.Color.Silver
+        Me.btSalir.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btSalir.Image = CType(resources.GetObject("btSalir.Image"), System.Drawing.Image)
+        Me.btSalir.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.btSalir.Location = New System.Drawing.Point(414, 12)
+        Me.btSalir.Name = "btSalir"
+        Me.btSalir.Size = New System.Drawing.Size(60, 42)
+        Me.btSalir.TabIndex = 18
+        Me.btSalir.Tag = "NO"
+        Me.btSalir.Text = "Salir"
+        Me.btSalir.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.btSalir.UseVisualStyleBackColor = True
+        '
+        'btAceptar
+        '
+        Me.btAceptar.FlatAppearance.BorderColor = System.Drawing.Color.Silver
+        Me.btAceptar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btAceptar.Image = CType(resources.GetObject("btAceptar.Image"), System.Drawing.Image)
+        Me.btAceptar.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.btAceptar.Location = New System.Drawing.Point(348, 12)
+        Me.btAceptar.Name = "btAceptar"
+        Me.btAceptar.Size = New System.Drawing.Size(60, 42)
+        Me.btAceptar.TabIndex = 17
+        Me.btAceptar.Tag = "NO"
+        Me.btAceptar.Text = "Aceptar"
+        Me.btAceptar.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.btAceptar.UseVisualStyleBackColor = True
+        '
+        'frmEditarMetodoDePago
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(507, 129)
+        Me.Controls.Add(Me.chkGenera_CxC)
+        Me.Controls.Add(Me.txtMetodo)
+        Me.Controls.Add(Me.txtCodigo)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.btSalir)
+        Me.Controls.Add(Me.btAceptar)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.SizableToolWindow
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "frmEditarMetodoDePago"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Metodo de Pago"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+    Friend WithEvents chkGenera_CxC As CheckBox
+    Friend WithEvents txtMetodo As TextBox
+    Friend WithEvents txtCodigo As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label1 As Label
+    Friend WithEvents btSalir As Button
+    Friend WithEvents btAceptar As Button
+End Class

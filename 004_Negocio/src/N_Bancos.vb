@@ -1,0 +1,92 @@
+Imports Datos
+Imports Entidades
+
+''' <summary>
+''' Passes bank requests to D_Bancos. Every method here except ExisteCodigo catches any exception,
+''' shows its message in a blocking MsgBox and returns Nothing or False, so callers must check the
+''' result before using it.
+''' </summary>
+Public Class N_Bancos
+
+    Public Function Listar() As DataTable
+        Try
+            Dim D As New D_Bancos
+            Dim Dt As New DataTable
+            Dt = D.Listar
+            Return Dt
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return Nothing
+        End Try
+    End Function
+
+    Public Function Buscar(Valor As String) As DataTable
+        Try
+            Dim D As New D_Bancos
+            Dim Dt As New DataTable
+            Dt = D.Buscar(Valor)
+            Return Dt
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return Nothing
+        End Try
+    End Function
+
+    Public Function Insertar(Objeto As Bancos) As Boolean
+        Try
+            Dim D As New D_Bancos
+            Return D.Insertar(Objeto)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return False
+        End Try
+    End Function
+
+    Public Function Actualizar(Objeto As Bancos) As Boolean
+        Try
+            Dim D As New D_Bancos
+            Return D.Actualizar(Objeto)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return False
+        End Try
+    End Function
+
+    Public Function Eliminar(Id As Integer) As Boolean
+        Try
+            Dim D As New D_Bancos
+            Return D.Eliminar(Id)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return False
+        End Try
+    End Function
+
+    Public Function Cargar(Id As Integer) As Bancos
+        Try
+            Dim D As New D_Bancos
+            Dim O As Bancos
+            O = D.Cargar(Id)
+            Return O
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' A failure here shows no message and returns False, the same answer as a code that is not in
+    ''' use. xid is passed on unchanged and is 0 when omitted.
+    ''' </summary>
+    Public Function ExisteCodigo(codigo As String, Optional xid As Integer = 0) As Boolean
+        Try
+            Dim D As New D_Bancos
+            Dim r As Boolean = D.ExisteCodigo(codigo, xid)
+            Return r
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+
+End Class
