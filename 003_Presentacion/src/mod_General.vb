@@ -161,8 +161,9 @@ Module mod_General
 
         Dim ArchivoIni As New Archivo_Rentarex_Ini()
         gStringConexion = ArchivoIni.StringDeConexion
-        ' This is assigned before the first Negocio call in Main.
-        ConfigurationManager.AppSettings("MiConexion") = gStringConexion
+        ' This is assigned before the first Negocio call in Main. AppSettings is read-only, so the
+        ' string goes to the shared connection of the data layer.
+        Datos.Conexion.CadenaDeConexion = gStringConexion
 
         LeerConfig_de_BD()
 
