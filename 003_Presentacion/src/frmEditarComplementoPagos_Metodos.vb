@@ -627,7 +627,7 @@ Partial Public Class frmEditarComplementoPagos
         System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberGroupSeparator = ","
     End Sub
 
-    Private Sub frmEditarComplementoPago_Load(sender As Object, e As EventArgs)
+    Private Sub frmEditarComplementoPago_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' DESCRIPCION: Inicia variables y prepara vista para el alta o edición del complemento de Pago
         Me.IniciarCultura()
 
