@@ -18,7 +18,8 @@ Public Class clsEmail
 
             With SMTP
                 .Port = 2525
-                .Host = "smtp.correo.example"
+                ' The config file's SMTP_Host setting, when present, takes the place of this host.
+                .Host = If(System.Configuration.ConfigurationManager.AppSettings("SMTP_Host"), "smtp.correo.example")
                 .Credentials = New System.Net.NetworkCredential("notificaciones@correo.example", "SMTP_PASSWORD")
                 .EnableSsl = True
             End With
