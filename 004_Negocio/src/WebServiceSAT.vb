@@ -79,7 +79,8 @@ Public Class WebServiceSAT
     Private Shared Function CreateWebRequest() As HttpWebRequest
         Try
             Dim soapRequest As HttpWebRequest = Nothing
-            soapRequest = DirectCast(WebRequest.Create(SERVICE_URL), HttpWebRequest)
+            ' The config file's ConsultaCFDI_URL setting, when present, takes the place of SAT's address.
+            soapRequest = DirectCast(WebRequest.Create(If(System.Configuration.ConfigurationManager.AppSettings("ConsultaCFDI_URL"), SERVICE_URL)), HttpWebRequest)
             soapRequest.Method = "POST"
             soapRequest.ContentType = "text/xml; charset=""utf-8"""
             soapRequest.Accept = "text/xml"
