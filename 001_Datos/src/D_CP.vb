@@ -144,7 +144,7 @@ Public Class D_CP : Inherits Conexion
         ' With the default xid of 0, only a row whose Id is 0 is excluded; passing the record's
         ' own Id keeps it from counting as its own duplicate.
         Dim _Query As String = "SELECT Id FROM c_CP " &
-                               "WHERE (Clave = @Codigo) AND (Id <> @Id)"
+                               "WHERE (CP = @Codigo) AND (Id <> @Id)"
         Try
             Dim _Existe As Boolean = False
             Using _Cmd As New OleDbCommand(_Query, ConexionBase)

@@ -735,6 +735,7 @@ Public Class D_Facturas
         Dim strSql As String = "SELECT Id FROM NotasDeCredito Where (Id_Factura = " + xId_Factura.ToString + ") AND (Status = 'TIMBRADO')"
         Dim Id As Integer
         Dim ListaNC As New List(Of NotaDeCredito)
+        Dim Ids As New List(Of Integer)
 
         Try
             Dim dtDatosNC As New D_NotasDeCredito()
@@ -747,16 +748,17 @@ Public Class D_Facturas
                     If reader.HasRows Then
                         While reader.Read()
                             Id = IIf(IsNumeric(reader("Id")), reader("Id"), 0)
-                            ' Each note is loaded through D_NotasDeCredito while this reader is
-                            ' still open.
-                            objNC = dtDatosNC.Cargar(Id)
-                            ListaNC.Add(objNC)
+                            ' The notes are loaded after the shared connection is closed.
+                            Ids.Add(Id)
                         End While
                     End If
                 End Using
             End Using
 
             ConexionBase.Close()
+            For Each Id In Ids
+                ListaNC.Add(dtDatosNC.Cargar(Id))
+            Next
 
             Return ListaNC
 
@@ -768,6 +770,7 @@ Public Class D_Facturas
     Public Function Get_REPs_Relacionados(xId_Factura As Integer) As List(Of Complemento_Pago)
         Dim Id As Integer
         Dim ListaREP As New List(Of Complemento_Pago)
+        Dim Ids As New List(Of Integer)
         ' The join returns one row per detail line. A payment complement with several detail rows
         ' for this invoice is therefore loaded and added once for each of those rows.
         Dim strSql As String = "SELECT ComplementosPagos.Id FROM ComplementosPagos INNER JOIN ComplementoPagos_Detalles ON ComplementosPagos.Id = ComplementoPagos_Detalles.Id_ComplementoPago WHERE (ComplementoPagos_Detalles.Id_Factura=" + xId_Factura.ToString + ")"
@@ -781,17 +784,18 @@ Public Class D_Facturas
 
                 Using reader As OleDbDataReader = cmd.ExecuteReader()
                     If reader.HasRows Then
-                        Dim ObjREP As Complemento_Pago
                         While reader.Read()
                             Id = IIf(IsNumeric(reader("Id")), reader("Id"), 0)
-                            ObjREP = dt.Cargar(Id)
-                            ListaREP.Add(ObjREP)
-                            ObjREP = Nothing
+                            Ids.Add(Id)
                         End While
                     End If
                 End Using
             End Using
             ConexionBase.Close()
+            ' The payment complements are loaded after the shared connection is closed.
+            For Each Id In Ids
+                ListaREP.Add(New D_Complemento_Pago().Cargar(Id))
+            Next
             Return ListaREP
 
         Catch ex As Exception

@@ -88,9 +88,9 @@ Public Class D_Unidades_Medidas
         Try
             Using Comando As New OleDbCommand(Consulta, ConexionBase)
                 Comando.CommandType = CommandType.Text
-                Comando.Parameters.AddWithValue("@ID", Obj.Id)
                 Comando.Parameters.AddWithValue("@Unidad", Obj.Unidad)
                 Comando.Parameters.AddWithValue("@Medida", Obj.Medida)
+                Comando.Parameters.AddWithValue("@ID", Obj.Id)
                 ConexionBase.Open()
 
                 Comando.ExecuteNonQuery()
