@@ -134,6 +134,10 @@ Module mod_General
 
     Private Function YaExisteInstanciaEnEjecucion() As Boolean
         Dim numero As Integer = Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName).Length
+        ' Under Mono another instance is listed as the mono runtime; its command line names this exe.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            numero += Process.GetProcessesByName("mono-sgen").Count(Function(p) p.Id <> Process.GetCurrentProcess.Id AndAlso IO.File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains(IO.Path.GetFileName(Application.ExecutablePath)))
+        End If
 
         If numero > 1 Then
             Return True
