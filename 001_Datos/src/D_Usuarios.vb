@@ -206,7 +206,7 @@ Public Class D_Usuarios
                         While dr.Read
                             usr = IIf(IsDBNull(dr("Usuario")) = False, dr("Usuario"), "")
                             pass = IIf(IsDBNull(dr("Clave")) = False, dr("Clave"), "")
-                            cant = 1
+                            cant += 1
                         End While
                     End If
                 End Using

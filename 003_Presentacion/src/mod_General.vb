@@ -145,7 +145,14 @@ Module mod_General
         Return False
     End Function
 
+    ''' <summary>
+    ''' Makes the folders in the local application data where stamped XML files are written out to
+    ''' be viewed.
+    ''' </summary>
     Private Sub SetearCarpetaDatosRentarex()
+        Dim Carpeta As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
+        IO.Directory.CreateDirectory(Carpeta & "\RentarexCBB")
+        IO.Directory.CreateDirectory(Carpeta & "\ElvaLin")
     End Sub
 
     <STAThread()>
@@ -162,6 +169,8 @@ Module mod_General
 
         Dim version As String = FileVersionInfo.GetVersionInfo(Application.ExecutablePath).FileVersion
         gNombrePrograma = "Rentarex CBB - CFDI 4.0 - Ver. " & version
+
+        SetearCarpetaDatosRentarex()
 
         Dim ArchivoIni As New Archivo_Rentarex_Ini()
         gStringConexion = ArchivoIni.StringDeConexion
