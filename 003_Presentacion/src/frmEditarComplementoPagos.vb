@@ -495,7 +495,7 @@ Partial Public Class frmEditarComplementoPagos
 
             .Columns("SaldoAnterior").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             .Columns("SaldoPagado").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-            .Columns("Saldoinsoluto").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            .Columns("SaldoInsoluto").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             .Columns("ImporteCobrado").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
             .Columns("Total").DefaultCellStyle.Format = "C2"

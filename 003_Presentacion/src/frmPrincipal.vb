@@ -131,6 +131,7 @@ Public Class frmPrincipal
         frmBuscador.Grilla.DataSource = Neg.ListadoReducido()
         frmBuscador.ShowDialog()
         If gId_Seleccionado > 0 Then
+            frmRptSaldosDeCliente.Dispose() ' the grid loads on Load only: an open one would keep the last client
             frmRptSaldosDeCliente.Id_Cliente = gId_Seleccionado
             AbrirHijo(frmRptSaldosDeCliente)
         End If

@@ -66,6 +66,7 @@ Public Class frmRptCxC
         If IsNumeric(DataGridView1.SelectedCells(0).Value) Then
 
             Dim idcliente As Integer = DataGridView1.SelectedCells(0).Value
+            frmRptSaldosDeCliente.Dispose() ' the grid loads on Load only: an open one would keep the last client
             frmRptSaldosDeCliente.MdiParent = frmPrincipal
             frmRptSaldosDeCliente.Id_Cliente = idcliente
             frmRptSaldosDeCliente.Show()

@@ -56,6 +56,12 @@ Public Class frmRptSaldosDeCliente
 
     End Sub
 
+    Private Sub btVerFactura_Click(sender As Object, e As EventArgs) Handles btVerFactura.Click
+        If DataGridView1.Rows.Count = 0 Then Exit Sub
+        frmEditarFactura.Id_Entidad = DataGridView1.CurrentRow.Cells(0).Value
+        frmEditarFactura.ShowDialog()
+    End Sub
+
     Private Sub btImprimir_Click(sender As Object, e As EventArgs) Handles btImprimir.Click
         ' Passing Total makes the statement show the same balance as the label.
         frmVerRptCuentaSaldoCliente.Id_Cliente = Id_Cliente

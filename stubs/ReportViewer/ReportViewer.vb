@@ -1,6 +1,7 @@
 ' Stand-in for Microsoft.Reporting.WinForms.ReportViewer, used because the real ReportViewer is not
 ' served for Linux/Mono. RefreshReport shows the report's title, its parameters and one grid of rows
-' per data source; the RDLC layout is not drawn.
+' per data source; the RDLC layout is not drawn. Its toolbar button exports to PDF, named after
+' DisplayName, as the real viewer's export does.
 Namespace Microsoft.Reporting.WinForms
 
     Public Enum DisplayMode
@@ -12,6 +13,7 @@ Namespace Microsoft.Reporting.WinForms
         Inherits UserControl
 
         Private ReadOnly body As New Panel With {.Dock = DockStyle.Fill, .AutoScroll = True, .BackColor = Color.White}
+        Private WithEvents exportButton As New Button With {.Text = "Exportar a PDF", .Dock = DockStyle.Top, .Height = 26}
 
         Public ReadOnly Property LocalReport As New LocalReport()
         Public ReadOnly Property ServerReport As New ServerReport()
@@ -20,6 +22,14 @@ Namespace Microsoft.Reporting.WinForms
 
         Public Sub New()
             Controls.Add(body)
+            Controls.Add(exportButton)
+        End Sub
+
+        Private Sub exportButton_Click(sender As Object, e As EventArgs) Handles exportButton.Click
+            Using dlg As New SaveFileDialog With {.Filter = "PDF (*.pdf)|*.pdf", .FileName = LocalReport.DisplayName & ".pdf"}
+                If dlg.ShowDialog(Me) <> DialogResult.OK Then Return
+                IO.File.WriteAllBytes(dlg.FileName, LocalReport.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing))
+            End Using
         End Sub
 
         Public Sub SetDisplayMode(mode As DisplayMode)
