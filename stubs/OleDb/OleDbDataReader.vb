@@ -20,7 +20,8 @@ Namespace Global.System.Data.OleDb
                 Filas.Add(Valores)
             End While
             For i As Integer = 0 To Dr.FieldCount - 1
-                Dim Nombre As String = Dr.GetName(i)
+                ' SQLite names a column of a parenthesized join "Fecha:1" when both tables have one.
+                Dim Nombre As String = Text.RegularExpressions.Regex.Replace(Dr.GetName(i), ":\d+$", "")
                 Dim n As Integer = 0
                 While _Tabla.Columns.Contains(If(n = 0, Nombre, Nombre & n))
                     n += 1
