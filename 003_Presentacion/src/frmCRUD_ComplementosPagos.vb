@@ -30,13 +30,13 @@ Public Class frmCRUD_ComplementosPagos
 
             .Columns("Nombre").Width = 350
             .Columns("Fecha").Width = 80
-            .Columns("Status").Width = 100
+            .Columns("status").Width = 100
             .Columns("Serie").Width = 40
             .Columns("Folio").Width = 55
 
             .Columns("Nombre").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             .Columns("Fecha").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-            .Columns("Status").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+            .Columns("status").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             .Columns("Serie").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             .Columns("Folio").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 

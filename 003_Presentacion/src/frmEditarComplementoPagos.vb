@@ -262,11 +262,11 @@ Partial Public Class frmEditarComplementoPagos
 
 
             ' The first instalment starts from the invoice's stored Saldo. Later instalments start
-            ' from the previous receipt's balance less credit notes.
+            ' from what is still owed: total less stamped payments and credit notes.
             If Num_Parcialidades = 0 Then
                 Saldo_Anterior = .Saldo
             Else
-                Saldo_Anterior = N_Complementos.Get_SaldoAnterior(xId_Factura) - Total_NC
+                Saldo_Anterior = .Total - N_Complementos.Get_Saldo_Pagado(xId_Factura) - Total_NC
             End If
             Total_Pagado = N_Complementos.Get_Saldo_Pagado(xId_Factura)
             ' Remaining balance is total minus all recorded payments minus credit notes, e.g. 1000
@@ -495,7 +495,7 @@ Partial Public Class frmEditarComplementoPagos
 
             .Columns("SaldoAnterior").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             .Columns("SaldoPagado").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-            .Columns("Saldoinsoluto").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            .Columns("SaldoInsoluto").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             .Columns("ImporteCobrado").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
             .Columns("Total").DefaultCellStyle.Format = "C2"

@@ -1035,9 +1035,9 @@ Partial Public Class frmEditarNotaDeCredito
             .Tipo_Relacion = txtTipoRelacion.Tag
             .Fecha = dtFecha.Value()
             .Comprobante = "NOTA DE CREDITO"
-            ' Every read marks the note as unstamped and resets Descuento, Pagado, Saldo and
-            ' Notas, whatever the stamp fields below contain.
-            .Status = "SIN TIMBRAR"
+            ' The status shown is kept, so saving a stamped note leaves it stamped. Descuento,
+            ' Pagado, Saldo and Notas are reset.
+            .Status = txtStatus.Text
             .Serie = txtSerie.Text
             .Folio = Int(txtFolio.Text)
             ' Amounts are converted implicitly from the box text, so text that is not a number

@@ -253,8 +253,9 @@ Public Class frmVerComplementoPago
                 End Try
 
                 ' Runs after both a successful write and a failed one, so in export mode the
-                ' window is disposed instead of staying open.
-                Me.Dispose()
+                ' window is disposed, once its dialog loop runs, instead of staying open (Mono's
+                ' ShowDialog fails on a form disposed in Load).
+                Me.BeginInvoke(New MethodInvoker(AddressOf Dispose))
             End If
 
             ' ----------------------------------------------------------------------------------------------------------

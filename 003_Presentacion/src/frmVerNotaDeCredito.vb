@@ -185,9 +185,9 @@ Public Class frmVerNotaDeCredito
                 Catch ex As Exception
                     MsgBox(ex.Message)
                 End Try
-                ' In export mode the form disposes itself during Load, so it is never shown,
-                ' whether or not the file was written.
-                Me.Dispose()
+                ' In export mode the form disposes itself as soon as its dialog loop runs, whether
+                ' or not the file was written (Mono's ShowDialog fails on a form disposed in Load).
+                Me.BeginInvoke(New MethodInvoker(AddressOf Dispose))
             End If
 
         Catch ex As Exception
