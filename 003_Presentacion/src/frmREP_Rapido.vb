@@ -216,6 +216,7 @@ Public Class frmREP_Rapido
 
         'Insertar Complemento Pagos
         If nComPago.Insertar(Com_Pago) Then
+            nFolio.ActualizarFolioComplementoDePago()
 
             'Insertar Complemento Pago detalles
             Dim Id_Com_Pago As Integer = nComPago.Get_UltimoId
@@ -229,7 +230,7 @@ Public Class frmREP_Rapido
                 .Serie = Factura.Serie
                 .Folio = Factura.Folio
                 .Fecha = Factura.Fecha
-                .Total = CDec(txtImporteCobrado.Text)
+                .Total = Factura.Total
                 .Moneda = txtMoneda.Text
                 .Cot = CDec(txtCotizacion.Text)
 
@@ -257,7 +258,7 @@ Public Class frmREP_Rapido
                 'anterior, solo puede ser uno, pero al pagado se le va sumando las parcialidades
                 'anteriores mas la parcialidad acutal que estoy timbrando.
                 nSaldoPagado = nComPago.Get_Saldo_Pagado(Factura.Id) + CDec(txtImporteCobrado.Text)
-                nSaldoInsoluto = Factura.Total - CDec(txtImporteCobrado.Text)
+                nSaldoInsoluto = nSaldoAnt - CDec(txtImporteCobrado.Text)
 
                 .SaldoAnterior = nSaldoAnt                      'Saldo sin pagar                 ------->  SaldoAnterior
                 .SaldoPagado = nSaldoPagado                     'Total de pago Parcial o total   ------->  SaldoPagado
@@ -277,6 +278,8 @@ Public Class frmREP_Rapido
 
                     ' The invoice balance is updated only after a successful stamp.
                     If nFactura.ActualizarsaldoFacturaPPD(Id_Factura) Then
+                        ' As in the REP editor: only stamped payments, and credit notes, count.
+                        Call New N_GestionSaldosCFDI().ActualizarSaldoFactura(Id_Factura)
                         frmEditarComplementoPagos.Id_Entidad = Id_Com_Pago
                         frmEditarComplementoPagos.ShowDialog()
                     Else
