@@ -55,9 +55,11 @@ Module SatService
         If Doc Is Nothing Then Return Resultado("N - 602: Comprobante no encontrado.", "", "No Encontrado", "")
         If Doc(6) = "Cancelado" Then Return Resultado(OBTENIDO, "No cancelable", "Cancelado", "Cancelado sin aceptación")
 
-        ' Not cancellable while another current document relates to it (CfdiRelacionado, DoctoRelacionado).
+        ' Not cancellable while another current document relates to it (CfdiRelacionado, DoctoRelacionado),
+        ' unless it does so as its substitute (TipoRelacion 04), which cancellation with motive 01 needs.
         Dim Relacionado = Docs.Any(Function(c) c(0) <> UUID AndAlso c(6) = "Vigente" AndAlso File.Exists(c(10)) AndAlso
-                                       File.ReadAllText(c(10)).IndexOf(UUID, StringComparison.OrdinalIgnoreCase) >= 0)
+                                       Text.RegularExpressions.Regex.Replace(File.ReadAllText(c(10)), "<cfdi:CfdiRelacionados TipoRelacion=""04"">.*?</cfdi:CfdiRelacionados>", "",
+                                           Text.RegularExpressions.RegexOptions.Singleline).IndexOf(UUID, StringComparison.OrdinalIgnoreCase) >= 0)
         If Relacionado Then Return Resultado(OBTENIDO, "No cancelable", "Vigente", "")
 
         ' Cancelled without the receiver's acceptance: egress, transfer, payroll and payment documents,

@@ -15,15 +15,17 @@
 
 static void le(FILE *f, unsigned v, int n) { while (n--) { fputc(v & 0xFF, f); v >>= 8; } }
 
-/* Writes text as a QR code (level M, byte mode) to the BMP file named by filename. */
+/* Writes text as a QR code (level M, byte mode) to the BMP file named by filename. An empty text
+   (an unstamped document has no QR data), which libqrencode refuses, gives a blank square. */
 void FastQRCode(const char *text, const char *filename) {
-    QRcode *q = QRcode_encodeString(text ? text : "", 0, QR_ECLEVEL_M, QR_MODE_8, 1);
+    QRcode *q = text && *text ? QRcode_encodeString(text, 0, QR_ECLEVEL_M, QR_MODE_8, 1) : NULL;
+    int qw = q ? q->width : 21;  /* 21: the size of the smallest code */
     char *path; FILE *f; int w, row, y, x;
-    if (!q) return;
+    if (!q && text && *text) return;
     path = strdup(filename ? filename : "");
     for (char *p = path; *p; p++) if (*p == '\\') *p = '/';  /* Windows path from the caller */
     if ((f = fopen(path, "wb"))) {
-        w = (q->width + 2 * MARGIN) * SCALE;
+        w = (qw + 2 * MARGIN) * SCALE;
         row = (w * 3 + 3) & ~3;
         fputs("BM", f); le(f, 54 + row * w, 4); le(f, 0, 4); le(f, 54, 4);
         le(f, 40, 4); le(f, w, 4); le(f, w, 4); le(f, 1, 2); le(f, 24, 2);
@@ -32,7 +34,7 @@ void FastQRCode(const char *text, const char *filename) {
             int my = y / SCALE - MARGIN;
             for (x = 0; x < w; x++) {
                 int mx = x / SCALE - MARGIN;
-                int dark = mx >= 0 && my >= 0 && mx < q->width && my < q->width && (q->data[my * q->width + mx] & 1);
+                int dark = q && mx >= 0 && my >= 0 && mx < qw && my < qw && (q->data[my * qw + mx] & 1);
                 le(f, dark ? 0 : 0xFFFFFF, 3);
             }
             le(f, 0, row - w * 3);
@@ -40,5 +42,5 @@ void FastQRCode(const char *text, const char *filename) {
         fclose(f);
     }
     free(path);
-    QRcode_free(q);
+    if (q) QRcode_free(q);
 }
