@@ -19,9 +19,10 @@ Public Class D_GestionSaldoCFDI
             ' 20 gives 2000, and the invoice is written only when the stamped total differs.
             Dim PagadoEnPesos = x.Pagado * x.Cotizacion
             If (TotalNCs + Pagado) <> PagadoEnPesos Then
-                x.Pagado = (TotalNCs + Pagado)
+                ' Written back in the invoice's currency, as Pagado is read above.
+                x.Pagado = (TotalNCs + Pagado) / x.Cotizacion
                 ' Example: Total 5000, credit notes 1000 and receipts 1500 give 3500.
-                x.Saldo = x.Total - TotalNCs - Pagado
+                x.Saldo = x.Total - x.Pagado
                 F.Actualizar(x, False)
             End If
             Return True

@@ -335,7 +335,9 @@ Partial Public Class frmEditarFactura
     Private Sub CalcularCxC()
         'Actualizamos las variables de cuentas por cobrar cxc 
 
-        If oEntidad.Id > 0 Then
+        ' Only a stamped invoice keeps the stored amounts, which its payments and credit notes
+        ' move; an unsaved or unstamped one is worked out again from its current total.
+        If oEntidad.Id > 0 And oEntidad.UUID <> "" Then
             txtPagado.Text = oEntidad.Pagado.ToString("C")
             txtSaldo.Text = oEntidad.Saldo.ToString("C")
         Else

@@ -235,8 +235,8 @@ Partial Class frmFacturas_Relaciones
         '
         Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
-        Me.ImageList1.Images.SetKeyName(0, "adjuntar-20.png")
-        Me.ImageList1.Images.SetKeyName(1, "Timbrar-20.png")
+        ' The two tree icons (adjuntar-20.png, Timbrar-20.png) are missing art: the .resx holds no
+        ' ImageStream, so the list stays empty and there are no keys to name.
         '
         'btAgregarFactura
         '

@@ -239,9 +239,10 @@ Public Class frmVerFactura
                     MsgBox(ex.Message)
                 End Try
 
-                ' In export mode the form disposes itself right after writing or failing, so it is
-                ' never left on screen.
-                Me.Dispose()
+                ' In export mode the form disposes itself as soon as its dialog loop runs, after
+                ' writing or failing, so it is never left on screen (Mono's ShowDialog fails on a
+                ' form disposed in Load).
+                Me.BeginInvoke(New MethodInvoker(AddressOf Dispose))
             End If
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -188,9 +188,10 @@ Public Class frmVerNotaDeVenta
                 Catch ex As Exception
                     MsgBox(ex.Message)
                 End Try
-                ' The form is disposed whether or not the write succeeded, so in export mode it is
-                ' never left open.
-                MyBase.Dispose()
+                ' The form is disposed as soon as its dialog loop runs, whether or not the write
+                ' succeeded, so in export mode it is never left open (Mono's ShowDialog fails on a
+                ' form disposed in Load).
+                Me.BeginInvoke(New MethodInvoker(AddressOf Dispose))
             End If
 
 

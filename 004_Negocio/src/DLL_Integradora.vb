@@ -962,7 +962,7 @@ Public Class DLL_Integradora
                                                                      "&re=" & Dt_Em.RFC & _
                                                                      "&rr=" & RFC_Original & _
                                                                      "&tt=" & Total & _
-                                                                     "&fe=" & Mid(.SelloCFD, .SelloCFD.Length - 8, 8)
+                                                                     "&fe=" & Mid(.SelloCFD, .SelloCFD.Length - 7, 8)
 
                         ' The receiver RFC is the client record's RFC. For a global invoice this
                         ' equals the fixed receptor RFC written in the INI.
