@@ -833,7 +833,7 @@ Public Class DLL_Integradora
                                                                      "&re=" & Dt_Em.RFC & _
                                                                      "&rr=" & Rfc_Cliente & _
                                                                      "&tt=" & Total & _
-                                                                     "&fe=" & Mid(.SelloCFD, .SelloCFD.Length - 8, 8)
+                                                                     "&fe=" & Mid(.SelloCFD, .SelloCFD.Length - 7, 8)
 
                         ' The verification text carries the UUID, the emitter and receiver RFCs,
                         ' Total as Total.ToString, and eight characters of SelloCFD taken with
@@ -2125,7 +2125,7 @@ Public Class DLL_Integradora
                                                                    "&re=" & Dt_Em.RFC & _
                                                                    "&rr=" & Rfc_Receptor & _
                                                                    "&tt=" & Total_Pagos & _
-                                                                   "&fe=" & Mid(Dt_cp.SelloCFD, Dt_cp.SelloCFD.Length - 8, 8)
+                                                                   "&fe=" & Mid(Dt_cp.SelloCFD, Dt_cp.SelloCFD.Length - 7, 8)
                         .Cadena_Imagen_QR_Code = StrQRCode
                     End With
                     ' The record is updated before the XML is stored. If storing the XML fails,
