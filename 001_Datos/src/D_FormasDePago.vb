@@ -85,12 +85,11 @@ Public Class D_FormasDePago
                 _Comando.ExecuteNonQuery()
             End Using
 
-            ' This runs after the insert and clears the flag on every other row. Para_PPD stays
-            ' set only on a row whose Id equals Obj.Id. Both statements share the open connection
-            ' without a transaction, so if this one fails the inserted row is still saved.
+            ' This runs after the insert and clears the flag on every other row; the new row, whose
+            ' Id is not in Obj yet, is the one with the highest Id. Both statements share the open
+            ' connection without a transaction, so if this one fails the inserted row is still saved.
             If Obj.Para_PPD Then
-                ' Obj.Id is an Integer, so concatenating it gives a plain numeric literal.
-                _Sql = "UPDATE c_FormasDePago SET Para_PPD = False WHERE Id <> " & Obj.Id.ToString
+                _Sql = "UPDATE c_FormasDePago SET Para_PPD = False WHERE Id <> (SELECT MAX(Id) FROM c_FormasDePago)"
                 Dim _Comando2 As OleDbCommand = New OleDbCommand(_Sql, ConexionBase)
                 _Comando2.CommandType = CommandType.Text
                 _Comando2.ExecuteNonQuery()
