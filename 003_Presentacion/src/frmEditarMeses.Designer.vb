@@ -27,6 +27,8 @@ Partial Class frmEditarMeses
         Me.txtCodigo = New System.Windows.Forms.TextBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
+        Me.btAceptar = New System.Windows.Forms.Button()
+        Me.btSalir = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'txtDescripcion
@@ -63,6 +65,26 @@ Partial Class frmEditarMeses
         Me.Label1.TabIndex = 25
         Me.Label1.Text = "Código"
         '
+        'btAceptar
+        '
+        Me.btAceptar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btAceptar.Location = New System.Drawing.Point(71, 9)
+        Me.btAceptar.Name = "btAceptar"
+        Me.btAceptar.Size = New System.Drawing.Size(60, 42)
+        Me.btAceptar.TabIndex = 29
+        Me.btAceptar.Text = "Aceptar"
+        Me.btAceptar.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        '
+        'btSalir
+        '
+        Me.btSalir.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btSalir.Location = New System.Drawing.Point(137, 9)
+        Me.btSalir.Name = "btSalir"
+        Me.btSalir.Size = New System.Drawing.Size(60, 42)
+        Me.btSalir.TabIndex = 30
+        Me.btSalir.Text = "Salir"
+        Me.btSalir.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        '
         'frmEditarMeses
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -72,6 +94,8 @@ Partial Class frmEditarMeses
         Me.Controls.Add(Me.txtCodigo)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.btAceptar)
+        Me.Controls.Add(Me.btSalir)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmEditarMeses"
@@ -86,4 +110,6 @@ Partial Class frmEditarMeses
     Friend WithEvents txtCodigo As Windows.Forms.TextBox
     Friend WithEvents Label2 As Windows.Forms.Label
     Friend WithEvents Label1 As Windows.Forms.Label
+    Friend WithEvents btAceptar As Windows.Forms.Button
+    Friend WithEvents btSalir As Windows.Forms.Button
 End Class

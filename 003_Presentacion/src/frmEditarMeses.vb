@@ -56,7 +56,7 @@ Public Class frmEditarMeses
 
     End Function
 
-    Private Sub btAceptar_Click(sender As Object, e As EventArgs)
+    Private Sub btAceptar_Click(sender As Object, e As EventArgs) Handles btAceptar.Click
         If Me.SePuedeGrabar = False Then Exit Sub
         With oEntidad
 
@@ -85,7 +85,7 @@ Public Class frmEditarMeses
 
     End Sub
 
-    Private Sub btSalir_Click(sender As Object, e As EventArgs)
+    Private Sub btSalir_Click(sender As Object, e As EventArgs) Handles btSalir.Click
         frmCRUD_Meses.Select()
         Me.Dispose()
     End Sub
