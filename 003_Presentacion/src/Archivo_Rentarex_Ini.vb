@@ -80,6 +80,7 @@ Public Class Archivo_Rentarex_Ini
 
         ' eliminar saltos de línea y retornos de carro
         PathBD = Replace(PathBD, vbCrLf, "")
+        PathBD = Replace(PathBD, vbLf, "")
 
         ' If the mapped path is missing, the settings file is deleted and the program ends, so the
         ' next start recreates it with the default path.

@@ -78,8 +78,8 @@ Public Class frmBaseDatos
     Private Sub ListView1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListView1.SelectedIndexChanged
         If ListView1.SelectedItems.Count > 0 Then
             Dim objSeleccionado As ListViewItem = ListView1.SelectedItems(0)
-            ' Rebuilds the full path as folder + "\" + file name, so it must equal the stored list
-            ' entry character for character for the removal and the in-use check to match.
+            ' Rebuilds the full path as folder + "\" + file name, the form the connection string is
+            ' built in; the removal compares each list entry rebuilt the same way.
             strBaseSeleccionada = objSeleccionado.SubItems(1).Text & "\" & objSeleccionado.Text
 
             If strBaseSeleccionada <> "" Then
@@ -96,7 +96,7 @@ Public Class frmBaseDatos
         Dim strBaseActual As String = gStringConexion
         ' Strips the provider prefix and the quotes from the connection string, leaving the bare
         ' file path to compare against the selected path.
-        strBaseActual = Replace(strBaseActual, "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=", "")
+        strBaseActual = Replace(strBaseActual, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=", "")
         strBaseActual = Replace(strBaseActual, """", "")
 
 
@@ -120,7 +120,7 @@ Public Class frmBaseDatos
         Dim lstAuxiliar = New List(Of String)
 
         For Each itm As String In lstEmisores
-            If itm <> strBaseSeleccionada Then
+            If IO.Path.GetDirectoryName(itm) & "\" & IO.Path.GetFileName(itm) <> strBaseSeleccionada Then
                 lstAuxiliar.Add(itm)
             End If
         Next
