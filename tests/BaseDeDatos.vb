@@ -19,4 +19,14 @@ Public Module BaseDeDatos
         Return Archivo
     End Function
 
+    ''' <summary>The emitter signs with the demo CSD beside the tests and writes its stamped files to Carpeta.</summary>
+    Public Sub EmisorDemo(Carpeta As String)
+        Dim N As New Negocio.N_Emisor, E As Entidades.Emisor = N.Cargar()
+        E.Archivo_CER = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CSD_Escuela_Kemper_Urgate_EKU9003173C9.cer")
+        E.Archivo_KEY = Path.ChangeExtension(E.Archivo_CER, ".key")
+        E.Clave_Privada = "12345678a"
+        E.Path_Comprobantes_Timbrados = Carpeta
+        N.Grabar(E)
+    End Sub
+
 End Module

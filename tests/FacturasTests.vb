@@ -19,12 +19,7 @@ Public Class FacturasTests
         BaseDeDatos.Nueva()
         Directory.CreateDirectory(Carpeta)
         Environment.SetEnvironmentVariable("CFDLIB_LEDGER", Path.Combine(Carpeta, "ledger.txt"))
-        Dim N As New N_Emisor, E As Emisor = N.Cargar()
-        E.Archivo_CER = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CSD_Escuela_Kemper_Urgate_EKU9003173C9.cer")
-        E.Archivo_KEY = Path.ChangeExtension(E.Archivo_CER, ".key")
-        E.Clave_Privada = "12345678a"
-        E.Path_Comprobantes_Timbrados = Carpeta
-        N.Grabar(E)
+        BaseDeDatos.EmisorDemo(Carpeta)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -121,7 +116,7 @@ Public Class FacturasTests
         E.Clave_Privada = "otra"
         N.Grabar(E)
         Dim Id As Integer = NotaDeVenta(1, "PUE", "MXN", 1D, Linea(1, 100D, 0D, False))
-        Using Dialogos As New Respondedor
+        Using Dialogos As New Usuario
             Assert.False(New DLL_Integradora().TimbrarFactura(Id))
             Assert.Contains(Dialogos.Mensajes, Function(m) m.Contains("contraseña"))
             ' An unstamped invoice has no QR text; its PDF still gets a (blank) image.
@@ -195,7 +190,7 @@ Public Class FacturasTests
             ' As frmCancelarFactura.btVerificarWS_SAT asks.
             Dim Estado = Function(F As Factura) New WebServiceSAT().ValidaCFDI("EKU9003173C9", "EMP010101AB1", Math.Round(F.Total, 2).ToString, F.UUID)
             Assert.StartsWith("Vigente;;Cancelable", Estado(A)) ' its substitute does not hold it
-            Using Dialogos As New Respondedor
+            Using Dialogos As New Usuario
                 Assert.False(Cancelar(A, "01", "")) ' 01 needs the substitute's folio
                 Assert.True(Cancelar(A, "01", B.UUID))
                 Assert.False(Cancelar(A, "02", "")) ' only once
@@ -226,25 +221,4 @@ Public Class FacturasTests
         Assert.Equal({616D, 544D}, {F.Pagado, F.Saldo})
     End Sub
 
-End Class
-
-''' <summary>Answers Yes, on the test's own thread, to the message boxes a call shows, keeping their text.</summary>
-Friend Class Respondedor
-    Implements IDisposable
-
-    Private WithEvents Reloj As New Timer With {.Interval = 20, .Enabled = True}
-    Public ReadOnly Mensajes As New List(Of String)
-
-    Private Sub Reloj_Tick(sender As Object, e As EventArgs) Handles Reloj.Tick
-        For Each F As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-            If F.Modal AndAlso F.GetType().Name = "MessageBoxForm" Then
-                Mensajes.Add(CStr(F.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F)))
-                F.DialogResult = DialogResult.Yes
-            End If
-        Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Reloj.Dispose()
-    End Sub
 End Class

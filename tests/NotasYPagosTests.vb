@@ -15,12 +15,7 @@ Public Class NotasYPagosTests
     Public Sub New()
         BaseDeDatos.Nueva()
         Directory.CreateDirectory(Carpeta)
-        Dim N As New N_Emisor, E As Emisor = N.Cargar()
-        E.Archivo_CER = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CSD_Escuela_Kemper_Urgate_EKU9003173C9.cer")
-        E.Archivo_KEY = Path.ChangeExtension(E.Archivo_CER, ".key")
-        E.Clave_Privada = "12345678a"
-        E.Path_Comprobantes_Timbrados = Carpeta
-        N.Grabar(E)
+        BaseDeDatos.EmisorDemo(Carpeta)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
