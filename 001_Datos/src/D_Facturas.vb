@@ -739,7 +739,6 @@ Public Class D_Facturas
 
         Try
             Dim dtDatosNC As New D_NotasDeCredito()
-            Dim objNC As New NotaDeCredito()
             Using cmd = New OleDbCommand(strSql, ConexionBase)
                 cmd.CommandType = CommandType.Text
                 ConexionBase.Open()
@@ -771,6 +770,7 @@ Public Class D_Facturas
         Dim Id As Integer
         Dim ListaREP As New List(Of Complemento_Pago)
         Dim Ids As New List(Of Integer)
+        Dim dt As New D_Complemento_Pago
         ' The join returns one row per detail line. A payment complement with several detail rows
         ' for this invoice is therefore loaded and added once for each of those rows.
         Dim strSql As String = "SELECT ComplementosPagos.Id FROM ComplementosPagos INNER JOIN ComplementoPagos_Detalles ON ComplementosPagos.Id = ComplementoPagos_Detalles.Id_ComplementoPago WHERE (ComplementoPagos_Detalles.Id_Factura=" + xId_Factura.ToString + ")"
@@ -780,7 +780,6 @@ Public Class D_Facturas
             Using cmd As New OleDbCommand(strSql, ConexionBase)
                 cmd.CommandType = System.Data.CommandType.Text
                 ConexionBase.Open()
-                Dim dt As New D_Complemento_Pago
 
                 Using reader As OleDbDataReader = cmd.ExecuteReader()
                     If reader.HasRows Then
@@ -794,7 +793,7 @@ Public Class D_Facturas
             ConexionBase.Close()
             ' The payment complements are loaded after the shared connection is closed.
             For Each Id In Ids
-                ListaREP.Add(New D_Complemento_Pago().Cargar(Id))
+                ListaREP.Add(dt.Cargar(Id))
             Next
             Return ListaREP
 
