@@ -49,8 +49,11 @@ Public Class NotasYPagosTests
         Return New N_FormasDePago().CargarPorCodigo(Codigo).Id
     End Function
 
-    ''' <summary>A credit note of Cantidad units on the invoice, made, saved and stamped in its form.</summary>
-    Private Function NotaDeCredito(Id_Factura As Integer, Cantidad As Integer) As frmEditarNotaDeCredito
+    ''' <summary>
+    ''' A credit note of Cantidad units on the invoice, made, saved and stamped in its form; each of
+    ''' Descuentos is typed in turn into the line's Descuento prompt.
+    ''' </summary>
+    Private Function NotaDeCredito(Id_Factura As Integer, Cantidad As Integer, ParamArray Descuentos() As String) As frmEditarNotaDeCredito
         Dim F As New frmEditarNotaDeCredito With {.Id_NotaCredito = 0}
         F.Show()
         Usuario.Elige(1) : Usuario.Pulsa(F.btSelCliente)
@@ -61,6 +64,9 @@ Public Class NotasYPagosTests
         Usuario.Elige(New N_Uso_CFDI().CargarPorCodigo("G02").Id) : Usuario.Pulsa(F.btSelUsoCFDI)
         Usuario.Elige(1) : Usuario.Pulsa(F.btSelConcepto)
         F.txtConceptoSeleccionado_Cantidad.Text = Cantidad.ToString
+        For Each Descuento As String In Descuentos
+            Usuario.Escribe(Descuento) : Usuario.Pulsa(F.btDescuento)
+        Next
         Usuario.Pulsa(F.btAgregar_a_Factura)
         Usuario.Pulsa(F.btAceptar)
         Usuario.Pulsa(F.btTimbrar)
@@ -70,10 +76,12 @@ Public Class NotasYPagosTests
     <Fact>
     Public Sub NotaDeCredito_SeGrabaTimbraCopiaYDejaElSaldo()
         Dim A As Integer = Factura(10, "PPD")
-        Dim F As frmEditarNotaDeCredito = NotaDeCredito(A, 2)
+        Dim F As frmEditarNotaDeCredito = NotaDeCredito(A, 2, "200", "50")   ' the line's whole subtotal is refused
+        Assert.Contains("El importe del descuento no puede superar al total del concepto.", Usuario.Mensajes)
         Assert.Equal("TIMBRADO", F.txtStatus.Text)
-        Assert.Equal(1160D - 232D, Saldo(A))
-        Assert.Contains("Nota de Crédito relacionada Serie NC Folio 00000001 Total $232.00", New N_Facturas().Cargar(A).Notas)
+        Assert.Equal({"$50.00", "$174.00"}, {F.txtDescuento.Text, F.txtTotal.Text})
+        Assert.Equal(1160D - 174D, Saldo(A))
+        Assert.Contains("Nota de Crédito relacionada Serie NC Folio 00000001 Total $174.00", New N_Facturas().Cargar(A).Notas)
         Dim Lista As New frmCRUD_NotasDeCredito
         Lista.Show()
         Assert.Equal("TIMBRADO", Lista.dgvListado.Rows(0).Cells("Status").Value)
@@ -86,7 +94,10 @@ Public Class NotasYPagosTests
         Usuario.Pulsa(F.btCopyFiles)
         Dim Xml As String = File.ReadAllText(Path.Combine(Carpeta, "NotaDeCreditoNC1.XML"))
         Assert.Contains("TipoDeComprobante=""E""", Xml)
-        Assert.Contains("Total=""232""", Xml)
+        Assert.Contains("SubTotal=""200"" Descuento=""50""", Xml)
+        Assert.Contains("Total=""174""", Xml)
+        Assert.Contains("Importe=""200"" Descuento=""50""", Xml)
+        Assert.Contains("Base=""150""", Xml)
         Assert.Contains("UUID=""" & New N_Facturas().Cargar(A).UUID & """", Xml)
         Assert.StartsWith("%PDF", File.ReadAllText(Path.Combine(Carpeta, "NotaDeCreditoNC1.PDF")))
         F.Dispose()
@@ -239,6 +250,7 @@ Friend Class Usuario
 
     Private WithEvents Reloj As New Timer With {.Interval = 20}
     Private ReadOnly Elecciones As New Queue(Of Integer)
+    Private ReadOnly Respuestas As New Queue(Of String)
     Public ReadOnly Mensajes As New List(Of String)
     Public Ofrecidos As New List(Of Integer)
 
@@ -248,6 +260,11 @@ Friend Class Usuario
 
     Public Sub Elige(Id As Integer)
         Elecciones.Enqueue(Id)
+    End Sub
+
+    ''' <summary>The text typed into the next InputBox, which is then accepted.</summary>
+    Public Sub Escribe(Texto As String)
+        Respuestas.Enqueue(Texto)
     End Sub
 
     ''' <summary>
@@ -280,6 +297,9 @@ Friend Class Usuario
             ElseIf F.GetType().Name = "MessageBoxForm" Then
                 Mensajes.Add(CStr(F.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F)))
                 F.DialogResult = DialogResult.Yes
+            ElseIf F.GetType() Is GetType(Form) AndAlso Respuestas.Count > 0 Then   ' an InputBox
+                F.Controls.OfType(Of TextBox)().First().Text = Respuestas.Dequeue()
+                CType(F.AcceptButton, Button).PerformClick()
             Else
                 F.Close()
             End If

@@ -706,6 +706,33 @@ Partial Public Class frmEditarNotaDeCredito
 
     End Sub
 
+    ''' <summary>
+    ''' The discount is an amount, not a percent, above zero and below the line subtotal, as on
+    ''' the invoice.
+    ''' </summary>
+    Private Sub btDescuento_Click(sender As Object, e As EventArgs) Handles btDescuento.Click
+        If Trim(txtConceptoSeleccionado_SubTotal1.Text) = "" Then Exit Sub
+        If CDec(txtConceptoSeleccionado_SubTotal1.Text) = 0 Then Exit Sub
+        Dim tmpCantidad As Decimal = txtConceptoSeleccionado_SubTotal1.Text
+        Dim x As String = InputBox("Ingrese el descuento que desea efectuar.", "Aplicar descuento a concepto", 0)
+
+        If Not IsNumeric(x) Then
+            MsgBox("El descuento ingresado no es un número válido.", MsgBoxStyle.Information, "Validación de datos.")
+            txtConceptoSeleccionado_Descuento.Text = ""
+        ElseIf CDec(x) = 0 Then
+            txtConceptoSeleccionado_Descuento.Text = ""
+        ElseIf CDec(x) < 0 Then
+            MsgBox("El importe del descuento debe ser maoyr que cero", MsgBoxStyle.Information, "Validación de datos.")
+            txtConceptoSeleccionado_Descuento.Text = ""
+        ElseIf CDec(x) >= tmpCantidad Then
+            MsgBox("El importe del descuento no puede superar al total del concepto.", MsgBoxStyle.Information, "Validación de datos.")
+            txtConceptoSeleccionado_Descuento.Text = ""
+        Else
+            txtConceptoSeleccionado_Descuento.Text = CDec(x).ToString("c", Cultura)
+            TotalizarConceptoSeleccionado()
+        End If
+    End Sub
+
     Private Sub txtConceptoSeleccionado_Cantidad_TextChanged(sender As Object, e As EventArgs) Handles txtConceptoSeleccionado_Cantidad.TextChanged
         TotalizarConceptoSeleccionado()
     End Sub
@@ -1035,15 +1062,15 @@ Partial Public Class frmEditarNotaDeCredito
             .Tipo_Relacion = txtTipoRelacion.Tag
             .Fecha = dtFecha.Value()
             .Comprobante = "NOTA DE CREDITO"
-            ' The status shown is kept, so saving a stamped note leaves it stamped. Descuento,
-            ' Pagado, Saldo and Notas are reset.
+            ' The status shown is kept, so saving a stamped note leaves it stamped. Pagado, Saldo
+            ' and Notas are reset.
             .Status = txtStatus.Text
             .Serie = txtSerie.Text
             .Folio = Int(txtFolio.Text)
             ' Amounts are converted implicitly from the box text, so text that is not a number
             ' throws here.
             .SubTotal1 = txtSubTotal1.Text
-            .Descuento = 0
+            .Descuento = txtDescuento.Text
             .SubTotalFinal = txtSubTotalFinal.Text
             .IVA_Trasladado = txtIVA_Trasladado.Text
             .IVA_Retenido = txtIVA_Retenido.Text
