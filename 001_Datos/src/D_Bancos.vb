@@ -71,6 +71,8 @@ Public Class D_Bancos
         Catch ex As Exception
             MsgBox(ex.Message)
             Throw (ex)
+        Finally
+            ConexionBase.Close()
         End Try
     End Function
     Public Function Actualizar(ByVal Obj As Bancos) As Boolean
