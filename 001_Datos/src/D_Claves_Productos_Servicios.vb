@@ -102,6 +102,7 @@ Public Class D_Claves_Productos_Servicios
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -154,6 +155,7 @@ Public Class D_Claves_Productos_Servicios
                 End If
             End Using
             ConexionBase.Close()
+            _Comando.Dispose()
             Return Obj
         Catch ex As Exception
             Throw ex
