@@ -81,6 +81,7 @@ Public Class D_Claves_Unidades_Medidas
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -105,6 +106,7 @@ Public Class D_Claves_Unidades_Medidas
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -125,6 +127,7 @@ Public Class D_Claves_Unidades_Medidas
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
