@@ -45,6 +45,7 @@ Public Class D_Clientes
             End Using
 
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
 
@@ -323,6 +324,7 @@ Public Class D_Clientes
                 Return False
             End If
         Catch ex As Exception
+            Me.ConexionBase.Close()
             MessageBox.Show(ex.Message, "Error al intentar borrar el registro.", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
         End Try
