@@ -136,6 +136,8 @@ Public Class D_ComplementoPago_Detalles
 
         Catch ex As Exception
             Throw ex
+        Finally
+            ConexionBase.Close()
         End Try
     End Function
 
@@ -181,6 +183,8 @@ Public Class D_ComplementoPago_Detalles
             Return True
         Catch ex As Exception
             Throw ex
+        Finally
+            ConexionBase.Close()
         End Try
 
     End Function
@@ -208,6 +212,8 @@ Public Class D_ComplementoPago_Detalles
             Return True
         Catch ex As Exception
             Throw ex
+        Finally
+            ConexionBase.Close()
         End Try
     End Function
 
@@ -248,6 +254,8 @@ Public Class D_ComplementoPago_Detalles
 
         Catch ex As Exception
             Throw ex
+        Finally
+            ConexionBase.Close()
         End Try
     End Function
 
