@@ -40,6 +40,8 @@ Public Class D_ComplementoPago_Relaciones
 
         Catch ex As Exception
             Throw ex
+        Finally
+            ConexionBase.Close()
         End Try
     End Function
 
@@ -98,6 +100,8 @@ Public Class D_ComplementoPago_Relaciones
             Return True
         Catch ex As Exception
             Throw ex
+        Finally
+            ConexionBase.Close()
         End Try
 
     End Function
@@ -140,6 +144,8 @@ Public Class D_ComplementoPago_Relaciones
             End Using
         Catch ex As Exception
             Throw ex
+        Finally
+            ConexionBase.Close()
         End Try
     End Function
 
