@@ -33,6 +33,8 @@ Public Class D_Complemento_Pago
             Return Cant
         Catch ex As Exception
             Throw ex
+        Finally
+            ConexionBase.Close()
         End Try
     End Function
     ''' <summary>
@@ -228,6 +230,8 @@ Public Class D_Complemento_Pago
             Return True
         Catch ex As Exception
             Throw ex
+        Finally
+            ConexionBase.Close()
         End Try
     End Function
     Public Function Insertar(Obj As Entidades.Complemento_Pago) As Boolean
@@ -474,7 +478,7 @@ Public Class D_Complemento_Pago
     Public Function Get_SaldoAnterior(Id_Factura As Integer) As Decimal
         Dim xSql As String
 
-        xSql = "SELECT ComplementoPagos_Detalles.Id AS Max_ID FROM ComplementosPagos INNER JOIN ComplementoPagos_Detalles ON ComplementosPagos.Id = ComplementoPagos_Detalles.Id_ComplementoPago WHERE (((ComplementoPagos_Detalles.Id_Factura)=" & Id_Factura.ToString & ") And ((ComplementosPagos.status)='TIMBRADO'))"
+        xSql = "SELECT MAX(ComplementoPagos_Detalles.Id) AS Max_ID FROM ComplementosPagos INNER JOIN ComplementoPagos_Detalles ON ComplementosPagos.Id = ComplementoPagos_Detalles.Id_ComplementoPago WHERE (((ComplementoPagos_Detalles.Id_Factura)=" & Id_Factura.ToString & ") And ((ComplementosPagos.status)='TIMBRADO'))"
         Dim Cant As Integer = 0
         Dim xSaldoInsoluto As Decimal = 0
 
@@ -484,8 +488,8 @@ Public Class D_Complemento_Pago
                 ConexionBase.Open()
                 Using dr As OleDbDataReader = comando.ExecuteReader
                     If dr.HasRows Then
-                        ' Cant keeps the Id of whichever row the reader returns last. The alias
-                        ' Max_ID does not aggregate anything, and the query has no ORDER BY.
+                        ' Cant keeps the highest matching line Id, that is, the latest line.
+                        ' MAX over no matching rows yields NULL, which becomes 0.
                         While dr.Read
                             Cant = IIf(IsNumeric(dr.Item("Max_ID")), dr.Item("Max_ID"), 0)
                         End While
@@ -732,13 +736,13 @@ Public Class D_Complemento_Pago
                 Using dr As OleDbDataReader = comando.ExecuteReader
                     If dr.HasRows Then
                         While dr.Read
-                            byArray = dr.Item(0)
+                            If Not IsDBNull(dr.Item(0)) Then byArray = dr.Item(0)
                         End While
                     End If
                 End Using
             End Using
             ConexionBase.Close()
-            ' Returns False when no receipt has this Id.
+            ' Returns False when no receipt has this Id or its XML is empty.
             If byArray Is Nothing Then Return False
             ' UBound is the last index, one less than the array length, so this writes one byte
             ' fewer than the column holds. This pairs with Poner_XML_Timbrado_En_BaseDeDatos,
