@@ -32,6 +32,7 @@ Public Class D_Config : Inherits Conexion
         Catch ex As Exception
             ' The message box is shown before the rethrow, so the user sees the error and callers
             ' still get the exception.
+            ConexionBase.Close()
             MsgBox(ex.Message)
             Throw ex
         End Try
@@ -61,6 +62,7 @@ Public Class D_Config : Inherits Conexion
             ConexionBase.Close()
             Return _Obj
         Catch ex As Exception
+            ConexionBase.Close()
             MsgBox(ex.Message)
             Throw ex
         End Try
