@@ -59,6 +59,8 @@ Public Class D_Emisor : Inherits Conexion
             Return True 'Operación Exitosa!
         Catch ex As Exception
             Throw (ex)
+        Finally
+            ConexionBase.Close()
         End Try
     End Function
 
@@ -106,6 +108,8 @@ Public Class D_Emisor : Inherits Conexion
             Return _Obj
         Catch ex As Exception
             Throw (ex)
+        Finally
+            ConexionBase.Close()
         End Try
     End Function
 
