@@ -12,7 +12,7 @@ Namespace Global.System.Data.OleDb
         ' One operand of & or +: a text literal, a function call such as Format(x,'0') or a column.
         Private Const Operando As String = "(?:" & Literal & "|[A-Za-z_]\w*\s*\((?:[^()']|" & Literal & ")*\)|(?:\[[^\]]*\]|[A-Za-z_]\w*)(?:\.(?:\[[^\]]*\]|[A-Za-z_]\w*))*)"
 
-        Private ReadOnly Marcas As New Regex(Literal & "|@\w+|\?|\b(?:True|False|DISTINCTROW)\b", RegexOptions.IgnoreCase)
+        Private ReadOnly Marcas As New Regex(Literal & "|@@IDENTITY\b|@\w+|\?|\b(?:True|False|DISTINCTROW)\b", RegexOptions.IgnoreCase)
         Private ReadOnly Concatenaciones As New Regex("(?<op>" & Operando & ")(?:\s*&\s*(?<op>" & Operando & "))+|" & Literal)
         Private ReadOnly Sumas As New Regex("(?<a>" & Operando & ")\s*\+\s*(?<b>" & Operando & ")|" & Literal)
         Private ReadOnly FechaGuardada As New Regex("^\d{4}-\d\d-\d\d \d\d:\d\d:\d\d$")
@@ -20,7 +20,7 @@ Namespace Global.System.Data.OleDb
 
         ''' <summary>
         ''' Placeholders ("?" or "@name") become @p0, @p1... in order, and their number is returned in
-        ''' Marcadores. True/False become 1/0, DISTINCTROW goes, a &amp; b becomes
+        ''' Marcadores; @@IDENTITY becomes last_insert_rowid(). True/False become 1/0, DISTINCTROW goes, a &amp; b becomes
         ''' ifnull(a,'') || ifnull(b,'') (Jet's &amp; treats Null as empty), and + next to a text
         ''' literal or a Format() call becomes ||. Text inside literals is left alone.
         ''' </summary>
@@ -30,6 +30,7 @@ Namespace Global.System.Data.OleDb
                 Function(m As Match) As String
                     Dim t As String = m.Value
                     If t.StartsWith("'") Then Return t
+                    If t.StartsWith("@@") Then Return "last_insert_rowid()"
                     If t = "?" OrElse t.StartsWith("@") Then
                         n += 1
                         Return "@p" & (n - 1)
