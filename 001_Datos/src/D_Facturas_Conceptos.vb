@@ -36,6 +36,8 @@ Public Class D_Facturas_Conceptos
 
 		Catch ex As Exception
 			Throw ex
+		Finally
+			ConexionBase.Close()
 		End Try
 	End Function
 
@@ -161,6 +163,8 @@ Public Class D_Facturas_Conceptos
 			Return Obj
 		Catch ex As Exception
 			Throw ex
+		Finally
+			ConexionBase.Close()
 		End Try
 	End Function
 
@@ -181,6 +185,8 @@ Public Class D_Facturas_Conceptos
 			Return True
 		Catch ex As Exception
 			Throw ex
+		Finally
+			ConexionBase.Close()
 		End Try
 	End Function
 
