@@ -80,6 +80,7 @@ Public Class D_Facturas_Relaciones
 
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -205,27 +206,30 @@ Public Class D_Facturas_Relaciones
             Using Tabla As New DataTable
                 Dim Reader As OleDbDataReader
 
-                Dim Comando As New OleDbCommand(Consulta, ConexionBase)
-                Comando.CommandType = CommandType.Text
-                ConexionBase.Open()
-                Reader = Comando.ExecuteReader
+                Using Comando As New OleDbCommand(Consulta, ConexionBase)
+                    Comando.CommandType = CommandType.Text
+                    ConexionBase.Open()
+                    Reader = Comando.ExecuteReader
+                End Using
                 Tabla.Load(Reader)
                 ConexionBase.Close()
 
                 Return Tabla
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
 
     ''' <summary>
-    ''' Builds an SQL IN list from the Ids of the invoice's Facturas_Relaciones rows; for Ids 3 and
+    ''' Builds an SQL IN list from the Ids of the invoices related through the invoice's
+    ''' Facturas_Relaciones rows; for Ids 3 and
     ''' 7 the text "3,7," becomes "(3,7)". Ids of 0 or below are skipped.
     ''' </summary>
     Private Function Get_VectorRelaciones(xId_Factura As Integer) As String
         Dim Retorno As String
-        Dim Consulta As String = "SELECT Id FROM Facturas_Relaciones WHERE (Id_Factura = " + xId_Factura.ToString + ")"
+        Dim Consulta As String = "SELECT Facturas_Relaciones_Detalles.Id_Factura AS Id FROM Facturas_Relaciones INNER JOIN Facturas_Relaciones_Detalles ON Facturas_Relaciones.Id = Facturas_Relaciones_Detalles.Id_Facturas_Relaciones WHERE (Facturas_Relaciones.Id_Factura = " + xId_Factura.ToString + ")"
         Dim xCadena As String = ""
 
         Try
