@@ -25,6 +25,8 @@ Public Class D_Facturas_Relaciones_Detalles
             Return True
         Catch ex As Exception
             Throw ex
+        Finally
+            ConexionBase.Close()
         End Try
     End Function
 
