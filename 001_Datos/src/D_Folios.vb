@@ -42,6 +42,7 @@ Public Class D_Folios
             ConexionBase.Close()
             Return dt
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
@@ -71,6 +72,7 @@ Public Class D_Folios
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
@@ -101,6 +103,7 @@ Public Class D_Folios
             SigFolio = SigFolio + 1
             Return SigFolio
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
@@ -201,6 +204,7 @@ Public Class D_Folios
             ' True is returned even when no row matched Id = 1; only an exception signals failure.
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
@@ -280,6 +284,7 @@ Public Class D_Folios
 
             Return SerieNotaVenta
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
