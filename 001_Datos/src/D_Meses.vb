@@ -79,6 +79,8 @@ Public Class D_Meses
             Return True
         Catch ex As Exception
             Throw ex
+        Finally
+            ConexionBase.Close()
         End Try
     End Function
 
