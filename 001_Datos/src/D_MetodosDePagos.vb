@@ -109,6 +109,7 @@ Public Class D_MetodosDePagos
 
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
