@@ -100,19 +100,20 @@ Public Class D_Monedas
         Try
             ' Abro la Conexión
             ConexionBase.Open()
+            Dim tran As OleDbTransaction = ConexionBase.BeginTransaction()
 
             ' Every default is cleared before the insert, not after, so the new row ends up as the
             ' only one with PorDefecto set. Running this after the insert would clear the new row
             ' as well.
             If Obj.PorDefecto = True Then
                 'desactivo todas las monedas marcadas como por defecto
-                Dim command As New OleDbCommand("UPDATE c_Monedas SET Pordefecto = FALSE", ConexionBase)
+                Dim command As New OleDbCommand("UPDATE c_Monedas SET Pordefecto = FALSE", ConexionBase, tran)
                 command.CommandType = CommandType.Text
                 command.ExecuteNonQuery()
             End If
 
             'Inserta la nueva moneda
-            Using cmd As New OleDbCommand(SQL, ConexionBase)
+            Using cmd As New OleDbCommand(SQL, ConexionBase, tran)
                 cmd.CommandType = CommandType.Text
                 ' These are added in the same order as the columns in VALUES, since OleDb matches
                 ' parameters by position.
@@ -124,11 +125,14 @@ Public Class D_Monedas
 
                 cmd.ExecuteNonQuery()
             End Using
+            tran.Commit()
 
             ConexionBase.Close()
             Return True
         Catch ex As Exception
             Throw ex
+        Finally
+            ConexionBase.Close()
         End Try
     End Function
 

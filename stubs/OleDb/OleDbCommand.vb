@@ -13,6 +13,11 @@ Namespace Global.System.Data.OleDb
             Me.Connection = connection
         End Sub
 
+        ''' <summary>The transaction is the connection's own in SQLite, so it needs no keeping.</summary>
+        Public Sub New(cmdText As String, connection As OleDbConnection, transaction As OleDbTransaction)
+            Me.New(cmdText, connection)
+        End Sub
+
         Public Property CommandText As String
         Public Property Connection As OleDbConnection
         Public Property CommandType As CommandType = CommandType.Text

@@ -57,6 +57,11 @@ Namespace Global.System.Data.OleDb
             Close()
         End Sub
 
+        ''' <summary>SQLite's transaction spans the whole connection; closing it uncommitted rolls it back.</summary>
+        Public Function BeginTransaction() As OleDbTransaction
+            Return New OleDbTransaction(Sqlite.BeginTransaction())
+        End Function
+
         ''' <summary>Only the "Tables" collection: one row per table or view, with TABLE_NAME and TABLE_TYPE.</summary>
         Public Function GetSchema(collectionName As String) As DataTable
             If Not String.Equals(collectionName, "Tables", StringComparison.OrdinalIgnoreCase) Then Throw New ArgumentException("The requested collection (" & collectionName & ") is not defined.")
@@ -73,6 +78,18 @@ Namespace Global.System.Data.OleDb
             Return Tabla
         End Function
 
+    End Class
+
+    Public Class OleDbTransaction
+        Private ReadOnly _Sqlite As SqliteTransaction
+
+        Friend Sub New(Transaccion As SqliteTransaction)
+            _Sqlite = Transaccion
+        End Sub
+
+        Public Sub Commit()
+            _Sqlite.Commit()
+        End Sub
     End Class
 
 End Namespace
