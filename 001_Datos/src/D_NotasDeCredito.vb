@@ -37,6 +37,7 @@ Public Class D_NotasDeCredito
             Me.ConexionBase.Close()
             Return c
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -219,6 +220,7 @@ Public Class D_NotasDeCredito
             Me.ConexionBase.Close()
             Return Id
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -566,14 +568,14 @@ Public Class D_NotasDeCredito
                         While dr.Read
                             ' If several rows matched, the last one read would win. Id is expected
                             ' to match at most one row.
-                            ArrBytes = dr(0)
+                            If Not IsDBNull(dr(0)) Then ArrBytes = dr(0)
                         End While
                     End If
                 End Using
             End Using
             Me.ConexionBase.Close()
 
-            ' False means no note has that Id. By this point any previous file at PathArchivo has
+            ' False means no note has that Id, or its Archivo_XML is null. By this point any previous file at PathArchivo has
             ' already been deleted.
             If ArrBytes Is Nothing Then Return False
 
