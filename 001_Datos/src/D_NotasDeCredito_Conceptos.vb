@@ -38,6 +38,8 @@ Public Class D_NotasDeCredito_Conceptos
 
         Catch ex As Exception
             Throw ex
+        Finally
+            ConexionBase.Close()
         End Try
 
 
@@ -95,6 +97,8 @@ Public Class D_NotasDeCredito_Conceptos
 
         Catch ex As Exception
             Throw ex
+        Finally
+            ConexionBase.Close()
         End Try
 
 
@@ -153,6 +157,8 @@ Public Class D_NotasDeCredito_Conceptos
 
         Catch ex As Exception
             Throw ex
+        Finally
+            ConexionBase.Close()
         End Try
 
 
@@ -182,6 +188,8 @@ Public Class D_NotasDeCredito_Conceptos
         Catch ex As Exception
             Throw ex
 
+        Finally
+            ConexionBase.Close()
         End Try
 
 
@@ -255,6 +263,8 @@ Public Class D_NotasDeCredito_Conceptos
             Return Obj
         Catch ex As Exception
             Throw ex
+        Finally
+            ConexionBase.Close()
         End Try
 
 
