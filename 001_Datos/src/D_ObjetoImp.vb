@@ -30,6 +30,7 @@ Public Class D_ObjetoImp
                 Return dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -83,6 +84,7 @@ Public Class D_ObjetoImp
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
@@ -105,6 +107,7 @@ Public Class D_ObjetoImp
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -126,6 +129,7 @@ Public Class D_ObjetoImp
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
