@@ -81,6 +81,8 @@ Public Class D_Paises
             Return True
         Catch ex As Exception
             Throw ex
+        Finally
+            ConexionBase.Close()
         End Try
     End Function
 
