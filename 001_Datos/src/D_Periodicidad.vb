@@ -82,6 +82,8 @@ Public Class D_Periodicidad
             Return True
         Catch ex As Exception
             Throw ex
+        Finally
+            ConexionBase.Close()
         End Try
     End Function
 
@@ -162,6 +164,8 @@ Public Class D_Periodicidad
 
         Catch ex As Exception
             Throw ex
+        Finally
+            If Comando IsNot Nothing Then Comando.Dispose()
         End Try
     End Function
 
