@@ -24,6 +24,7 @@ Public Class D_Regimen_Fiscal
                 Return TListar
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -55,6 +56,7 @@ Public Class D_Regimen_Fiscal
             ConexionBase.Close()
             Return Obj
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -80,6 +82,7 @@ Public Class D_Regimen_Fiscal
                 Return dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -100,6 +103,7 @@ Public Class D_Regimen_Fiscal
             Conexion.ConexionBase.Close()
             Return True
         Catch ex As Exception
+            Conexion.ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -119,6 +123,7 @@ Public Class D_Regimen_Fiscal
             Conexion.ConexionBase.Close()
             Return True
         Catch ex As Exception
+            Conexion.ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -137,6 +142,7 @@ Public Class D_Regimen_Fiscal
             Conexion.ConexionBase.Close()
             Return True
         Catch ex As Exception
+            Conexion.ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -167,6 +173,7 @@ Public Class D_Regimen_Fiscal
             Conexion.ConexionBase.Close()
             Return Sw
         Catch ex As Exception
+            Conexion.ConexionBase.Close()
             Throw ex
         End Try
 
