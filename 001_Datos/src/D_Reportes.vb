@@ -32,6 +32,7 @@ Public Class D_Reportes
             ConexionBase.Close()
             Return Fecha
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -86,6 +87,7 @@ Public Class D_Reportes
                 Return dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
