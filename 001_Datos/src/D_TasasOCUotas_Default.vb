@@ -28,6 +28,7 @@ Public Class D_TasasOCUotas_Default
             Conexion.ConexionBase.Close()
             Return True
         Catch ex As Exception
+            Conexion.ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -61,6 +62,7 @@ Public Class D_TasasOCUotas_Default
             Conexion.ConexionBase.Close()
             Return Obj
         Catch ex As Exception
+            Conexion.ConexionBase.Close()
             Throw ex
         End Try
     End Function
