@@ -69,6 +69,7 @@ Public Class D_Tipo_Relacion
             Conexion.ConexionBase.Close()
             Return True
         Catch ex As Exception
+            Conexion.ConexionBase.Close()
             Throw ex
         End Try
     End Function
