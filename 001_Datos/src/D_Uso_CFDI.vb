@@ -25,6 +25,8 @@ Public Class D_Uso_CFDI
             End Using
         Catch ex As Exception
             Throw ex
+        Finally
+            ConexionBase.Close()
         End Try
     End Function
 
