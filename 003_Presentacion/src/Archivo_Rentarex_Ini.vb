@@ -7,7 +7,9 @@ Public Class Archivo_Rentarex_Ini
     Public Sub New()
         If Not ExisteRentarexIni() Then
             ' el archivo no existe. Se crea, asignando la única base disponible por defecto
-            CrearRentarexIni()
+            If Not CrearRentarexIni() Then
+                End
+            End If
             ' A freshly created file holds exactly one path, so it is read as the single entry.
             _StringDeConexion = LeerUnicaBD()
         Else
