@@ -9,6 +9,7 @@ Public Class DGV_Paginado
     Public Sub CargarDatosDePaginado(dt As DataTable)
         _DT_Todos_Los_Datos = dt
         _Total = dt.Rows.Count
+        _Pagina = 0
         ' Page count rounds up: 60 rows at 25 per page gives 3 pages.
         _Maximo_Paginas = CInt(Math.Ceiling(CDbl(_Total) / CDbl(Items_Por_Paginas)))
 
@@ -42,7 +43,7 @@ Public Class DGV_Paginado
         Else
             btPrevio.Enabled = True
         End If
-        If _Pagina = (_Maximo_Paginas - 1) Then
+        If _Pagina >= (_Maximo_Paginas - 1) Then
             btSiguiente.Enabled = False
         Else
             btSiguiente.Enabled = True
@@ -65,7 +66,7 @@ Public Class DGV_Paginado
     End Sub
 
     Private Sub btUltimo_Click(sender As Object, e As EventArgs) Handles btUltimo.Click
-        _Pagina = _Maximo_Paginas - 1
+        _Pagina = Math.Max(_Maximo_Paginas - 1, 0)
         DGV_Vista.DataSource = Split(_DT_Todos_Los_Datos)
     End Sub
 
