@@ -46,7 +46,7 @@ Public Class clsEmail
                 ' Pieces can keep surrounding spaces, hence Trim. Empty pieces from ",," or a
                 ' trailing separator are skipped.
                 For Each correos As String In Usuario
-                    If correos <> "" Then
+                    If Trim(correos) <> "" Then
                         .To.Add(Trim(correos))
                     End If
                 Next
@@ -57,12 +57,14 @@ Public Class clsEmail
                 .Priority = MailPriority.High
             End With
 
-            SMTP.Send(Correo)
+            Try
+                SMTP.Send(Correo)
 
-            BlnRet = True
-
-            SMTP.Dispose()
-            Correo.Dispose()
+                BlnRet = True
+            Finally
+                SMTP.Dispose()
+                Correo.Dispose()
+            End Try
 
             Adjunto1 = Nothing
             Adjunto2 = Nothing
