@@ -52,7 +52,8 @@ Public Class frmBuscador
             FormularioSeleccionado.Select()
             Me.Dispose()
         Catch ex As Exception
-            gId_Seleccionado = 0
+            gId_Seleccionado = -1
+            Beep()
         End Try
 
     End Sub
@@ -178,6 +179,10 @@ L2:
         End If
 
         ' Type-ahead searches only the column of the current cell.
+        If Grilla.CurrentCell Is Nothing Then
+            Beep()
+            Exit Sub
+        End If
         dgvBusca(lsbusca, Grilla.Columns(Grilla.CurrentCell.ColumnIndex).Name, Grilla)
         ltime = Now
 
