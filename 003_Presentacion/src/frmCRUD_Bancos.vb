@@ -130,6 +130,7 @@ Public Class frmCRUD_Bancos
             If Id > 0 Then
                 frmEditarBanco.Id_Entidad = Id
                 frmEditarBanco.ShowDialog()
+                Listar()
             End If
         Catch ex As Exception
         End Try
