@@ -66,10 +66,15 @@ Public Class frmCRUD_CP
             frmEditarCP.Id_Entidad = Id_Permiso
             frmEditarCP.ShowDialog()
 
-            Listar()
+            Buscar()
             ' Column 1 is used because column 0 is hidden, and a hidden cell cannot become the
             ' current cell.
-            dgvListado.CurrentCell = dgvListado.Item(1, r)
+            For Each fila As DataGridViewRow In dgvListado.Rows
+                If IsNumeric(fila.Cells(0).Value) AndAlso CInt(fila.Cells(0).Value) = Id_Permiso Then
+                    dgvListado.CurrentCell = fila.Cells(1)
+                    Exit For
+                End If
+            Next
         End If
 
     End Sub
@@ -108,6 +113,7 @@ Public Class frmCRUD_CP
             If Id_Permiso > 0 Then
                 frmEditarCP.Id_Entidad = Id_Permiso
                 frmEditarCP.ShowDialog()
+                Buscar()
             End If
         Catch ex As Exception
 
