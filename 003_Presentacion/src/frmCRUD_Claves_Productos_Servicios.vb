@@ -114,6 +114,7 @@ Public Class frmCRUD_Claves_Productos_Servicios
             If id > 0 Then
                 frmEditarClaves_Productos_Servicios.Id_Entidad = id
                 frmEditarClaves_Productos_Servicios.ShowDialog()
+                Listar()
             End If
         Catch ex As Exception
         End Try
