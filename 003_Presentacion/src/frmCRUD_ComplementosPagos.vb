@@ -143,6 +143,7 @@ Public Class frmCRUD_ComplementosPagos
                     MsgBox("Comprobante eliminado", vbInformation, "Borrado de registro.")
                     ' Deleting can shrink the page count, so it is recounted before relisting.
                     CalcularPaginasTotales()
+                    If CantPaginas > 0 AndAlso PaginaActual > CantPaginas Then PaginaActual = CantPaginas
                     Listar()
                 End If
             End If
@@ -190,6 +191,8 @@ Public Class frmCRUD_ComplementosPagos
             If xId > 0 Then
                 frmEditarComplementoPagos.Id_Entidad = xId
                 frmEditarComplementoPagos.ShowDialog()
+                CalcularPaginasTotales()
+                Listar()
             End If
         Catch ex As Exception
 
