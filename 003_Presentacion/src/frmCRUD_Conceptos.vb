@@ -91,6 +91,7 @@ Public Class frmCRUD_Conceptos
             Dim frmEditar As New frmEditarConcepto
             frmEditar.Id_Entidad = NumFila
             frmEditar.ShowDialog()
+            frmEditar.Dispose()
             Listar()
             ' Column 1 is used because column 0 is hidden, and the grid cannot make a hidden cell
             ' current. PosFilaActiva is read before Listar rebinds the grid.
@@ -102,6 +103,7 @@ Public Class frmCRUD_Conceptos
         Dim frmEditar As New frmEditarConcepto
         frmEditar.Id_Entidad = 0
         frmEditar.ShowDialog()
+        frmEditar.Dispose()
         ' A new entry can add a page, so the count is refreshed before listing. Editing skips this
         ' because the count does not change.
         CalcularPaginasTotales()
@@ -120,6 +122,9 @@ Public Class frmCRUD_Conceptos
                 If Objeto.Eliminar(Numfila) Then
                     MsgBox("Concepto eliminado", MsgBoxStyle.OkOnly, gNombrePrograma)
                     CalcularPaginasTotales()
+                    If PaginaActual > CantPaginas AndAlso CantPaginas > 0 Then
+                        PaginaActual = CantPaginas
+                    End If
                     Listar()
                 End If
             End If
