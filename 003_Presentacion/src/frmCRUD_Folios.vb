@@ -128,9 +128,9 @@ Public Class frmCRUD_Folios
         ' The Validating handlers only set error icons and never cancel, so ValidateChildren alone
         ' does not stop an empty folio from being saved.
         If Me.ValidateChildren = True And Trim(txtUltimoFolioNotaVenta.Text) <> "" And _
-        Trim(txtUltimoFolioFactura.Text <> "") And _
-        Trim(txtUltimoFolioNotaCredito.Text <> "") And _
-        Trim(txtUltimoFolioComplementoPago.Text <> "") Then
+        Trim(txtUltimoFolioFactura.Text) <> "" And _
+        Trim(txtUltimoFolioNotaCredito.Text) <> "" And _
+        Trim(txtUltimoFolioComplementoPago.Text) <> "" Then
 
             Dim objFolios As New Entidades.Folios
             Dim nFolios As New Negocio.N_Folios
