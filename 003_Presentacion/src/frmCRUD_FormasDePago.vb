@@ -104,7 +104,7 @@ Public Class frmCRUD_FormasDePago
         ' IsNumeric keeps CInt from throwing on an empty or non-numeric cell.
         If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells(0).Value) Then
 
-            ' Row index is saved so the selection can be restored after Listar rebinds the grid.
+            ' Row index is saved so the selection can be restored after Buscar rebinds the grid.
             Dim miRow As Integer = dgvListado.CurrentCell.RowIndex
             Dim Id_Entidad As Integer = CInt(dgvListado.SelectedCells(0).Value)
 
@@ -112,11 +112,11 @@ Public Class frmCRUD_FormasDePago
             frmEditarFormaDePago.Id_Entidad = Id_Entidad
             frmEditarFormaDePago.ShowDialog()
 
-            Listar()
+            Buscar()
 
             ' Column 1 is used because column 0 (the id) is hidden, and a hidden cell cannot
             ' become the current cell.
-            dgvListado.CurrentCell = dgvListado.Item(1, miRow)
+            If miRow < dgvListado.Rows.Count Then dgvListado.CurrentCell = dgvListado.Item(1, miRow)
 
         End If
 
@@ -172,6 +172,7 @@ Public Class frmCRUD_FormasDePago
                 ' Carga del formulario de edición
                 frmEditarFormaDePago.Id_Entidad = Id_Entidad
                 frmEditarFormaDePago.ShowDialog()
+                Buscar()
             End If
 
         Catch ex As Exception
