@@ -108,6 +108,7 @@ Public Class frmCRUD_Medidas
             If _Id > 0 Then
                 My.Forms.frmEditarMedidas.Id_Entidad = _Id
                 My.Forms.frmEditarMedidas.ShowDialog()
+                Listar()
             End If
         Catch ex As Exception
 
