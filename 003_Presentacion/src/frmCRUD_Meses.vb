@@ -108,7 +108,7 @@ Public Class frmCRUD_Meses
 
         'Editar
         If IsNumeric(dgvListado.SelectedCells(0).Value) Then
-            ' The row index is saved before Listar rebinds the grid, so the cursor can return to
+            ' The row index is saved before Buscar rebinds the grid, so the cursor can return to
             ' the same position.
             CurrRow = dgvListado.CurrentCell.RowIndex
             Id_Moneda = dgvListado.SelectedCells(0).Value
@@ -116,11 +116,13 @@ Public Class frmCRUD_Meses
             My.Forms.frmEditarMeses.Id_Entidad = Id_Moneda
             My.Forms.frmEditarMeses.ShowDialog()
 
-            Listar()
+            Buscar()
 
             ' Column 1 is used because column 0 is hidden, and a hidden cell cannot be made
             ' current.
-            dgvListado.CurrentCell = dgvListado(1, CurrRow)
+            If CurrRow < dgvListado.Rows.Count Then
+                dgvListado.CurrentCell = dgvListado(1, CurrRow)
+            End If
         End If
     End Sub
 
@@ -167,6 +169,7 @@ Public Class frmCRUD_Meses
             If ID > 0 Then
                 My.Forms.frmEditarMeses.Id_Entidad = ID
                 My.Forms.frmEditarMeses.ShowDialog()
+                Buscar()
             End If
         Catch ex As Exception
 
