@@ -59,7 +59,7 @@ Public Class frmCRUD_MetodosDePago
         ' An id of 0 opens the editor for a new record.
         frmEditarMetodoDePago.Id_Entidad = 0
         frmEditarMetodoDePago.ShowDialog()
-        Me.Listar()
+        Me.Buscar()
     End Sub
 
     Private Sub btEditar_Click(sender As Object, e As EventArgs) Handles btEditar.Click
@@ -69,10 +69,15 @@ Public Class frmCRUD_MetodosDePago
             Dim id As Integer = CInt(dgvListado.SelectedCells(0).Value)
             frmEditarMetodoDePago.Id_Entidad = id
             frmEditarMetodoDePago.ShowDialog()
-            Me.Listar()
+            Me.Buscar()
             ' Column 1 is used because column 0 is hidden, and a hidden cell cannot become the
-            ' current cell. The old row index is reused after reloading the list.
-            dgvListado.CurrentCell = dgvListado.Item(1, del)
+            ' current cell. After reloading, the row with the edited id is selected again.
+            For Each fila As DataGridViewRow In dgvListado.Rows
+                If Not fila.IsNewRow AndAlso IsNumeric(fila.Cells(0).Value) AndAlso CInt(fila.Cells(0).Value) = id Then
+                    dgvListado.CurrentCell = fila.Cells(1)
+                    Exit For
+                End If
+            Next
         End If
 
     End Sub
@@ -98,7 +103,7 @@ Public Class frmCRUD_MetodosDePago
                 ' The list reloads only when Eliminar returns True.
                 If dt.Eliminar(id) Then
                     MsgBox("Método de pago eliminado", MsgBoxStyle.Information, "Borrado de registro.")
-                    Listar()
+                    Buscar()
                 End If
             End If
         End If
@@ -118,6 +123,7 @@ Public Class frmCRUD_MetodosDePago
             If vIdEmp > 0 Then
                 frmEditarMetodoDePago.Id_Entidad = vIdEmp
                 frmEditarMetodoDePago.ShowDialog()
+                Buscar()
             End If
         Catch ex As Exception
         End Try
