@@ -82,11 +82,13 @@ Public Class frmCRUD_Monedas
             Dim cod As Integer = dgvListado.SelectedCells.Item(0).Value
             frmEditarMoneda.Id_Entidad = cod
             frmEditarMoneda.ShowDialog()
-            Call Listar()
+            Call Buscar()
             ' Column 0 holds the hidden Id, and a hidden cell cannot become the current cell, so
-            ' the cursor is restored on column 1. The row index is saved beforehand because Listar
+            ' the cursor is restored on column 1. The row index is saved beforehand because Buscar
             ' rebinds the grid.
-            dgvListado.CurrentCell = dgvListado.Item(1, fila)
+            If fila < dgvListado.RowCount Then
+                dgvListado.CurrentCell = dgvListado.Item(1, fila)
+            End If
         End If
     End Sub
 
@@ -125,6 +127,7 @@ Public Class frmCRUD_Monedas
             If cod > 0 Then
                 frmEditarMoneda.Id_Entidad = cod
                 frmEditarMoneda.ShowDialog()
+                Call Buscar()
             End If
         Catch ex As Exception
         End Try
