@@ -144,6 +144,10 @@ Public Class frmCRUD_NotasDeCredito
                     Dim OBJ_Datos As New N_NotasDeCredito
                     If OBJ_Datos.Eliminar(myvalue) = True Then
                         MsgBox("Comprobante eliminado.", MsgBoxStyle.Information, "Borrado de registro.")
+                        CalcularPaginasTotales()
+                        If PaginaActual > CantPaginas AndAlso CantPaginas > 0 Then
+                            PaginaActual = CantPaginas
+                        End If
                         Listar()
                     End If
                 End If
@@ -197,6 +201,7 @@ Public Class frmCRUD_NotasDeCredito
             If Id_Factura > 0 Then
                 frmEditarNotaDeCredito.Id_NotaCredito = Id_Factura
                 frmEditarNotaDeCredito.ShowDialog()
+                Listar()
             End If
         Catch ex As Exception
 
@@ -215,6 +220,7 @@ Public Class frmCRUD_NotasDeCredito
 
             If Trim(Status.ToUpper) = "SIN TIMBRAR" Then
                 MsgBox("El comprobante debe estar timbrado", MsgBoxStyle.Information, gNombrePrograma)
+                Exit Sub
             End If
 
             If myvalue > 0 Then
