@@ -112,6 +112,7 @@ Public Class frmCRUD_ObjetoImponible
             If Id_Entidad > 0 Then
                 frmEditarObjetoImponible.Id_Entidad = Id_Entidad
                 frmEditarObjetoImponible.ShowDialog()
+                Listar()
             End If
         Catch ex As Exception
 
