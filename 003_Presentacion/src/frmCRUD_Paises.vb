@@ -138,6 +138,7 @@ Public Class frmCRUD_Paises
 
                 frmEditarPaises.Id_Entidad = id
                 frmEditarPaises.ShowDialog()
+                Listar()
 
             End If
 
