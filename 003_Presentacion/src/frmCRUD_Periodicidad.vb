@@ -136,6 +136,9 @@ Public Class frmCRUD_Periodicidad
             If ID > 0 Then
                 frmEditarPeriodicidad.Id_Entidad = ID
                 frmEditarPeriodicidad.ShowDialog()
+
+                'Actualizar datagrid
+                Listar()
             End If
         Catch ex As Exception
         End Try
