@@ -158,8 +158,11 @@ Public Class frmCRUD_TasasOCUotas_Default
         txtRetension_IVA.Focus()
     End Sub
     Private Sub btAceptar_Click(sender As Object, e As EventArgs) Handles btAceptar.Click
+        If Not SePuedeGrabar() Then
+            Exit Sub
+        End If
         GrabarDatos()
-        ' Edit mode ends whether or not the save went through.
+        ' Once the fields are valid, edit mode ends whether or not the save went through.
         HabilitarPantalla(False)
     End Sub
     Private Sub btCancelar_Click(sender As Object, e As EventArgs) Handles btCancelar.Click
