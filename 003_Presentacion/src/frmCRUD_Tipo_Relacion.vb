@@ -84,7 +84,7 @@ Public Class frmCRUD_Tipo_Relacion
     End Sub
 
     Private Sub btEditar_Click(sender As Object, e As EventArgs) Handles btEditar.Click
-        If IsNumeric(dgvListado.SelectedCells(0).Value) Then
+        If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells(0).Value) Then
             Dim row As Integer = dgvListado.CurrentCell.RowIndex
             Dim Ent As Integer = dgvListado.SelectedCells(0).Value
             frmEditarTipoDeRelacion.Id_Entidad = Ent
@@ -101,7 +101,7 @@ Public Class frmCRUD_Tipo_Relacion
     End Sub
 
     Private Sub btBorrar_Click(sender As Object, e As EventArgs) Handles btBorrar.Click
-        If IsNumeric(dgvListado.SelectedCells(0).Value) Then
+        If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells(0).Value) Then
             Dim Ent As Integer = dgvListado.SelectedCells(0).Value
             If MsgBox("¿Confirma borrar el registro seleccionado?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Confirmar operación.") = MsgBoxResult.Yes Then
                 Dim fun As N_Tipo_Relacion = New N_Tipo_Relacion
@@ -131,6 +131,7 @@ Public Class frmCRUD_Tipo_Relacion
             If Entidad > 0 Then
                 frmEditarTipoDeRelacion.Id_Entidad = Entidad
                 frmEditarTipoDeRelacion.ShowDialog()
+                Listar()
             End If
         Catch ex As Exception
         End Try
