@@ -77,7 +77,7 @@ Public Class frmCRUD_Uso_CFDI
     End Sub
 
     Private Sub btEditar_Click(sender As Object, e As EventArgs) Handles btEditar.Click
-        If IsNumeric(dgvListado.SelectedCells(0).Value) Then
+        If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells(0).Value) Then
             Dim NoRenglon As Integer = dgvListado.CurrentCell.RowIndex
             Dim Entidad_ID As Integer = dgvListado.SelectedCells(0).Value
             With frmEditarUso_CFDI
@@ -100,7 +100,7 @@ Public Class frmCRUD_Uso_CFDI
     End Sub
 
     Private Sub btBorrar_Click(sender As Object, e As EventArgs) Handles btBorrar.Click
-        If IsNumeric(dgvListado.SelectedCells(0).Value) Then
+        If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells(0).Value) Then
             Dim Entidad_ID As Integer = dgvListado.SelectedCells(0).Value
             If MsgBox("¿Confirma borrar el USO DE CFDI seleccionado?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Confirmar operación.") = MsgBoxResult.Yes Then
                 Dim Objeto As New N_Uso_CFDI
@@ -122,6 +122,7 @@ Public Class frmCRUD_Uso_CFDI
                     .Id_Entidad = Entidad_ID
                     .ShowDialog()
                 End With
+                Listar()
             End If
         Catch ex As Exception
 
