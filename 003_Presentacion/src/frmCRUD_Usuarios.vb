@@ -61,17 +61,21 @@ Public Class frmCRUD_Usuarios
 
     Private Sub btEditar_Click(sender As Object, e As EventArgs) Handles btEditar.Click
         If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells.Item(0).Value) Then
-            ' The row index is saved before Listar rebinds the grid, which resets the current
-            ' cell. Column 1 is used when reselecting because column 0 is hidden, and a hidden
+            ' Rebinding the grid resets the current cell, so the edited user is located again
+            ' by id. Column 1 is used when reselecting because column 0 is hidden, and a hidden
             ' cell cannot be made current.
-            Dim intFila As Integer = dgvListado.CurrentCell.RowIndex
             Dim intIdMov As Integer = dgvListado.SelectedCells.Item(0).Value
             frmEditarUsuario.Id_Entidad = intIdMov
             frmEditarUsuario.ShowDialog()
-            Me.Listar()
+            Me.Buscar()
 
             'volver a dejar el registro seleccionado
-            dgvListado.CurrentCell = dgvListado.Item(1, intFila)
+            For Each fila As DataGridViewRow In dgvListado.Rows
+                If Not fila.IsNewRow AndAlso IsNumeric(fila.Cells(0).Value) AndAlso CInt(fila.Cells(0).Value) = intIdMov Then
+                    dgvListado.CurrentCell = fila.Cells(1)
+                    Exit For
+                End If
+            Next
         End If
     End Sub
 
@@ -105,6 +109,7 @@ Public Class frmCRUD_Usuarios
             If idUsuario > 0 Then
                 frmEditarUsuario.Id_Entidad = idUsuario
                 frmEditarUsuario.ShowDialog()
+                Me.Buscar()
             End If
 
         Catch ex As Exception
