@@ -235,22 +235,23 @@ Public Class frmEditarCliente
         Dim RazonSocial As String = ""
         Dim CodigoPostal As String = ""
         Dim Domicilio As String = ""
-        ' The regime is cleared because the certificate does not fill it. The user must pick it
-        ' again before SePuedeGrabar allows saving.
-        txtId_RegimenFiscal.Tag = ""
-        txtId_RegimenFiscal.Text = ""
 
         Try
             Dim Cadena As String = ""
             If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
                 Dim pdfreader As iTextSharp.text.pdf.PdfReader = New iTextSharp.text.pdf.PdfReader(OpenFileDialog1.FileName)
-                Dim PNumPaginas As Integer = pdfreader.NumberOfPages
-                For i As Integer = 1 To PNumPaginas
-                    Dim its As iTextSharp.text.pdf.parser.ITextExtractionStrategy = New iTextSharp.text.pdf.parser.SimpleTextExtractionStrategy()
-                    Dim s As String = iTextSharp.text.pdf.parser.PdfTextExtractor.GetTextFromPage(pdfreader, i, its)
-                    Cadena += s
-                Next
-                pdfreader.Close()
+                Try
+                    Dim PNumPaginas As Integer = pdfreader.NumberOfPages
+                    For i As Integer = 1 To PNumPaginas
+                        Dim its As iTextSharp.text.pdf.parser.ITextExtractionStrategy = New iTextSharp.text.pdf.parser.SimpleTextExtractionStrategy()
+                        Dim s As String = iTextSharp.text.pdf.parser.PdfTextExtractor.GetTextFromPage(pdfreader, i, its)
+                        Cadena += s
+                    Next
+                Finally
+                    pdfreader.Close()
+                End Try
+            Else
+                Exit Sub
             End If
             ' Line breaks are removed, so labels on adjacent lines run together. The markers below
             ' depend on that, for example "socialidCIF: " has no space.
@@ -262,15 +263,18 @@ Public Class frmEditarCliente
             RazonSocial = GetCadena_entre_CadA_y_CadB(Cadena, "Registro Federal de Contribuyentes", "Nombre, denominación o razón socialidCIF: ")
             CodigoPostal = GetCadena_entre_CadA_y_CadB(Cadena, "Código Postal:", "Tipo de Vialidad:")
             Domicilio = ConstruirDomicilio(Cadena)
-        Catch ex As Exception
-            MessageBox.Show(ex.Message, "Error al leer Archivo PDF", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-        Finally
-            ' Runs on success, on error and when the dialog is cancelled. In every case it
-            ' overwrites these four fields, with empty strings when nothing was read.
+            ' Runs only after the file was read. It overwrites these four fields, with empty
+            ' strings when a marker was not found.
             txtRFC.Text = RFC
             txtNombre.Text = RazonSocial
             txtCP_DomicilioFiscalReceptor.Text = CodigoPostal
             txtDomicilioFiscalReceptor.Text = Domicilio
+            ' The regime is cleared because the certificate does not fill it. The user must pick it
+            ' again before SePuedeGrabar allows saving.
+            txtId_RegimenFiscal.Tag = ""
+            txtId_RegimenFiscal.Text = ""
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Error al leer Archivo PDF", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
 
     End Sub
@@ -336,6 +340,7 @@ Public Class frmEditarCliente
             Dim startIndex As Integer = Str1.IndexOf(Str2) + Str2.Length
             ' The search starts after CadA, so an earlier CadB is skipped.
             Dim EndIndex As Integer = Str1.IndexOf(Str3, startIndex)
+            If EndIndex < 0 Then Return ""
             Dim Cadena0 As String = Str1.Substring(startIndex, EndIndex - startIndex)
             Return Cadena0
         Else
