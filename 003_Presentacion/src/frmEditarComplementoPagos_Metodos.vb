@@ -55,10 +55,9 @@ Partial Public Class frmEditarComplementoPagos
             End If
 
             If oImpuestos.TrasladaIVA8(Id_Factura) Then
-                ' This base comes from Total, the amount already multiplied by the exchange rate
-                ' in cell 10, not from Importe as in the 16% block. For example, 108.00 gives a
-                ' base of 100.00 and a tax of 8.00.
-                Base = Total / 1.08
+                ' This base comes from Importe, as in the 16% block: the totals are kept in the
+                ' payment's currency. For example, 108.00 gives a base of 100.00 and a tax of 8.00.
+                Base = Importe / 1.08
                 Base = Math.Round(Base, 2)
 
                 TotalTrasladosBase_IVA8 += Base
@@ -66,8 +65,8 @@ Partial Public Class frmEditarComplementoPagos
             End If
 
             If oImpuestos.TrasladaIVA0(Id_Factura) Then
-                ' At 0% the whole converted amount is the base and no tax is added.
-                Base = Total
+                ' At 0% the whole amount is the base and no tax is added.
+                Base = Importe
                 Base = Math.Round(Base, 2)
 
                 TotalTrasladosBase_IVA0 += Math.Round(Base, 2)
@@ -90,12 +89,12 @@ Partial Public Class frmEditarComplementoPagos
             End If
 
             If CDec(oImpuestos.TotalTrasladosBaseIVA_Exento(Id_Factura)) > 0 Then
-                Base = CDec(Total / Factor)
+                Base = CDec(Importe / Factor)
                 Base = Math.Round(Base, 2)
 
-                TotalTraslados_IVA_Exento = (100 / CDec(oImpuestos.TotalTrasladosBaseIVA_Exento(Id_Factura))) * Base
+                TotalTraslados_IVA_Exento += (100 / CDec(oImpuestos.TotalTrasladosBaseIVA_Exento(Id_Factura))) * Base
             Else
-                TotalTraslados_IVA_Exento = CDec(0)
+                TotalTraslados_IVA_Exento += CDec(0)
             End If
         Next
 
@@ -150,8 +149,8 @@ Partial Public Class frmEditarComplementoPagos
         End If
 
         ' TotalizarComprobante always writes a formatted value, $0.00 when there are no rows. Once
-        ' it has run, this check no longer stops a save.
-        If Trim(txtCP_Total.Text) = "" Then
+        ' it has run, the row count decides whether a save is stopped.
+        If Trim(txtCP_Total.Text) = "" Or DataGridView1.Rows.Count = 0 Then
             MsgBox("Debe seleccionar al menos una factura por cobrar.", MsgBoxStyle.Information, "Validación de datos.")
             Return False
         End If
