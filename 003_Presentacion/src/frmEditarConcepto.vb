@@ -10,6 +10,7 @@ Public Class frmEditarConcepto
     Dim oEntidad As New Conceptos
     Dim oAlicuotas As New TasasOCUotas_Default
     Dim _Id_Entidad As Integer
+    Dim _Desmarcando As Boolean
 
     Public Property Id_Entidad As Integer
         Get
@@ -64,8 +65,8 @@ Public Class frmEditarConcepto
                 lbl_IVA_Excento.Visible = True
             End If
 
-            ' This change also runs HabilitarImpuestos, which reloads the default rates into every
-            ' checked box, including Traslado IVA.
+            ' This change also runs HabilitarImpuestos, which loads a default rate only into a box
+            ' that is newly enabled or empty, so the stored Traslado IVA rate is kept.
             chkRetiene_IVA.Checked = .Retiene_IVA
             If .Retiene_IVA = True Then
                 txtTasaOCUota_RetensionIVA.Text = .TasaOCUota_RetensionIVA
@@ -93,21 +94,26 @@ Public Class frmEditarConcepto
 
     Private Sub HabilitarImpuestos()
         ' Unchecking the boxes here raises CheckedChanged again, which re-enters this method while
-        ' the price is still blank.
+        ' the price is still blank; the re-entered call returns at once.
         If Trim(txtPrecioSinImpuestos.Text) = "" Then
+            If _Desmarcando Then Exit Sub
+            _Desmarcando = True
             chkRetiene_ISR.Checked = False
             chkRetiene_IVA.Checked = False
             chkTraslada_IVA.Checked = False
+            _Desmarcando = False
             MsgBox("Primero debe ingresar el precio SIN impuestos.", MsgBoxStyle.Information, "Validación de datos")
             Exit Sub
         End If
-        ' Each checkbox change reprocesses all three taxes. Every checked box gets its default
-        ' rate from oAlicuotas again, and any rate typed earlier is overwritten.
+        ' Each checkbox change reprocesses all three taxes. A checked box gets its default rate
+        ' from oAlicuotas only when it is newly enabled or empty, so a rate typed earlier is kept.
         If chkTraslada_IVA.Checked = True Then
+            If Not txtTasaOCUota_TrasladoIVA.Enabled OrElse Trim(txtTasaOCUota_TrasladoIVA.Text) = "" Then
+                ' Setting the text fires TextChanged, which recalculates the totals before the call at
+                ' the end of this method.
+                txtTasaOCUota_TrasladoIVA.Text = oAlicuotas.Traslado_IVA
+            End If
             txtTasaOCUota_TrasladoIVA.Enabled = True
-            ' Setting the text fires TextChanged, which recalculates the totals before the call at
-            ' the end of this method.
-            txtTasaOCUota_TrasladoIVA.Text = oAlicuotas.Traslado_IVA
             lblIVA_Trasladado.Enabled = True
             txtIVA_Trasladado.Enabled = True
             lblTipoFactor_Traslado_IVA.Enabled = True
@@ -127,8 +133,10 @@ Public Class frmEditarConcepto
 
         If chkRetiene_IVA.Checked = True Then
             lblTasaOCUota_RetensionIVA.Enabled = True
+            If Not txtTasaOCUota_RetensionIVA.Enabled OrElse Trim(txtTasaOCUota_RetensionIVA.Text) = "" Then
+                txtTasaOCUota_RetensionIVA.Text = oAlicuotas.Retension_IVA
+            End If
             txtTasaOCUota_RetensionIVA.Enabled = True
-            txtTasaOCUota_RetensionIVA.Text = oAlicuotas.Retension_IVA
             lblIVAretenido.Enabled = True
             txtIVA_Retenido.Enabled = True
             lblTipoFactor_Retencion_IVA.Enabled = True
@@ -148,8 +156,10 @@ Public Class frmEditarConcepto
 
         If chkRetiene_ISR.Checked = True Then
             lblTasaOCUota_Retension_ISR.Enabled = True
+            If Not txtTasaOCUota_Retension_ISR.Enabled OrElse Trim(txtTasaOCUota_Retension_ISR.Text) = "" Then
+                txtTasaOCUota_Retension_ISR.Text = oAlicuotas.Retension_ISR
+            End If
             txtTasaOCUota_Retension_ISR.Enabled = True
-            txtTasaOCUota_Retension_ISR.Text = oAlicuotas.Retension_ISR
             lblISRRetenido.Enabled = True
             txtISR_Retenido.Enabled = True
             lblTipoFactor_Retencion_ISR.Enabled = True
@@ -173,8 +183,8 @@ Public Class frmEditarConcepto
         Dim PrecioSinImpues, TasaTrasladoIVA, TasaRetencionIVA As Decimal
         Dim TasaRetencionISR, IVATrasladado, IVARetenido, ISRRetenido, PrecioVenta As Decimal
 
-        ' With no base price, the totals shown earlier are left as they were.
-        If Trim(txtPrecioSinImpuestos.Text) = "" Then Exit Sub
+        ' With no numeric base price, the totals shown earlier are left as they were.
+        If Trim(txtPrecioSinImpuestos.Text) = "" OrElse Not IsNumeric(txtPrecioSinImpuestos.Text) Then Exit Sub
         ' Parsing uses the thread's current culture. Cultura is used only to format the output as
         ' es-MX currency.
         PrecioSinImpues = CDec(txtPrecioSinImpuestos.Text)
@@ -444,9 +454,8 @@ Public Class frmEditarConcepto
                 End If
             End If
         Catch ex As Exception
-            ' The message is shown first, and then the exception is passed on to the caller.
+            ' The message is shown and the form stays open.
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Error al escribir base de datos.")
-            Throw ex
         End Try
 
     End Sub
