@@ -57,17 +57,18 @@ Public Class frmEditarUsuario
                 MsgBox("Registro actualizado", vbInformation, "Actualización de datos.")
             Else
                 MsgBox("No se pudo actualizar el registro", vbCritical, "Error al actualizar datos.")
+                Exit Sub
             End If
         Else
             If oNegocio.Insertar(oEntidad) Then
                 MsgBox("Registro añadido", MsgBoxStyle.Information, "Actualización de datos.")
             Else
                 MsgBox("No se pudo añadir el registro", MsgBoxStyle.Critical, "Error al insertar datos.")
+                Exit Sub
             End If
         End If
 
-        ' Reached whether or not the save succeeded, so a failed save still closes the dialog and
-        ' discards the input.
+        ' Reached only when the save succeeded; a failed save keeps the dialog open with the input.
         frmCRUD_Usuarios.Select()
         Me.Dispose()
     End Sub
