@@ -62,12 +62,12 @@ Public Class frmExportarConceptos
                     lblCartel.Refresh()
 
                     .Id = 0
-                    .Codigo = CStr(row("Codigo"))
-                    .NoIdentificacion = CStr(row("Codigo"))
-                    .ClaveProdServ = CStr(row("ClaveProdServ"))
-                    .ClaveUnidad = CStr(row("ClaveUnidad"))
-                    .Unidad = CStr(row("Unidad"))
-                    .Concepto = CStr(row("Articulo"))
+                    .Codigo = row("Codigo").ToString()
+                    .NoIdentificacion = row("Codigo").ToString()
+                    .ClaveProdServ = row("ClaveProdServ").ToString()
+                    .ClaveUnidad = row("ClaveUnidad").ToString()
+                    .Unidad = row("Unidad").ToString()
+                    .Concepto = row("Articulo").ToString()
 
                     .CuentaPredial = ""
                     .ObjetoImp = "02"
@@ -79,7 +79,7 @@ Public Class frmExportarConceptos
                     .TasaOCUota_RetensionIVA = CDec(0)
                     .TasaOCUota_Retension_ISR = CDec(0)
 
-                    dPrecio_SIN_IVA = CDec(row("Precio"))
+                    dPrecio_SIN_IVA = If(IsDBNull(row("Precio")), 0D, CDec(row("Precio")))
                     .PrecioSinImpuestos = dPrecio_SIN_IVA
                     ' The net price gets 16% VAT added on top, so a price of 100 is stored as 116.
                     dImporteConIVA = CDec(dPrecio_SIN_IVA + dPrecio_SIN_IVA * 0.16)
