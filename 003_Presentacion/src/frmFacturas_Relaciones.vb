@@ -162,7 +162,7 @@ Public Class frmFacturas_Relaciones
             ' relation codes must stay exactly two characters long.
             If data.Length = 2 Then
                 'Si es relacion
-                btAgregarFactura.Enabled = True
+                btAgregarFactura.Enabled = (oFact.UUID = "")
                 btVerificarSiEsLaCorrecta.Enabled = False
             Else
                 'Si es UUID
