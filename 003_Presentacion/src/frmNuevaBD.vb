@@ -17,12 +17,12 @@ Public Class frmNuevaBD
 
 
     ''' <summary>
-    ''' Returns False for Nothing and for any character in GetInvalidPathChars.
+    ''' Returns False for Nothing and for any character in GetInvalidFileNameChars.
     ''' </summary>
     Public Function EsNombreDeArchivoValido(NombreArchivo As String) As Boolean 'valida que el nombre no tenga caracteres invalidos
 
         Dim i As Char
-        Dim Simbolos() As Char = System.IO.Path.GetInvalidPathChars
+        Dim Simbolos() As Char = System.IO.Path.GetInvalidFileNameChars
         If NombreArchivo Is Nothing Then
             Return False
         End If
