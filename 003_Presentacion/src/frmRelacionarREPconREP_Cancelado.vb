@@ -44,7 +44,7 @@ Public Class frmRelacionarREPconREP_Cancelado
 
     Private Function SePuedeAgregar() As Boolean
         If Trim(txtId_ComplementoPago_Hijo.Tag) = "" Then
-            MsgBox("Debe seleccionar el REP cancelado anterior a relacionar", vbYesNo + vbQuestion + vbAbortRetryIgnore, "Validación de Datos.")
+            MsgBox("Debe seleccionar el REP cancelado anterior a relacionar", vbOKOnly + vbExclamation, "Validación de Datos.")
             Return False
         End If
         MsgBox("verificar que no seleccionen dos veces el mismo comprobante???")
