@@ -46,7 +46,7 @@ Public Class frmVerNotaDeVenta
         ' The logo is optional, and bytesLogo stays Nothing when the file is not found.
         If File.Exists(oEmisor.Logo) Then
             Dim Fs As FileStream = New FileStream(oEmisor.Logo, FileMode.Open, FileAccess.Read)
-            Dim data(Fs.Length) As Byte
+            Dim data(Fs.Length - 1) As Byte
             Fs.Read(data, 0, Fs.Length)
             Fs.Close()
             Fs = Nothing
@@ -178,9 +178,10 @@ Public Class frmVerNotaDeVenta
                     Dim bytes As Byte() = Me.repView_NotaVenta.LocalReport.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
 
                     ' FileMode.Create replaces any existing file at this path.
-                    Dim Fs As New FileStream(Me.PathArchivoPDF, FileMode.Create)
-                    Fs.Write(bytes, 0, bytes.Length)
-                    Fs.Close()
+                    Using Fs As New FileStream(Me.PathArchivoPDF, FileMode.Create)
+                        Fs.Write(bytes, 0, bytes.Length)
+                        Fs.Close()
+                    End Using
 
                     If MostrarNotificaciones = True Then
                         MsgBox("Archivo " + Me.PathArchivoPDF + " creado con éxito.", MsgBoxStyle.Information, "Exportar a PDF")
