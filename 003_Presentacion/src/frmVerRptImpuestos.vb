@@ -16,12 +16,13 @@ Public Class frmVerRptImpuestos
     End Sub
     Private Function GetNombreArchivo() As String
 
-        Dim dia As String = Date.Now.Day.ToString
-        Dim mes As String = Date.Now.Month.ToString
-        Dim anio As String = Date.Now.Year.ToString
-        Dim hora As String = Date.Now.Hour.ToString
-        Dim min As String = Date.Now.Minute.ToString
-        Dim seg As String = Date.Now.Second.ToString
+        Dim ahora As Date = Date.Now
+        Dim dia As String = ahora.Day.ToString
+        Dim mes As String = ahora.Month.ToString
+        Dim anio As String = ahora.Year.ToString
+        Dim hora As String = ahora.Hour.ToString
+        Dim min As String = ahora.Minute.ToString
+        Dim seg As String = ahora.Second.ToString
 
         ' Parts are not zero-padded: 9:05:07 gives "_Hora_9_5_7". The name becomes the DisplayName
         ' offered on export.
