@@ -599,8 +599,8 @@ Module mod_General
                 End Select
                 If K = 4 Then
                     ' With six or fewer integer digits, "mil" is always added at K = 4. Longer
-                    ' values add it unless positions 4–6 counted from the left are all "0".
-                    If Mid(Valor, 6, 1) <> "0" Or Mid(Valor, 5, 1) <> "0" Or Mid(Valor, 4, 1) <> "0" Or ((Mid(Valor, 6, 1) = "0" And Mid(Valor, 5, 1) = "0" And Mid(Valor, 4, 1) = "0") And Len(Valor) <= 6) Then
+                    ' values add it unless the thousands group is all "0".
+                    If Len(Valor) <= 6 OrElse Mid(Valor, Len(Valor) - 5, 3) <> "000" Then
                         NumeroTem = NumeroTem & "mil "
                     End If
                 End If
@@ -616,11 +616,12 @@ Module mod_General
 
             ' Drops a leading "un " before mil. Example: "1000" builds "un mil " and becomes
             ' "mil"; "1500" gives "mil quinientos". The cut also removes the trailing space.
-            If NumeroTem.Length > 3 And Mid(NumeroTem, 1, 6).ToLower = "un mil" Then
+            If NumeroTem.Length > 3 And Mid(NumeroTem, 1, 7).ToLower = "un mil " Then
                 NumeroTem = Mid(NumeroTem, 4, NumeroTem.Length - 4)
             End If
             NumeroTem = UCase(NumeroTem)
-            Centavos = Centavos.TrimEnd("0".ToCharArray)
+            Centavos = Left(Centavos & "00", 2)
+            If Centavos = "00" Then Centavos = ""
             If Centavos <> "" Then
                 ' Example: "21.05" gives "VEINTIUNO  PESOS, CON 05/100 M.N."; zero cents give only
                 ' "PESOS M.N.".
@@ -690,10 +691,10 @@ Module mod_General
         Dim inicioAcuse As Integer = InStr(contenidoINI, "<Acuse", CompareMethod.Binary)
         inicioAcuse = inicioAcuse - 1
         Dim finAcuse As Integer = InStr(contenidoINI, "</Acuse>") + 8
-        ' The slice runs two characters past the closing tag. Example: in "x<Acuse>a</Acuse>" plus
-        ' CRLF, start is 1, fin is 18 and the length is 18, which takes in the CRLF. Substring
-        ' throws if either tag is missing or fewer than two characters follow.
-        Dim longAcuse As Integer = finAcuse - inicioAcuse + 1
+        ' The slice ends at the closing tag. Example: in "x<Acuse>a</Acuse>" plus CRLF, start is
+        ' 1, fin is 18 and the length is 16, which leaves out the CRLF. Substring throws if either
+        ' tag is missing.
+        Dim longAcuse As Integer = finAcuse - inicioAcuse - 1
 
         contenidoAcuse = contenidoINI.Substring(inicioAcuse, longAcuse)
         MsgBox(contenidoAcuse)
