@@ -2,9 +2,9 @@ Imports Datos
 Imports Entidades
 
 ''' <summary>
-''' Passes bank requests to D_Bancos. Every method here except ExisteCodigo catches any exception,
-''' shows its message in a blocking MsgBox and returns Nothing or False, so callers must check the
-''' result before using it.
+''' Passes bank requests to D_Bancos. Every method here catches any exception, shows its message
+''' in a blocking MsgBox and returns Nothing or False (ExisteCodigo returns True), so callers must
+''' check the result before using it.
 ''' </summary>
 Public Class N_Bancos
 
@@ -75,7 +75,7 @@ Public Class N_Bancos
     End Function
 
     ''' <summary>
-    ''' A failure here shows no message and returns False, the same answer as a code that is not in
+    ''' A failure here shows its message and returns True, so the code is treated as already in
     ''' use. xid is passed on unchanged and is 0 when omitted.
     ''' </summary>
     Public Function ExisteCodigo(codigo As String, Optional xid As Integer = 0) As Boolean
@@ -84,7 +84,8 @@ Public Class N_Bancos
             Dim r As Boolean = D.ExisteCodigo(codigo, xid)
             Return r
         Catch ex As Exception
-            Return False
+            MsgBox(ex.Message)
+            Return True
         End Try
     End Function
 
