@@ -2,8 +2,8 @@ Imports Datos
 Imports Entidades
 
 ''' <summary>
-''' Passes product and service key requests to D_Claves_Productos_Servicios. Except for
-''' ExisteCodigo, any exception is shown in a MsgBox and turned into Nothing or False, so callers
+''' Passes product and service key requests to D_Claves_Productos_Servicios. Any exception is
+''' shown in a MsgBox and turned into Nothing or False (True in ExisteCodigo), so callers
 ''' must test for those before use.
 ''' </summary>
 Public Class N_Claves_Productos_Servicios
@@ -79,7 +79,7 @@ Public Class N_Claves_Productos_Servicios
     End Function
 
     ''' <summary>
-    ''' Exceptions are swallowed without a message and give False, so a failed lookup reads as a
+    ''' Exceptions are shown in a MsgBox and give True, so a failed lookup never reads as a
     ''' free code. xid goes to the data layer as given, 0 by default.
     ''' </summary>
     Public Function ExisteCodigo(codigo As String, Optional xid As Integer = 0) As Boolean
@@ -88,7 +88,8 @@ Public Class N_Claves_Productos_Servicios
             Dim r As Boolean = D.ExisteCodigo(codigo, xid)
             Return r
         Catch ex As Exception
-            Return False
+            MsgBox(ex.Message)
+            Return True
         End Try
     End Function
 
