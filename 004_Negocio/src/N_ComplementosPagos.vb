@@ -100,19 +100,20 @@ Public Class N_ComplementosPagos
 
 
     ''' <summary>
-    ''' Errors return 0 with no message, which is the same value as a count of zero.
+    ''' Errors return 0 after a message, which is the same value as a count of zero.
     ''' </summary>
     Public Function Get_Parcialidades_Registradas(xId_Factura As Integer) As Integer
         Try
             Dim obj As New Datos.D_Complemento_Pago
             Return obj.Get_Parcialidades_Registradas(xId_Factura)
         Catch ex As Exception
+            MsgBox(ex.Message)
             Return 0
         End Try
     End Function
 
     ''' <summary>
-    ''' A failed read gives 0.00 without any message, so callers cannot tell it apart from a real
+    ''' A failed read shows a message and gives 0.00, so callers cannot tell it apart from a real
     ''' zero prior balance.
     ''' </summary>
     Public Function Get_SaldoAnterior(Id_Factura As Integer) As Decimal
@@ -120,6 +121,7 @@ Public Class N_ComplementosPagos
             Dim obj As New Datos.D_Complemento_Pago
             Return obj.Get_SaldoAnterior(Id_Factura)
         Catch ex As Exception
+            MsgBox(ex.Message)
             Return 0.00
         End Try
     End Function
@@ -132,6 +134,7 @@ Public Class N_ComplementosPagos
             Dim obj As New Datos.D_Complemento_Pago
             Return obj.Get_Saldo_Pagado(xId_Factura)
         Catch ex As Exception
+            MsgBox(ex.Message)
             Return 0
         End Try
     End Function
