@@ -102,7 +102,7 @@ Public Class N_Conceptos
     End Function
 
     ''' <summary>
-    ''' No message on failure; False is returned either way, so an error looks like a free code. xid
+    ''' No message on failure; True is returned on failure, so an error is treated as a code in use. xid
     ''' defaults to 0.
     ''' </summary>
     Public Function ExisteCodigo(codigo As String, Optional xid As Integer = 0) As Boolean
@@ -111,7 +111,7 @@ Public Class N_Conceptos
             Dim r As Boolean = D.ExisteCodigo(codigo, xid)
             Return r
         Catch ex As Exception
-            Return False
+            Return True
         End Try
     End Function
 
