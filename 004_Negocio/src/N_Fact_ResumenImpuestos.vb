@@ -1,8 +1,8 @@
 Imports Datos
 Imports Entidades
 ''' <summary>
-''' Unlike the credit note classes, errors here are swallowed without any message. Each method only
-''' returns a default, so a failure is silent.
+''' Unlike the credit note classes, most errors here are swallowed without any message. Most methods only
+''' return a default, so a failure is silent.
 ''' </summary>
 Public Class N_Fact_ResumenImpuestos
 
@@ -52,7 +52,7 @@ Public Class N_Fact_ResumenImpuestos
     End Function
 
     ''' <summary>
-    ''' False on error, so a failed check reads as an invoice that has tax.
+    ''' Errors from the data layer are passed on to the caller.
     ''' </summary>
     Public Function Es_Factura_Sin_Impuesto(ByVal xIdFactura As Integer) As Boolean
         Try
@@ -60,7 +60,7 @@ Public Class N_Fact_ResumenImpuestos
 
             Return d.Es_Factura_Sin_Impuesto(xIdFactura)
         Catch ex As Exception
-            Return False
+            Throw
         End Try
     End Function
 
@@ -126,7 +126,7 @@ Public Class N_Fact_ResumenImpuestos
 
     ''' <summary>
     ''' Decimal totals return -1 on error, so a failure can be told apart from a real zero total.
-    ''' TotalTrasladosBaseIVA_Exento, the inverse factor and the ImporteDR amounts return 0 instead.
+    ''' TotalTrasladosBaseIVA_Exento returns 0 instead.
     ''' </summary>
     Public Function TotalRetencionesISR(Id_Factura As Integer) As Decimal
         Try
@@ -241,7 +241,7 @@ Public Class N_Fact_ResumenImpuestos
 
 
     ''' <summary>
-    ''' 0 on error, unlike the -1 of the totals above.
+    ''' Errors are passed on to the caller, unlike the -1 of the totals above.
     ''' </summary>
     Public Function Obtener_Factor_Inverso(ByVal xIdFactura As Integer) As Decimal
         Try
@@ -249,7 +249,7 @@ Public Class N_Fact_ResumenImpuestos
 
             Return d.Obtener_Factor_Inverso(xIdFactura)
         Catch ex As Exception
-            Return 0
+            Throw
         End Try
     End Function
 
@@ -317,7 +317,7 @@ Public Class N_Fact_ResumenImpuestos
     End Function
 
     ''' <summary>
-    ''' 0 on error, the same as no withheld amount.
+    ''' Errors are passed on to the caller rather than read as no withheld amount.
     ''' </summary>
     Public Function Get_ImporteDR_IVA_Retenido(ByVal xId_Factura As Integer, ByVal Monto As Decimal) As Decimal
         Try
@@ -325,7 +325,7 @@ Public Class N_Fact_ResumenImpuestos
 
             Return d.Get_ImporteDR_IVA_Retenido(xId_Factura, Monto)
         Catch ex As Exception
-            Return 0
+            Throw
         End Try
     End Function
 
@@ -335,7 +335,7 @@ Public Class N_Fact_ResumenImpuestos
 
             Return d.Get_ImporteDR_ISR_Retenido(xId_Factura, Monto)
         Catch ex As Exception
-            Return 0
+            Throw
         End Try
     End Function
 
