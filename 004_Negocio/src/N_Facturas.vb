@@ -1,6 +1,6 @@
 ''' <summary>
-''' Most methods show a message box on error, but Get_ListaConceptos, ActualizarsaldoFacturaPPD and
-''' the two XML methods fail silently with Nothing or False.
+''' Most methods show a message box on error, but Get_ListaConceptos and
+''' Sacar_XML_Timbrado_De_BaseDeDatos fail silently with Nothing or False.
 ''' </summary>
 Public Class N_Facturas
 
@@ -145,11 +145,12 @@ Public Class N_Facturas
             Dim objdatos As New Datos.D_Facturas
 
 
-            ' Errors are swallowed silently, and False gives no clue whether the balance update
+            ' Errors show a message box; False alone gives no clue whether the balance update
             ' failed or threw.
             Return objdatos.ActualizarsaldoFacturaPPD(xId_Factura)
 
         Catch ex As Exception
+            MsgBox(ex.Message)
             Return False
         End Try
 
@@ -168,11 +169,12 @@ Public Class N_Facturas
 
             Dim objdatos As New Datos.D_Facturas
 
-            ' This is silent on error: callers must report a False result themselves, since no
-            ' message is shown.
+            ' On error a message box shows the cause; callers must still handle a False
+            ' result themselves.
             Return objdatos.Poner_XML_Timbrado_En_BaseDeDatos(PathArchivo, Id_Factura)
 
         Catch ex As Exception
+            MsgBox(ex.Message)
             Return False
         End Try
 
@@ -191,7 +193,7 @@ Public Class N_Facturas
 
             Dim objdatos As New Datos.D_Facturas
 
-            ' This is also silent. Check the result before reading the file at PathArchivo,
+            ' This is silent. Check the result before reading the file at PathArchivo,
             ' because a False return gives no reason.
             Return objdatos.Sacar_XML_Timbrado_De_BaseDeDatos(PathArchivo, Id_Factura)
 
