@@ -90,7 +90,8 @@ Public Class N_Monedas
             Dim LDAT As New D_Monedas
             Return LDAT.CargarxCodigo(Codigo_Moneda)
         Catch ex As Exception
-            ' This is the only method in the class that fails without showing a message; the
+            MsgBox(ex.Message)
+            ' As in the other methods, the message is shown and the
             ' caller just receives Nothing.
             Return Nothing
         End Try
