@@ -23,6 +23,7 @@ Public Class D_Bancos
                 Return dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             MsgBox(ex.Message)
             Throw (ex)
         End Try
@@ -51,6 +52,7 @@ Public Class D_Bancos
                 Return dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             MsgBox(ex.Message)
             Throw (ex)
         End Try
@@ -92,6 +94,7 @@ Public Class D_Bancos
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             MsgBox(ex.Message)
             Throw (ex)
         End Try
@@ -109,6 +112,7 @@ Public Class D_Bancos
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             ' Errors here are rethrown without the message box the other methods show.
             Throw (ex)
         End Try
@@ -143,6 +147,7 @@ Public Class D_Bancos
             ConexionBase.Close()
             Return dt
         Catch ex As Exception
+            ConexionBase.Close()
             MsgBox(ex.Message)
             Throw (ex)
         End Try
@@ -174,6 +179,7 @@ Public Class D_Bancos
             ConexionBase.Close()
             Return Existe
         Catch ex As Exception
+            ConexionBase.Close()
             MsgBox(ex.Message)
             Throw (ex)
         End Try

@@ -20,6 +20,7 @@ Public Class D_CP : Inherits Conexion
                 Return _Dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
@@ -47,6 +48,7 @@ Public Class D_CP : Inherits Conexion
                 Return _Dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
@@ -66,6 +68,7 @@ Public Class D_CP : Inherits Conexion
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
@@ -89,6 +92,7 @@ Public Class D_CP : Inherits Conexion
             ' Success is reported even when no row has that Id.
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
@@ -107,6 +111,7 @@ Public Class D_CP : Inherits Conexion
             ConexionBase.Close()
             Return True 'Operación Exitosa!
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
@@ -136,6 +141,7 @@ Public Class D_CP : Inherits Conexion
             ConexionBase.Close()
             Return _Obj
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
@@ -165,6 +171,7 @@ Public Class D_CP : Inherits Conexion
             ConexionBase.Close()
             Return _Existe
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function

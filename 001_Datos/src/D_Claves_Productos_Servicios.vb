@@ -28,6 +28,7 @@ Public Class D_Claves_Productos_Servicios
                 Return _Tabla
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -57,6 +58,7 @@ Public Class D_Claves_Productos_Servicios
                 Return _Tabla
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -79,6 +81,7 @@ Public Class D_Claves_Productos_Servicios
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -123,6 +126,7 @@ Public Class D_Claves_Productos_Servicios
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -158,6 +162,7 @@ Public Class D_Claves_Productos_Servicios
             _Comando.Dispose()
             Return Obj
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -187,6 +192,7 @@ Public Class D_Claves_Productos_Servicios
             ConexionBase.Close()
             Return existe
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function

@@ -27,6 +27,7 @@ Public Class D_Claves_Unidades_Medidas
                 Return _Tabla
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -57,6 +58,7 @@ Public Class D_Claves_Unidades_Medidas
                 Return _Tabla
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -161,6 +163,7 @@ Public Class D_Claves_Unidades_Medidas
             ConexionBase.Close()
             Return Obj
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -192,6 +195,7 @@ Public Class D_Claves_Unidades_Medidas
             ConexionBase.Close()
             Return existe
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function

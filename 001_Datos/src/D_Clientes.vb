@@ -74,6 +74,7 @@ Public Class D_Clientes
             End Using
 
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -123,6 +124,7 @@ Public Class D_Clientes
             Me.ConexionBase.Close()
             Return obj_Cliente
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -163,6 +165,7 @@ Public Class D_Clientes
             End Using
 
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -199,6 +202,7 @@ Public Class D_Clientes
             End Using
 
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -242,6 +246,7 @@ Public Class D_Clientes
             Me.ConexionBase.Close()
             Return True
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -286,6 +291,7 @@ Public Class D_Clientes
             Me.ConexionBase.Close()
             Return True
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -343,6 +349,7 @@ Public Class D_Clientes
             End With
             Return True
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -377,6 +384,7 @@ Public Class D_Clientes
             Return _Resultado
 
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -411,6 +419,7 @@ Public Class D_Clientes
             End Using
 
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -443,6 +452,7 @@ Public Class D_Clientes
             End Using
 
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
     End Function

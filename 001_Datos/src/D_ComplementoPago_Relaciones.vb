@@ -69,6 +69,7 @@ Public Class D_ComplementoPago_Relaciones
             Return True
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -187,6 +188,7 @@ Public Class D_ComplementoPago_Relaciones
                 Return tb
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -223,6 +225,7 @@ Public Class D_ComplementoPago_Relaciones
                 Return tb
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function

@@ -84,6 +84,7 @@ Public Class D_Complemento_Pago
 
             Return DataTable
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         Finally
             If Not DataTable Is Nothing Then DataTable.Dispose()
@@ -120,6 +121,7 @@ Public Class D_Complemento_Pago
 
             Return DataTable
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         Finally
             If Not DataTable Is Nothing Then DataTable.Dispose()
@@ -302,6 +304,7 @@ Public Class D_Complemento_Pago
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -325,6 +328,7 @@ Public Class D_Complemento_Pago
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -408,6 +412,7 @@ Public Class D_Complemento_Pago
 
             Return obj
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -438,6 +443,7 @@ Public Class D_Complemento_Pago
 
             Return xId
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -464,6 +470,7 @@ Public Class D_Complemento_Pago
 
             Return Tabla
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         Finally
             If Not Tabla Is Nothing Then Tabla.Dispose()
@@ -498,6 +505,7 @@ Public Class D_Complemento_Pago
             End Using
             ConexionBase.Close()
         Catch ex As Exception
+            ConexionBase.Close()
             ' Unlike the other methods, errors here are shown to the user rather than rethrown,
             ' and the method carries on as if no line was found.
             MsgBox(ex.Message)
@@ -537,6 +545,7 @@ Public Class D_Complemento_Pago
             ConexionBase.Close()
             Return Cant
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -563,6 +572,7 @@ Public Class D_Complemento_Pago
             ConexionBase.Close()
             Return Cant
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -617,6 +627,7 @@ Public Class D_Complemento_Pago
 
             Return Lista_De_Detalles
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -645,6 +656,7 @@ Public Class D_Complemento_Pago
 
             Return Tabla
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         Finally
             If Not Tabla Is Nothing Then Tabla.Dispose()
@@ -674,6 +686,7 @@ Public Class D_Complemento_Pago
 
             Return Tabla
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         Finally
             If Not Tabla Is Nothing Then Tabla.Dispose()
@@ -712,6 +725,7 @@ Public Class D_Complemento_Pago
                 ConexionBase.Close()
                 Return True
             Catch ex As Exception
+                ConexionBase.Close()
                 Throw ex
             End Try
 
@@ -757,6 +771,7 @@ Public Class D_Complemento_Pago
             Return True
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -788,6 +803,7 @@ Public Class D_Complemento_Pago
 
             Return Tabla
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         Finally
             If Not Tabla Is Nothing Then Tabla.Dispose()
@@ -817,6 +833,7 @@ Public Class D_Complemento_Pago
             End Using
             ConexionBase.Close()
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
         If Cant = 0 Then

@@ -34,6 +34,7 @@ Public Class D_Conceptos
             ConexionBase.Close()
             Return Resultado
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -56,6 +57,7 @@ Public Class D_Conceptos
                 Return Tabla
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -104,6 +106,7 @@ Public Class D_Conceptos
                 Return Tabla
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -147,6 +150,7 @@ Public Class D_Conceptos
                 Return Tabla
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -200,6 +204,7 @@ Public Class D_Conceptos
             ConexionBase.Close()
             Return Resultado
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -357,6 +362,7 @@ Public Class D_Conceptos
             ConexionBase.Close()
             Return returnValue
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -406,6 +412,7 @@ Public Class D_Conceptos
             ConexionBase.Close()
             Return Resultado
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -436,6 +443,7 @@ Public Class D_Conceptos
             ConexionBase.Close()
             Return Resultado
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function

@@ -43,6 +43,7 @@ Public Class D_Fact_ResumenImpuestos
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -84,6 +85,7 @@ Public Class D_Fact_ResumenImpuestos
 
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -121,6 +123,7 @@ Public Class D_Fact_ResumenImpuestos
             Return X
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -144,6 +147,7 @@ Public Class D_Fact_ResumenImpuestos
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -183,6 +187,7 @@ Public Class D_Fact_ResumenImpuestos
             Return Obj
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -253,6 +258,7 @@ Public Class D_Fact_ResumenImpuestos
             ' OleDbConnection.Open throws on a connection that is already open.
             ConexionBase.Close()
         Catch ex As Exception
+            ConexionBase.Close()
             MsgBox(ex.Message)
             Resultado = False
         End Try
@@ -302,6 +308,7 @@ Public Class D_Fact_ResumenImpuestos
 
             ConexionBase.Close()
         Catch ex As Exception
+            ConexionBase.Close()
             MsgBox(ex.Message)
             Resultado = False
         End Try
@@ -348,6 +355,7 @@ Public Class D_Fact_ResumenImpuestos
 
             ConexionBase.Close()
         Catch ex As Exception
+            ConexionBase.Close()
             ' Unlike the two IVA blocks above, a failure here sets the result to False without
             ' showing a message.
             Resultado = False
@@ -395,6 +403,7 @@ Public Class D_Fact_ResumenImpuestos
 
             ConexionBase.Close()
         Catch ex As Exception
+            ConexionBase.Close()
             Resultado = False
         End Try
 
@@ -458,6 +467,7 @@ Public Class D_Fact_ResumenImpuestos
                 Return Dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -482,6 +492,7 @@ Public Class D_Fact_ResumenImpuestos
                 Return Dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -508,6 +519,7 @@ Public Class D_Fact_ResumenImpuestos
                 Return Dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -535,6 +547,7 @@ Public Class D_Fact_ResumenImpuestos
                 Return Dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -570,6 +583,7 @@ Public Class D_Fact_ResumenImpuestos
             Return Resultado
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -605,6 +619,7 @@ Public Class D_Fact_ResumenImpuestos
             Return Resultado
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -640,6 +655,7 @@ Public Class D_Fact_ResumenImpuestos
             Return Resultado
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -671,6 +687,7 @@ Public Class D_Fact_ResumenImpuestos
             Return Resultado
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -702,6 +719,7 @@ Public Class D_Fact_ResumenImpuestos
             Return Resultado
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -735,6 +753,7 @@ Public Class D_Fact_ResumenImpuestos
             Return Resultado
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -769,6 +788,7 @@ Public Class D_Fact_ResumenImpuestos
             Return Resultado
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -800,6 +820,7 @@ Public Class D_Fact_ResumenImpuestos
             Return Resultado
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -830,6 +851,7 @@ Public Class D_Fact_ResumenImpuestos
             Return Resultado
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -864,6 +886,7 @@ Public Class D_Fact_ResumenImpuestos
             Return Resultado
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -905,6 +928,7 @@ Public Class D_Fact_ResumenImpuestos
             End If
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -958,6 +982,7 @@ Public Class D_Fact_ResumenImpuestos
             Return Factor
 
         Catch ex As Exception
+            ConexionBase.Close()
             MsgBox(ex.Message)
             Return 0
         End Try
@@ -1006,6 +1031,7 @@ Public Class D_Fact_ResumenImpuestos
             End If
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -1051,6 +1077,7 @@ Public Class D_Fact_ResumenImpuestos
             End If
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -1097,6 +1124,7 @@ Public Class D_Fact_ResumenImpuestos
             End If
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -1143,6 +1171,7 @@ Public Class D_Fact_ResumenImpuestos
             End If
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -1187,6 +1216,7 @@ Public Class D_Fact_ResumenImpuestos
             End If
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -1236,6 +1266,7 @@ Public Class D_Fact_ResumenImpuestos
             Return ImporteDR
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
 
         End Try
@@ -1282,6 +1313,7 @@ Public Class D_Fact_ResumenImpuestos
             Return ImporteDR
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
 
         End Try

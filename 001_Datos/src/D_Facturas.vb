@@ -36,6 +36,7 @@ Public Class D_Facturas
             Return cantidad
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -92,6 +93,7 @@ Public Class D_Facturas
             Return dt
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -123,6 +125,7 @@ Public Class D_Facturas
                 Return dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -338,6 +341,7 @@ Public Class D_Facturas
 
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -361,6 +365,7 @@ Public Class D_Facturas
             Return True
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
 
         End Try
@@ -432,6 +437,7 @@ Public Class D_Facturas
 
             Return ListaFacturas_Conceptos
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -468,6 +474,7 @@ Public Class D_Facturas
             Return True
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -517,6 +524,7 @@ Public Class D_Facturas
             Return True
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -543,6 +551,7 @@ Public Class D_Facturas
                 Return dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -567,6 +576,7 @@ Public Class D_Facturas
                 Return dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -614,6 +624,7 @@ Public Class D_Facturas
             End If
 
         Catch ex As Exception
+            ConexionBase.Close()
             Return False
         End Try
         Return True
@@ -680,6 +691,7 @@ Public Class D_Facturas
             Return objFacturas1
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -710,6 +722,7 @@ Public Class D_Facturas
             Return id
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -762,6 +775,7 @@ Public Class D_Facturas
             Return ListaNC
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -798,6 +812,7 @@ Public Class D_Facturas
             Return ListaREP
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function

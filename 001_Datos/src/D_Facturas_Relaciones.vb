@@ -31,6 +31,7 @@ Public Class D_Facturas_Relaciones
                 Return Tabla
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -105,6 +106,7 @@ Public Class D_Facturas_Relaciones
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -123,6 +125,7 @@ Public Class D_Facturas_Relaciones
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -159,6 +162,7 @@ Public Class D_Facturas_Relaciones
 
             Return Retorno
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -181,6 +185,7 @@ Public Class D_Facturas_Relaciones
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -259,6 +264,7 @@ Public Class D_Facturas_Relaciones
 
             Return Retorno
         Catch ex As Exception
+            ConexionBase.Close()
             ' Any failure gives "", which the caller reads as nothing to exclude.
             Return ""
         End Try
@@ -282,6 +288,7 @@ Public Class D_Facturas_Relaciones
                 Return Tabla
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -301,6 +308,7 @@ Public Class D_Facturas_Relaciones
                 Return Tabla
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -324,6 +332,7 @@ Public Class D_Facturas_Relaciones
                 Return Tabla
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -348,6 +357,7 @@ Public Class D_Facturas_Relaciones
                 Return Tabla
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -373,6 +383,7 @@ Public Class D_Facturas_Relaciones
                 Return Tabla
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function

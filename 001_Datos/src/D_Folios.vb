@@ -131,6 +131,7 @@ Public Class D_Folios
             SigFolio = SigFolio + 1
             Return SigFolio
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
@@ -157,6 +158,7 @@ Public Class D_Folios
             SigFolio = SigFolio + 1
             Return SigFolio
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
@@ -183,6 +185,7 @@ Public Class D_Folios
             SigFolio = SigFolio + 1
             Return SigFolio
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
@@ -222,6 +225,7 @@ Public Class D_Folios
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
@@ -239,6 +243,7 @@ Public Class D_Folios
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
@@ -256,6 +261,7 @@ Public Class D_Folios
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
@@ -311,6 +317,7 @@ Public Class D_Folios
 
             Return SerieFactura
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
@@ -337,6 +344,7 @@ Public Class D_Folios
 
             Return SerieNotaCredito
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function
@@ -363,6 +371,7 @@ Public Class D_Folios
 
             Return SerieComplementoPago
         Catch ex As Exception
+            ConexionBase.Close()
             Throw (ex)
         End Try
     End Function

@@ -30,6 +30,7 @@ Public Class D_FormasDePago
                 Return _Tabla
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -60,6 +61,7 @@ Public Class D_FormasDePago
                 Return _Tabla
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -97,6 +99,7 @@ Public Class D_FormasDePago
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -133,6 +136,7 @@ Public Class D_FormasDePago
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -154,6 +158,7 @@ Public Class D_FormasDePago
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -194,6 +199,7 @@ Public Class D_FormasDePago
             ConexionBase.Close()
             Return Obj
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -229,6 +235,7 @@ Public Class D_FormasDePago
             ConexionBase.Close()
             Return Obj
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -260,6 +267,7 @@ Public Class D_FormasDePago
             ConexionBase.Close()
             Return existe
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -288,6 +296,7 @@ Public Class D_FormasDePago
             ConexionBase.Close()
             Return id
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function

@@ -55,6 +55,7 @@ Public Class D_GestionSaldoCFDI
             If Me.ConexionBase.State = ConnectionState.Open Then Me.ConexionBase.Close()
             Return Pagos
         Catch ex As Exception
+            Me.ConexionBase.Close()
             MsgBox(ex.Message)
             Return 0
         End Try
@@ -85,6 +86,7 @@ Public Class D_GestionSaldoCFDI
             Me.ConexionBase.Close()
             Return Pagos
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Return 0
         End Try
     End Function

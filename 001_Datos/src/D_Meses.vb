@@ -27,6 +27,7 @@ Public Class D_Meses
             ConexionBase.Close()
             Return Tabla
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         Finally
             If Tabla IsNot Nothing Then Tabla.Dispose()
@@ -55,6 +56,7 @@ Public Class D_Meses
             ConexionBase.Close()
             Return Resultado
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         Finally
             If Resultado IsNot Nothing Then Resultado.Dispose()
@@ -100,6 +102,7 @@ Public Class D_Meses
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -119,6 +122,7 @@ Public Class D_Meses
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -158,6 +162,7 @@ Public Class D_Meses
             Return Obj
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -191,6 +196,7 @@ Public Class D_Meses
             ConexionBase.Close()
             Return Resultado
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function

@@ -38,6 +38,7 @@ Public Class D_MetodosDePagos
             End Using
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -78,6 +79,7 @@ Public Class D_MetodosDePagos
             End Using
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -147,6 +149,7 @@ Public Class D_MetodosDePagos
 
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -177,6 +180,7 @@ Public Class D_MetodosDePagos
 
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -228,6 +232,7 @@ Public Class D_MetodosDePagos
 
             Return Obj
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -280,6 +285,7 @@ Public Class D_MetodosDePagos
             Return Obj
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -319,6 +325,7 @@ Public Class D_MetodosDePagos
 
             Return R
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function

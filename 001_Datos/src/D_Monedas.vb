@@ -40,6 +40,7 @@ Public Class D_Monedas
             End Using
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -83,6 +84,7 @@ Public Class D_Monedas
             End Using
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -182,6 +184,7 @@ Public Class D_Monedas
             Return True
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -208,6 +211,7 @@ Public Class D_Monedas
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -254,6 +258,7 @@ Public Class D_Monedas
             Return Obj
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -295,6 +300,7 @@ Public Class D_Monedas
             Return Obj
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -333,6 +339,7 @@ Public Class D_Monedas
             Return R
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -369,6 +376,7 @@ Public Class D_Monedas
             Return R
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -403,6 +411,7 @@ Public Class D_Monedas
 
             Return R
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function

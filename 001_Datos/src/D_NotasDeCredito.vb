@@ -99,6 +99,7 @@ Public Class D_NotasDeCredito
             End Using
 
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -139,6 +140,7 @@ Public Class D_NotasDeCredito
                 Return dt
             End Using
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -301,6 +303,7 @@ Public Class D_NotasDeCredito
             Return _Obj
 
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
 
@@ -415,6 +418,7 @@ Public Class D_NotasDeCredito
             ' Both paths return True. Any failure surfaces as an exception, never as False.
             Return True
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
 
@@ -438,6 +442,7 @@ Public Class D_NotasDeCredito
             ' True is returned even when no row had that Id.
             Return True
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -504,6 +509,7 @@ Public Class D_NotasDeCredito
             Me.ConexionBase.Close()
             Return Lista
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
 
@@ -543,6 +549,7 @@ Public Class D_NotasDeCredito
 
             Return True
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
 
@@ -590,6 +597,7 @@ Public Class D_NotasDeCredito
 
             Return True
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
 
@@ -616,6 +624,7 @@ Public Class D_NotasDeCredito
             End Using
             Me.ConexionBase.Close()
         Catch ex As Exception
+            Me.ConexionBase.Close()
             Throw ex
         End Try
 

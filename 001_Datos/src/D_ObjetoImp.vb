@@ -60,6 +60,7 @@ Public Class D_ObjetoImp
                 Return dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -165,6 +166,7 @@ Public Class D_ObjetoImp
             ConexionBase.Close()
             Return Obj
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -196,6 +198,7 @@ Public Class D_ObjetoImp
             ConexionBase.Close()
             Return existe
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function

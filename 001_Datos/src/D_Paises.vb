@@ -27,6 +27,7 @@ Public Class D_Paises
             ConexionBase.Close()
             Return Tabla
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         Finally
             If Tabla IsNot Nothing Then Tabla.Dispose()
@@ -56,6 +57,7 @@ Public Class D_Paises
             ConexionBase.Close()
             Return Resultado
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         Finally
             If Resultado IsNot Nothing Then Resultado.Dispose()
@@ -103,6 +105,7 @@ Public Class D_Paises
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -122,6 +125,7 @@ Public Class D_Paises
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -156,6 +160,7 @@ Public Class D_Paises
             'devolviendo el objeto
             Return Obj
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -186,6 +191,7 @@ Public Class D_Paises
             ConexionBase.Close()
             Return Resultado
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function

@@ -29,6 +29,7 @@ Public Class D_Periodicidad
             ConexionBase.Close()
             Return Tabla
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         Finally
             If Tabla IsNot Nothing Then Tabla.Dispose()
@@ -58,6 +59,7 @@ Public Class D_Periodicidad
             ConexionBase.Close()
             Return Resultado
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         Finally
             If Resultado IsNot Nothing Then Resultado.Dispose()
@@ -103,6 +105,7 @@ Public Class D_Periodicidad
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -122,6 +125,7 @@ Public Class D_Periodicidad
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -163,6 +167,7 @@ Public Class D_Periodicidad
             Return Obj
 
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         Finally
             If Comando IsNot Nothing Then Comando.Dispose()
@@ -195,6 +200,7 @@ Public Class D_Periodicidad
             ConexionBase.Close()
             Return Resultado
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function

@@ -59,6 +59,7 @@ Public Class D_Reportes
             ConexionBase.Close()
             Return Fecha
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -115,6 +116,7 @@ Public Class D_Reportes
                 Return dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -139,6 +141,7 @@ Public Class D_Reportes
                 Return dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -165,6 +168,7 @@ Public Class D_Reportes
                 Return dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -194,6 +198,7 @@ Public Class D_Reportes
                 Return dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             ' The message is shown here and the exception is still rethrown, so a caller that also
             ' reports it shows it twice.
             MsgBox(ex.Message)
@@ -224,6 +229,7 @@ Public Class D_Reportes
                 Return dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             MsgBox(ex.Message)
             Throw ex
         End Try

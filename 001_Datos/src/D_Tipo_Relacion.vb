@@ -23,6 +23,7 @@ Public Class D_Tipo_Relacion
                 Return Tabla
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -48,6 +49,7 @@ Public Class D_Tipo_Relacion
                 Return dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -89,6 +91,7 @@ Public Class D_Tipo_Relacion
             Conexion.ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -108,6 +111,7 @@ Public Class D_Tipo_Relacion
             Conexion.ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -138,6 +142,7 @@ Public Class D_Tipo_Relacion
             Conexion.ConexionBase.Close()
             Return obj
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -167,6 +172,7 @@ Public Class D_Tipo_Relacion
             Conexion.ConexionBase.Close()
             Return Sw
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -199,6 +205,7 @@ Public Class D_Tipo_Relacion
             Conexion.ConexionBase.Close()
             Return obj
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function

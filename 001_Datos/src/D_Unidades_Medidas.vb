@@ -27,6 +27,7 @@ Public Class D_Unidades_Medidas
             ConexionBase.Close()
             Return Tabla
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         Finally
             If Tabla IsNot Nothing Then Tabla.Dispose()
@@ -55,6 +56,7 @@ Public Class D_Unidades_Medidas
             ConexionBase.Close()
             Return Resultado
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         Finally
             If Resultado IsNot Nothing Then Resultado.Dispose()
@@ -79,6 +81,7 @@ Public Class D_Unidades_Medidas
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -98,6 +101,7 @@ Public Class D_Unidades_Medidas
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -117,6 +121,7 @@ Public Class D_Unidades_Medidas
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -150,6 +155,7 @@ Public Class D_Unidades_Medidas
             'devolviendo el objeto
             Return Obj
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -180,6 +186,7 @@ Public Class D_Unidades_Medidas
             ConexionBase.Close()
             Return Resultado
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function

@@ -60,6 +60,7 @@ Public Class D_Uso_CFDI
             ConexionBase.Close()
             Return Obj
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -93,6 +94,7 @@ Public Class D_Uso_CFDI
             ConexionBase.Close()
             Return Obj
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -120,6 +122,7 @@ Public Class D_Uso_CFDI
                 Return tabla
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -145,6 +148,7 @@ Public Class D_Uso_CFDI
             ' Success always returns True; any failure reaches the caller as an exception.
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -171,6 +175,7 @@ Public Class D_Uso_CFDI
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -188,6 +193,7 @@ Public Class D_Uso_CFDI
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
@@ -215,6 +221,7 @@ Public Class D_Uso_CFDI
             ConexionBase.Close()
             Return res
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function

@@ -23,6 +23,7 @@ Public Class D_Usuarios
                 Return dt
             End Using
         Catch ex As Exception
+            ConexionBase.Close()
             MsgBox(ex.Message)
             Throw ex
         End Try
@@ -49,6 +50,7 @@ Public Class D_Usuarios
             End Using
 
         Catch ex As Exception
+            ConexionBase.Close()
             MsgBox(ex.Message)
             Throw ex
         End Try
@@ -73,6 +75,7 @@ Public Class D_Usuarios
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             MsgBox(ex.Message)
             Throw ex
         End Try
@@ -98,6 +101,7 @@ Public Class D_Usuarios
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             MsgBox(ex.Message)
             Throw ex
         End Try
@@ -118,6 +122,7 @@ Public Class D_Usuarios
             ConexionBase.Close()
             Return True
         Catch ex As Exception
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -150,6 +155,7 @@ Public Class D_Usuarios
             ConexionBase.Close()
             Return Obj
         Catch ex As Exception
+            ConexionBase.Close()
             MsgBox(ex.Message)
             Throw ex
         End Try
@@ -180,6 +186,7 @@ Public Class D_Usuarios
 
             Return Existe
         Catch ex As Exception
+            ConexionBase.Close()
             MsgBox(ex.Message)
             Throw ex
         End Try
@@ -222,6 +229,7 @@ Public Class D_Usuarios
             End If
 
         Catch ex As Exception
+            ConexionBase.Close()
             MsgBox(ex.Message)
             Throw ex
         End Try
@@ -254,6 +262,7 @@ Public Class D_Usuarios
             ConexionBase.Close()
             Return Obj
         Catch ex As Exception
+            ConexionBase.Close()
             MsgBox(ex.Message)
             Throw ex
         End Try
