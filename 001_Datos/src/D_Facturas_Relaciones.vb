@@ -39,7 +39,7 @@ Public Class D_Facturas_Relaciones
 
 #Region "Métodos"
     ''' <summary>
-    ''' Returns the Id taken to be the new row's.
+    ''' Returns the new row's Id.
     ''' </summary>
     Public Function Insertar(Obj As Facturas_Relaciones) As Integer
         Dim Consulta As String =
@@ -57,17 +57,13 @@ Public Class D_Facturas_Relaciones
                 Comando.Parameters.AddWithValue("@TipoRelacion", Obj.TipoRelacion)
                 Comando.ExecuteNonQuery()
             End Using
-            ConexionBase.Close()
-            ConexionBase.Close()
 
 
-            ' The new row is taken to hold the highest Id in the table; a null MAX, as on an empty
-            ' table, yields 0.
-            Consulta = "SELECT MAX(ID) AS Id_Max FROM Facturas_Relaciones"
+            ' The new row's Id is the one this insert generated, read on the same open connection.
+            Consulta = "SELECT @@IDENTITY AS Id_Max"
 
             Using Comando As New OleDbCommand(Consulta, ConexionBase)
                 Comando.CommandType = CommandType.Text
-                ConexionBase.Open()
                 Using Reader As OleDbDataReader = Comando.ExecuteReader
                     If Reader.HasRows Then
                         While Reader.Read

@@ -203,13 +203,11 @@ Public Class D_NotasDeCredito
                 Me.ConexionBase.Open()
                 cmd.ExecuteNonQuery()
             End Using
-            Me.ConexionBase.Close()
 
-            'Como no estamos usando procedimientos almacenados los ID los sacamos de la consigna siguiente
-            Consulta = "SELECT MAX(ID) AS Id_Max FROM NotasDeCredito"
+            'Como no estamos usando procedimientos almacenados los ID los sacamos de la consigna siguiente, en la misma conexión
+            Consulta = "SELECT @@IDENTITY AS Id_Max"
             Using cmd As New OleDb.OleDbCommand(Consulta, Me.ConexionBase)
                 cmd.CommandType = CommandType.Text
-                Me.ConexionBase.Open()
 
                 Using dr As OleDb.OleDbDataReader = cmd.ExecuteReader
                     If dr.HasRows Then
