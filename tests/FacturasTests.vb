@@ -109,6 +109,12 @@ Public Class FacturasTests
     End Sub
 
     <Fact>
+    Public Sub ImporteEnLetras_MilesMillonesYCentavos()
+        Assert.Equal({"MIL QUINIENTOS PESOS, CON 50/100 M.N.", "UN MILLÓN QUINIENTOS PESOS M.N.", "DOS MIL SEISCIENTOS TREINTA Y TRES PESOS, CON 67/100 M.N."},
+                     {"1500.5", "1000500", "2633.6700"}.Select(Function(Total) mod_General.EnLetras(Total).Replace("  ", " ")).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub Motor_ClaveEquivocadaNoTimbraNiGastaFolio_YElQRSeDibujaAunVacio()
         Dim Dll As New DLL_Integradora, N As New N_Emisor, E As Emisor = N.Cargar()
         Assert.Equal("correcta", Dll.ProbarClavePrivada(E.Archivo_KEY, "12345678a"))

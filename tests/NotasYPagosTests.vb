@@ -227,6 +227,9 @@ Public Class NotasYPagosTests
         F.txtDR_ImporteCobrado.Text = "100"
         Usuario.Pulsa(F.btAgregar)
         Usuario.Pulsa(F.btAceptar)                    ' saved, not stamped
+        ' It has no XML to take out yet; the data calls after this one still find the connection closed.
+        Assert.False(New N_ComplementosPagos().Sacar_XML_Timbrado_De_BaseDeDatos(Path.Combine(Carpeta, "REP.XML"), F.Id_Entidad))
+        Assert.Equal(1160D, Saldo(A))
         REP(A, 100D).Dispose()
         Assert.Contains("La factura seleccionada forma parte de OTRO REP que aún no se ha enviado a timbrar.", Usuario.Mensajes)
         Dim N As New frmEditarNotaDeCredito With {.Id_NotaCredito = 0}
