@@ -184,6 +184,25 @@ Public Class SetUpYCatalogosTests
     End Sub
 
     ''' <summary>
+    ''' The concept's edit window keeps the rates the concept was saved with, also beside a
+    ''' retention, and saves them back unchanged.
+    ''' </summary>
+    <Fact>
+    Public Sub Concepto_LaVentanaDeEdicionConservaSusTasas()
+        Dim N As New N_Conceptos
+        Assert.True(N.Insertar(New Entidades.Conceptos With {.Codigo = "PRU08", .NoIdentificacion = "", .ClaveProdServ = "01010101", .ClaveUnidad = "H87",
+            .Unidad = "Pieza", .Concepto = "Concepto al 8%", .CuentaPredial = "", .ObjetoImp = "02", .PrecioSinImpuestos = 100D, .Traslada_IVA = True,
+            .TasaOCUota_TrasladoIVA = 0.08D, .Retiene_IVA = True, .TasaOCUota_RetensionIVA = 0.04D, .PrecioUnitarioDeVenta = 104D}))
+        EnVentana(Sub()
+                      Dim frm As New frmEditarConcepto With {.Id_Entidad = N.CargarPorcodigo("PRU08").Id}
+                      frm.Show()
+                      frm.btAceptar.PerformClick()
+                  End Sub, AddressOf AceptarMensajes)
+        Dim C As Entidades.Conceptos = N.CargarPorcodigo("PRU08")
+        Assert.Equal({0.08D, 0.04D}, {C.TasaOCUota_TrasladoIVA, C.TasaOCUota_RetensionIVA})
+    End Sub
+
+    ''' <summary>
     ''' frmEditarCliente's Leer Constancia de SAT: a tax-status PDF chosen in its file dialog fills
     ''' RFC, name, postal code and address.
     ''' </summary>
