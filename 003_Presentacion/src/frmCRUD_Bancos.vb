@@ -75,18 +75,20 @@ Public Class frmCRUD_Bancos
 
     Private Sub btEditar_Click(sender As Object, e As EventArgs) Handles btEditar.Click
         If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells(0).Value) Then
-            ' The row index is taken before Listar rebinds the grid, so the selection can return
+            ' The row index is taken before Buscar rebinds the grid, so the selection can return
             ' to the same row.
             Dim fila As Integer = Me.dgvListado.CurrentCell.RowIndex
             Dim Id As Integer = dgvListado.SelectedCells(0).Value
 
             frmEditarBanco.Id_Entidad = Id
             frmEditarBanco.ShowDialog()
-            Listar()
+            Buscar()
 
             ' Column 1 is used because column 0 is hidden, and a hidden cell cannot be made
             ' current.
-            dgvListado.CurrentCell = dgvListado(1, fila)
+            If fila < dgvListado.Rows.Count Then
+                dgvListado.CurrentCell = dgvListado(1, fila)
+            End If
         End If
     End Sub
 

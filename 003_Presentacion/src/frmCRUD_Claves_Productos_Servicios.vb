@@ -64,16 +64,18 @@ Public Class frmCRUD_Claves_Productos_Servicios
     End Sub
 
     Private Sub btEditar_Click(sender As Object, e As EventArgs) Handles btEditar.Click
-        If IsNumeric(dgvLista.SelectedCells.Item(0).Value) Then
+        If dgvLista.SelectedCells.Count > 0 AndAlso IsNumeric(dgvLista.SelectedCells.Item(0).Value) Then
             Dim id As Integer = CInt(dgvLista.SelectedCells.Item(0).Value)
-            ' Listar rebinds the grid and loses the selection, so the row index is kept to restore
+            ' Buscar rebinds the grid and loses the selection, so the row index is kept to restore
             ' it.
             Dim currRow As Integer = dgvLista.CurrentCell.RowIndex
             frmEditarClaves_Productos_Servicios.Id_Entidad = id
             frmEditarClaves_Productos_Servicios.ShowDialog()
-            Listar()
+            Buscar()
             ' Column 1 is used because the hidden column 0 cannot become the current cell.
-            dgvLista.CurrentCell = dgvLista.Item(1, currRow)
+            If currRow < dgvLista.Rows.Count Then
+                dgvLista.CurrentCell = dgvLista.Item(1, currRow)
+            End If
         End If
     End Sub
 
@@ -86,7 +88,7 @@ Public Class frmCRUD_Claves_Productos_Servicios
     End Sub
 
     Private Sub btBorrar_Click(sender As Object, e As EventArgs) Handles btBorrar.Click
-        If IsNumeric(dgvLista.SelectedCells.Item(0).Value) Then
+        If dgvLista.SelectedCells.Count > 0 AndAlso IsNumeric(dgvLista.SelectedCells.Item(0).Value) Then
             Dim id As Integer = CInt(dgvLista.SelectedCells.Item(0).Value)
             If MsgBox("¿Confirma borrar la clave de producto o servicio seleccionada?", vbQuestion + vbYesNo, "Confirmar operación.") = vbYes Then
                 Dim obj As New Negocio.N_Claves_Productos_Servicios

@@ -111,7 +111,9 @@ Public Class frmCRUD_ComplementosPagos
             Listar()
             ' Restores the selection to the same row index. Column 1 is used because column 0 is
             ' hidden and cannot become the current cell.
-            dgvListado.CurrentCell = dgvListado.Item(1, indice)
+            If indice < dgvListado.Rows.Count Then
+                dgvListado.CurrentCell = dgvListado.Item(1, indice)
+            End If
         End If
     End Sub
 

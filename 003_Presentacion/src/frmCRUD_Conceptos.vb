@@ -95,7 +95,9 @@ Public Class frmCRUD_Conceptos
             Listar()
             ' Column 1 is used because column 0 is hidden, and the grid cannot make a hidden cell
             ' current. PosFilaActiva is read before Listar rebinds the grid.
-            dgvListado.CurrentCell = Me.dgvListado.Item(1, PosFilaActiva) ' Nos situamos en la fila activa previa a la edición
+            If PosFilaActiva < dgvListado.Rows.Count Then
+                dgvListado.CurrentCell = Me.dgvListado.Item(1, PosFilaActiva) ' Nos situamos en la fila activa previa a la edición
+            End If
         End If
     End Sub
 

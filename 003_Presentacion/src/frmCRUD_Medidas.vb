@@ -70,14 +70,16 @@ Public Class frmCRUD_Medidas
 
     Private Sub btEditar_Click(sender As Object, e As EventArgs) Handles btEditar.Click
         If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells(0).Value) Then
-            ' The row index is kept because Listar rebinds the grid. Column 1 is used since a
+            ' The row index is kept because Buscar rebinds the grid. Column 1 is used since a
             ' hidden column cannot become the current cell.
             Dim Fila As Integer = dgvListado.CurrentCell.RowIndex
             Dim _Id As Integer = dgvListado.SelectedCells(0).Value
             My.Forms.frmEditarMedidas.Id_Entidad = _Id
             My.Forms.frmEditarMedidas.ShowDialog()
-            Listar()
-            dgvListado.CurrentCell = dgvListado.Item(1, Fila)
+            Buscar()
+            If Fila < dgvListado.Rows.Count Then
+                dgvListado.CurrentCell = dgvListado.Item(1, Fila)
+            End If
         End If
     End Sub
 

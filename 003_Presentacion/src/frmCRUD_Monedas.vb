@@ -77,7 +77,7 @@ Public Class frmCRUD_Monedas
     End Sub
 
     Private Sub btEditar_Click(sender As Object, e As EventArgs) Handles btEditar.Click
-        If IsNumeric(dgvListado.SelectedCells.Item(0).Value) = True Then
+        If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells.Item(0).Value) = True Then
             Dim fila As Integer = dgvListado.CurrentCell.RowIndex
             Dim cod As Integer = dgvListado.SelectedCells.Item(0).Value
             frmEditarMoneda.Id_Entidad = cod
@@ -101,7 +101,7 @@ Public Class frmCRUD_Monedas
     End Sub
 
     Private Sub btBorrar_Click(sender As Object, e As EventArgs) Handles btBorrar.Click
-        If IsNumeric(dgvListado.SelectedCells.Item(0).Value) = True Then
+        If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells.Item(0).Value) = True Then
             Dim cod As Integer = dgvListado.SelectedCells.Item(0).Value
             If MsgBox("¿Confirma borrar la moneda seleccionada?", vbQuestion + vbYesNo, "Confirmar operación.") = vbYes Then
                 Dim obj As New Negocio.N_Monedas

@@ -123,8 +123,10 @@ Public Class frmCRUD_NotasDeCredito
             frmEditarNotaDeCredito.ShowDialog()
             Listar()
             ' This restores the row selected before the reload, using column 1 because column 0 is
-            ' hidden. Row x must still exist in the reloaded page.
-            dgvListado.CurrentCell = dgvListado(1, x)
+            ' hidden. Row x is restored only if it still exists in the reloaded page.
+            If x < dgvListado.Rows.Count Then
+                dgvListado.CurrentCell = dgvListado(1, x)
+            End If
         End If
 
     End Sub

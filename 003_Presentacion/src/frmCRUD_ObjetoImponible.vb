@@ -72,9 +72,11 @@ Public Class frmCRUD_ObjetoImponible
 
             frmEditarObjetoImponible.Id_Entidad = IndexId
             frmEditarObjetoImponible.ShowDialog()
-            Listar()
+            Buscar()
             ' Column 1 is used because column 0 is hidden and cannot become the current cell.
-            dgvListado.CurrentCell = dgvListado.Item(1, IndexFila)
+            If IndexFila < dgvListado.Rows.Count Then
+                dgvListado.CurrentCell = dgvListado.Item(1, IndexFila)
+            End If
         End If
     End Sub
 

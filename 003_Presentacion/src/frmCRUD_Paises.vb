@@ -99,10 +99,12 @@ Public Class frmCRUD_Paises
 
             frmEditarPaises.Id_Entidad = id
             frmEditarPaises.ShowDialog()
-            Listar()
+            Buscar()
             ' The selection goes back to column 1 because the hidden column 0 cannot become the
             ' current cell.
-            dgvListado.CurrentCell = dgvListado(1, Pos)
+            If Pos < dgvListado.Rows.Count Then
+                dgvListado.CurrentCell = dgvListado(1, Pos)
+            End If
 
         End If
 

@@ -81,7 +81,7 @@ Public Class frmCRUD_Periodicidad
         If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells(0).Value) = True Then
 
             Dim row As Integer
-            ' Captured before Listar, because rebinding resets the current cell.
+            ' Captured before Buscar, because rebinding resets the current cell.
             row = dgvListado.CurrentCell.RowIndex
 
             Dim ID As Integer
@@ -91,9 +91,11 @@ Public Class frmCRUD_Periodicidad
             frmEditarPeriodicidad.ShowDialog()
 
             'Actualizar datagrid
-            Listar()
+            Buscar()
             ' Column 1 because the hidden column 0 cannot be made current.
-            dgvListado.CurrentCell = dgvListado(1, row)
+            If row < dgvListado.Rows.Count Then
+                dgvListado.CurrentCell = dgvListado(1, row)
+            End If
 
         End If
     End Sub

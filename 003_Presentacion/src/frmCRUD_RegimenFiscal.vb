@@ -70,9 +70,11 @@ Public Class frmCRUD_RegimenFiscal
                 .Id_Entidad = Entidad_ID
                 .ShowDialog()
             End With
-            Listar()
+            Buscar()
             ' Column 0 is hidden, so column 1 of the same row becomes current again.
-            dgvListado.CurrentCell = dgvListado(1, NoRenglon)
+            If NoRenglon < dgvListado.Rows.Count Then
+                dgvListado.CurrentCell = dgvListado(1, NoRenglon)
+            End If
         End If
     End Sub
 

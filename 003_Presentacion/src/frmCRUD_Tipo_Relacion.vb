@@ -89,10 +89,12 @@ Public Class frmCRUD_Tipo_Relacion
             Dim Ent As Integer = dgvListado.SelectedCells(0).Value
             frmEditarTipoDeRelacion.Id_Entidad = Ent
             frmEditarTipoDeRelacion.ShowDialog()
-            Listar()
+            Buscar()
             ' Column 1 is used because column 0 is hidden, and a hidden cell cannot become the
-            ' current cell. The row index was taken before Listar reloaded the grid.
-            dgvListado.CurrentCell = dgvListado.Item(1, row)
+            ' current cell. The row index was taken before Buscar reloaded the grid.
+            If row < dgvListado.Rows.Count Then
+                dgvListado.CurrentCell = dgvListado.Item(1, row)
+            End If
         End If
     End Sub
 

@@ -84,10 +84,12 @@ Public Class frmCRUD_Uso_CFDI
                 .Id_Entidad = Entidad_ID
                 .ShowDialog()
             End With
-            Listar()
+            Buscar()
             ' Column 0 is hidden and cannot become the current cell, so column 1 of the same row
             ' index is selected again after the list is rebound.
-            dgvListado.CurrentCell = dgvListado(1, NoRenglon)
+            If NoRenglon < dgvListado.Rows.Count Then
+                dgvListado.CurrentCell = dgvListado(1, NoRenglon)
+            End If
         End If
     End Sub
 

@@ -145,9 +145,11 @@ Public Class frmFacturas
 
             Listar()
             ' Restores the row the user was on after the reload. Column 1 is used because column 0
-            ' is hidden and cannot be the current cell. The row index must still exist after the
-            ' reload.
-            Me.dgvListado.CurrentCell = Me.dgvListado(1, fila_actual)
+            ' is hidden and cannot be the current cell. The row is restored only if its index still
+            ' exists after the reload.
+            If fila_actual < Me.dgvListado.Rows.Count Then
+                Me.dgvListado.CurrentCell = Me.dgvListado(1, fila_actual)
+            End If
 
         End If
 
@@ -192,6 +194,9 @@ Public Class frmFacturas
                         ' Re-counts before listing so the label and the last-page button reflect
                         ' the deletion.
                         CalcularPaginasTotales()
+                        If PaginaActual > CantPaginas AndAlso CantPaginas > 0 Then
+                            PaginaActual = CantPaginas
+                        End If
                         Listar()
                     End If
                 End If
