@@ -73,6 +73,7 @@ Public Class frmEditarBanco
                 MsgBox("Registro actualizado", MsgBoxStyle.Information, "Actualización de datos.")
             Else
                 MsgBox("No se pudo actualizar el registro", MsgBoxStyle.Critical, "Error al actualizar datos.")
+                Exit Sub
             End If
         Else
             bExito = oNegocio.Insertar(oEntidad)
@@ -80,10 +81,11 @@ Public Class frmEditarBanco
                 MsgBox("Registro añadido", MsgBoxStyle.Information, "Actualización de datos.")
             Else
                 MsgBox("No se pudo añadir el registro", MsgBoxStyle.Critical, "Error al insertar datos.")
+                Exit Sub
             End If
         End If
-        ' The window is disposed whether or not the save worked, so typed values are lost after a
-        ' failure.
+        ' The window is disposed only when the save worked; after a failure it stays open with the
+        ' typed values.
         frmCRUD_Bancos.Select()
         Me.Dispose()
     End Sub

@@ -56,6 +56,7 @@ Public Class frmEditarCP
                 MsgBox("Registro actualizado", vbInformation, "Actualización de datos.")
             Else
                 MsgBox("No se pudo actualizar el registro", vbCritical, "Error al actualizar datos.")
+                Exit Sub
             End If
 
         Else
@@ -63,11 +64,12 @@ Public Class frmEditarCP
                 MsgBox("Registro añadido", vbInformation, "Actualización de datos.")
             Else
                 MsgBox("No se pudo añadir el registro", vbCritical, "Error al insertar datos.")
+                Exit Sub
             End If
 
         End If
 
-        ' This runs after a failed save too, so the form closes either way.
+        ' This runs only after a successful save; a failed save keeps the form open.
         frmCRUD_Bancos.Select()
         Me.Dispose()
 

@@ -77,6 +77,7 @@ Public Class frmEditarClaves_Productos_Servicios
                 MsgBox("Clave de producto o servicio actualizada.", MsgBoxStyle.Information, "Actualización de datos.")
             Else
                 MsgBox("Hubo un error al actualizar el catálogo de claves de productos o servicios.", MsgBoxStyle.Critical, "Actualización de datos.")
+                Exit Sub
             End If
         Else
             bExito = oNegocio.Insertar(oEntidad)
@@ -84,10 +85,10 @@ Public Class frmEditarClaves_Productos_Servicios
                 MsgBox("Clave de producto o servicio agregada a base de datos.", MsgBoxStyle.Information, "Añadir datos.")
             Else
                 MsgBox("Hubo un error al actualizar el catálogo de claves de productos o servicios.", MsgBoxStyle.Critical, "Error al añadir datos.")
+                Exit Sub
             End If
         End If
-        ' Disposed even after a failed save, so typed values are lost and this instance cannot be
-        ' shown again.
+        ' Disposed only after a successful save; a failed save keeps the typed values on screen.
         frmCRUD_Claves_Productos_Servicios.Select()
         Me.Dispose()
     End Sub

@@ -71,6 +71,7 @@ Public Class frmEditarClaves_Unidades_Medidas
                 MsgBox("Clave de unidad de medida actualizada.", MsgBoxStyle.Information, "Actualización de datos.")
             Else
                 MsgBox("Hubo un error al actualizar el catálogo de claves de unidades de medida.", MsgBoxStyle.Critical, "Actualización de datos.")
+                Exit Sub
             End If
         Else
             bExito = oNegocio.Insertar(oEntidad)
@@ -78,6 +79,7 @@ Public Class frmEditarClaves_Unidades_Medidas
                 MsgBox("Clave de unidad de medida agregada a base de datos.", MsgBoxStyle.Information, "Añadir datos.")
             Else
                 MsgBox("Hubo un error al actualizar el catálogo de claves de unidades de medida.", MsgBoxStyle.Critical, "Error al añadir datos.")
+                Exit Sub
             End If
         End If
         frmCRUD_Claves_Unidades_Medidas.Select()

@@ -168,24 +168,26 @@ Public Class frmEditarCliente
                 .Id_Uso_CFDI = Int(txtId_Uso_CFDI.Tag)
                 .Id_RegimenFiscal = Int(txtId_RegimenFiscal.Tag)
             End With
-            ' The form closes even when Actualizar or Insertar returns False. Only an exception
-            ' leaves it open, because the rethrow skips the Dispose.
+            ' The form closes only when Actualizar or Insertar succeeds. A failure or an exception
+            ' leaves it open, because Exit Sub skips the Dispose.
             If _Id_Parametro > 0 Then
                 If oNegocio.Actualizar(oEntidad) = True Then
                     MsgBox("Cliente actualizado.", MsgBoxStyle.Information, "Actualizar datos.")
                 Else
                     MsgBox("Hubo un error al actualizar la base de datos de clientes.", MsgBoxStyle.Critical, "Actualizar datos.")
+                    Exit Sub
                 End If
             Else
                 If oNegocio.Insertar(oEntidad) = True Then
                     MsgBox("Cliente registrado.", MsgBoxStyle.Information, "Agregar nuevos datos.")
                 Else
                     MsgBox("Hubo un error al insertar información en la base de datos de clientes.", MsgBoxStyle.Critical, "Actualizar datos.")
+                    Exit Sub
                 End If
             End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Error al escribir base de datos.")
-            Throw ex
+            Exit Sub
         End Try
         frmCRUD_Clientes.Select()
         Me.Dispose()

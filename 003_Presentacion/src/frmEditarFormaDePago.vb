@@ -75,6 +75,7 @@ Public Class frmEditarFormaDePago
                 MsgBox("Registro Actualizado !!.", vbInformation, "Actualización de datos.")
             Else
                 MsgBox("Hubo un error al actualizar el registro.", vbCritical, "Error al actualizar datos.")
+                Exit Sub
             End If
 
         Else
@@ -82,11 +83,12 @@ Public Class frmEditarFormaDePago
                 MsgBox("Registro Actualizado !!.", vbInformation, "Actualización de datos.")
             Else
                 MsgBox("Hubo un error al añadir el registro.", vbCritical, "Error de basede datos.")
+                Exit Sub
             End If
 
         End If
 
-        ' This runs after a failed save too, so the form closes either way.
+        ' This runs only after a successful save; a failed save keeps the form open.
         frmCRUD_FormasDePago.Select()
         Me.Dispose()
 

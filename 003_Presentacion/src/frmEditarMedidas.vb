@@ -60,6 +60,7 @@ Public Class frmEditarMedidas
 
             Else
                 MsgBox("No se pudo actualizar el registro", MsgBoxStyle.Critical, "Error al actualizar datos.")
+                Exit Sub
             End If
         Else
 
@@ -69,10 +70,11 @@ Public Class frmEditarMedidas
             Else
 
                 MsgBox("No se pudo añadir el registro", MsgBoxStyle.Critical, "Error al insertar datos.")
+                Exit Sub
             End If
 
         End If
-        ' Runs whether or not the save succeeded, so the dialog closes either way.
+        ' Runs only when the save succeeded; a failed save keeps the dialog open.
         frmCRUD_Medidas.Select()
         Me.Dispose()
 

@@ -69,17 +69,19 @@ Public Class frmEditarMeses
                 MsgBox("Registro actualizado!!", MsgBoxStyle.Information, "Actualización de datos.")
             Else
                 MsgBox("Hubo un error al actualizar el registro.", MsgBoxStyle.Critical, "Error al actualizar datos.")
+                Exit Sub
             End If
         Else
             If oNegocio.Insertar(oEntidad) = True Then
                 MsgBox("Registro actualizado!!", MsgBoxStyle.Information, "Actualización de datos.")
             Else
                 MsgBox("Hubo un error al añadir el registro.", MsgBoxStyle.Critical, "Error de basede datos.")
+                Exit Sub
             End If
 
         End If
 
-        ' Runs whether or not the save succeeded.
+        ' Runs only when the save succeeded.
         frmCRUD_Meses.Select()
         Me.Dispose()
 

@@ -61,16 +61,18 @@ Public Class frmEditarMetodoDePago
                 MsgBox("Registro Actualizado !!.", MsgBoxStyle.Information, "Actualización de datos.")
             Else
                 MsgBox("Hubo un error al actualizar el registro.", MsgBoxStyle.Critical, "Error al actualizar datos.")
+                Exit Sub
             End If
         Else
             If oNegocio.Insertar(oEntidad) Then
                 MsgBox("Registro Actualizado !!.", MsgBoxStyle.Information, "Actualización de datos.")
             Else
                 MsgBox("Hubo un error al añadir el registro.", MsgBoxStyle.Critical, "Error de basede datos.")
+                Exit Sub
             End If
         End If
 
-        ' Reached after both success and failure, so a failed save also closes the dialog.
+        ' Reached only after success; a failed save keeps the dialog open.
         frmCRUD_MetodosDePago.Select()
         Me.Dispose()
 

@@ -75,12 +75,14 @@ Public Class frmEditarMoneda
                 MsgBox("Registro Actualizado !!.", MsgBoxStyle.Information, "Actualización de datos.")
             Else
                 MsgBox("Hubo un error al actualizar el registro.", MsgBoxStyle.Critical, "Error al actualizar datos.")
+                Exit Sub
             End If
         Else
             If oNegocio.Insertar(oEntidad) Then
                 MsgBox("Registro Actualizado !!.", MsgBoxStyle.Information, "Actualización de datos.")
             Else
                 MsgBox("Hubo un error al añadir el registro.", MsgBoxStyle.Critical, "Error de basede datos.")
+                Exit Sub
             End If
 
 

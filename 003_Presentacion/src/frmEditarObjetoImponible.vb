@@ -87,19 +87,20 @@ Public Class frmEditarObjetoImponible
                 MsgBox("Registro actualizado", MsgBoxStyle.Information, "Actualización de datos.")
             Else
                 MsgBox("No se pudo actualizar el registro", MsgBoxStyle.Critical, "Error al actualizar datos.")
+                Exit Sub
             End If
         Else
             If oNegocio.Insertar(oEntidad) Then
                 MsgBox("Registro añadido", MsgBoxStyle.Information, "Actualización de datos.")
             Else
                 MsgBox("No se pudo añadir el registro", MsgBoxStyle.Critical, "Error al insertar datos.")
+                Exit Sub
             End If
         End If
 
         ' Retorna al formulario cargador
         frmCRUD_ObjetoImponible.Select()
-        ' The form closes whether or not the save succeeded; only the message tells the user
-        ' which.
+        ' The form closes only when the save succeeded; after a failure it stays open.
         Me.Dispose()
     End Sub
 

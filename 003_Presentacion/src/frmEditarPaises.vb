@@ -75,6 +75,7 @@ Public Class frmEditarPaises
                 MsgBox("Registro Actualizado !!.", vbInformation, "Actualización de datos.")
             Else
                 MsgBox("Hubo un error al actualizar el registro.", vbCritical, "Error al actualizar datos.")
+                Exit Sub
             End If
         Else
             ' Entidad a CREAR
@@ -82,11 +83,12 @@ Public Class frmEditarPaises
                 MsgBox("Registro Actualizado !!.", vbInformation, "Actualización de datos.")
             Else
                 MsgBox("Hubo un error al añadir el registro.", vbCritical, "Error de basede datos.")
+                Exit Sub
             End If
         End If
         ' Retorna al formulario cargador
         frmCRUD_Paises.Select()
-        ' Disposed after either branch, so a failed save also closes the form.
+        ' Disposed only after a successful save; a failed save keeps the form open.
         Me.Dispose()
 
     End Sub

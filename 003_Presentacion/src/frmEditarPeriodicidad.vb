@@ -60,18 +60,20 @@ Public Class frmEditarPeriodicidad
 
         End With
 
-        ' Same rule as on load; the window is disposed whatever the outcome.
+        ' Same rule as on load; the window is disposed only when the save succeeds.
         If Me.Id_Entidad > 0 Then
             If oNegocio.Actualizar(oEntidad) Then
                 MsgBox("Registro actualizado!!", vbInformation, "Actualización de datos.")
             Else
                 MsgBox("Hubo un error al actualizar el registro.", vbCritical, "Error al actualizar datos.")
+                Exit Sub
             End If
         Else
             If oNegocio.Insertar(oEntidad) Then
                 MsgBox("Registro actualizado!!", vbInformation, "Actualización de datos.")
             Else
                 MsgBox("Hubo un error al añadir el registro.", vbCritical, "Error de basede datos.")
+                Exit Sub
             End If
         End If
         frmCRUD_Uso_CFDI.Select()

@@ -63,12 +63,14 @@ Public Class frmEditarRegimenFiscal
                 MsgBox("Registro actualizado!!", vbInformation, "Actualización de datos.")
             Else
                 MsgBox("Hubo un error al actualizar el registro.", vbCritical, "Error al actualizar datos.")
+                Exit Sub
             End If
         Else
             If oNegocio.Insertar(oEntidad) Then
                 MsgBox("Registro actualizado!!", vbInformation, "Actualización de datos.")
             Else
                 MsgBox("Hubo un error al añadir el registro.", vbCritical, "Error de basede datos.")
+                Exit Sub
             End If
         End If
         frmCRUD_RegimenFiscal.Select()

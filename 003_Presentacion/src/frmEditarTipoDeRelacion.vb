@@ -57,6 +57,7 @@ Public Class frmEditarTipoDeRelacion
                 MsgBox("Registro actualizado!!", vbInformation, "Actualización de datos.")
             Else
                 MsgBox("Hubo un error al actualizar el registro.", vbCritical, "Error al actualizar datos.")
+                Exit Sub
             End If
         Else '-------------INSERT
             If oNegocio.Insertar(oEntidad) = True Then
@@ -64,9 +65,10 @@ Public Class frmEditarTipoDeRelacion
 
             Else
                 MsgBox("Hubo un error al añadir el registro.", vbCritical, "Error de basede datos.")
+                Exit Sub
             End If
         End If
-        ' Runs after failure too, so the dialog closes and typed values are lost.
+        ' Runs only after success; a failed save keeps the dialog open with the typed values.
         frmCRUD_Tipo_Relacion.Select()
         Me.Dispose()
     End Sub

@@ -76,16 +76,18 @@ Public Class frmEditarUso_CFDI
                 MsgBox("Registro Actualizado !!.", MsgBoxStyle.Information, "Actualización de datos.")
             Else
                 MsgBox("Hubo un error al actualizar el registro.", MsgBoxStyle.Critical, "Error al actualizar datos.")
+                Exit Sub
             End If
         Else ' hay que insertar
             If oNegocio.Insertar(oEntidad) Then
                 MsgBox("Registro Actualizado !!.", MsgBoxStyle.Information, "Actualización de datos.")
             Else
                 MsgBox("Hubo un error al añadir el registro.", MsgBoxStyle.Critical, "Error de basede datos.")
+                Exit Sub
             End If
         End If
 
-        ' Reached whether the save succeeded or failed, so the window closes either way.
+        ' Reached only when the save succeeded; a failed save keeps the window open.
         frmCRUD_Uso_CFDI.Select()
         Me.Dispose()
     End Sub
