@@ -71,7 +71,7 @@ Public Class frmVerComplementoPago
         ' shows no image.
         If File.Exists(RegEmisor.Logo) Then
             Dim fs As FileStream = New FileStream(RegEmisor.Logo, FileMode.Open, FileAccess.Read)
-            Dim buffer() As Byte = New Byte(CInt(fs.Length)) {}
+            Dim buffer() As Byte = New Byte(CInt(fs.Length) - 1) {}
             fs.Read(buffer, 0, CInt(fs.Length))
             fs.Close()
             fs = Nothing
@@ -228,7 +228,6 @@ Public Class frmVerComplementoPago
             Else
                 Try
                     Dim pdf As Byte()
-                    Dim archivonuevo As System.IO.FileStream
                     Dim mimeType As String = Nothing
                     Dim encoding As String = Nothing
                     Dim extension As String = Nothing
@@ -238,9 +237,10 @@ Public Class frmVerComplementoPago
                     ' used afterwards.
                     pdf = ReportViewer1.LocalReport.Render("PDF", Nothing, mimeType, encoding, extension, streamids, warnings)
                     ' FileMode.Create overwrites any existing file at PathArchivoPDF.
-                    archivonuevo = New System.IO.FileStream(PathArchivoPDF, IO.FileMode.Create)
-                    archivonuevo.Write(pdf, 0, pdf.Length) 'se escribe lo que tiene pdf en el archivo nuevo
-                    archivonuevo.Close()
+                    Using archivonuevo As New System.IO.FileStream(PathArchivoPDF, IO.FileMode.Create)
+                        archivonuevo.Write(pdf, 0, pdf.Length) 'se escribe lo que tiene pdf en el archivo nuevo
+                        archivonuevo.Close()
+                    End Using
 
                     System.Windows.Forms.Cursor.Current = Cursors.Default
                     If MostrarNotificaciones Then

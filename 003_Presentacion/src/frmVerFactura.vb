@@ -99,7 +99,7 @@ Public Class frmVerFactura
         Dim byteArrLogo() As Byte = Nothing
         If IO.File.Exists(_Emisor.Logo) Then
             Dim fs As New FileStream(_Emisor.Logo, FileMode.Open, FileAccess.Read)
-            Dim arrImagen(CInt(fs.Length)) As Byte
+            Dim arrImagen(CInt(fs.Length) - 1) As Byte
             fs.Read(arrImagen, 0, CInt(fs.Length))
             fs.Close()
             fs = Nothing
@@ -226,11 +226,11 @@ Public Class frmVerFactura
                 Try
                     bytes = ReportViewerFactura.LocalReport.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                     ' FileMode.Create overwrites any existing file at this path.
-                    Dim fs As New FileStream(PathArchivoPDF, FileMode.Create)
+                    Using fs As New FileStream(PathArchivoPDF, FileMode.Create)
 
-                    fs.Write(bytes, 0, bytes.Length)
-                    fs.Close()
-                    fs = Nothing
+                        fs.Write(bytes, 0, bytes.Length)
+                        fs.Close()
+                    End Using
 
                     If MostrarNotificaciones Then MsgBox("Archivo " + PathArchivoPDF + " creado con éxito.", MsgBoxStyle.Information, "Exportar a PDF")
                 Catch ex As Exception

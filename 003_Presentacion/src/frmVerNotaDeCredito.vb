@@ -51,7 +51,7 @@ Public Class frmVerNotaDeCredito
         ' The logo is optional; if the file is missing, ArrByteLogo stays Nothing.
         If File.Exists(EEmisor.Logo) Then
             Dim pathLogo As FileStream = New FileStream(EEmisor.Logo, FileMode.Open, FileAccess.Read)
-            Dim LogoArr(CInt(pathLogo.Length)) As Byte
+            Dim LogoArr(CInt(pathLogo.Length) - 1) As Byte
             pathLogo.Read(LogoArr, 0, CInt(pathLogo.Length))
             pathLogo.Close()
             pathLogo = Nothing
@@ -175,9 +175,10 @@ Public Class frmVerNotaDeCredito
 
                     Dim Bytes() As Byte = Me.ReportViewer1.LocalReport.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                     ' FileMode.Create overwrites any existing file at this path.
-                    Dim Stream As New FileStream(Me.PathArchivoPDF, FileMode.Create)
-                    Stream.Write(Bytes, 0, Bytes.Length)
-                    Stream.Close()
+                    Using Stream As New FileStream(Me.PathArchivoPDF, FileMode.Create)
+                        Stream.Write(Bytes, 0, Bytes.Length)
+                        Stream.Close()
+                    End Using
 
                     Cursor.Current = Cursors.Default
                     ' Success is reported only when notifications are on; errors are always shown.

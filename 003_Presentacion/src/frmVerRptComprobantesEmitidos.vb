@@ -60,12 +60,13 @@ Public Class frmVerRptComprobantesEmitidos
     ''' </summary>
     Private Function GetNombreArchivo() As String
 
-        Dim dia As String = Date.Now.Day.ToString
-        Dim mes As String = Date.Now.Month.ToString
-        Dim ano As String = Date.Now.Year.ToString
-        Dim hora As String = Date.Now.Hour.ToString
-        Dim minuto As String = Date.Now.Minute.ToString
-        Dim segundo As String = Date.Now.Second.ToString
+        Dim ahora As Date = Date.Now
+        Dim dia As String = ahora.Day.ToString
+        Dim mes As String = ahora.Month.ToString
+        Dim ano As String = ahora.Year.ToString
+        Dim hora As String = ahora.Hour.ToString
+        Dim minuto As String = ahora.Minute.ToString
+        Dim segundo As String = ahora.Second.ToString
 
         Dim FechaTexto = dia & "-" & mes & "-" & ano & "_Hora_" & hora & "_" & minuto & "_" & segundo
 
