@@ -2,8 +2,8 @@ Imports Datos
 Imports Entidades
 
 ''' <summary>
-''' Passes unit-of-measure key requests to D_Claves_Unidades_Medidas. Except for ExisteCodigo, each
-''' method shows any exception in a blocking MsgBox and returns Nothing or False instead of
+''' Passes unit-of-measure key requests to D_Claves_Unidades_Medidas. Each method shows any
+''' exception in a blocking MsgBox and returns Nothing or False (True in ExisteCodigo) instead of
 ''' throwing.
 ''' </summary>
 Public Class N_Claves_Unidades_Medidas
@@ -76,8 +76,8 @@ Public Class N_Claves_Unidades_Medidas
     End Function
 
     ''' <summary>
-    ''' No message on failure; False comes back either way, so it cannot tell a free code from an
-    ''' error. xid is forwarded unchanged, 0 when omitted.
+    ''' A failure shows its message and returns True, so an error is never taken for a free code.
+    ''' xid is forwarded unchanged, 0 when omitted.
     ''' </summary>
     Public Function ExisteCodigo(codigo As String, Optional xid As Integer = 0) As Boolean
         Try
@@ -85,7 +85,8 @@ Public Class N_Claves_Unidades_Medidas
             Dim r As Boolean = D.ExisteCodigo(codigo, xid)
             Return r
         Catch ex As Exception
-            Return False
+            MsgBox(ex.Message)
+            Return True
         End Try
     End Function
 

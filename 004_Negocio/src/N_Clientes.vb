@@ -2,9 +2,9 @@ Imports Datos
 Imports Entidades
 
 ''' <summary>
-''' Passes customer requests to D_Clientes. Except for ExisteCodigo, each method catches any
-''' exception, shows it in a blocking MsgBox and returns Nothing or False, so callers must check for
-''' those results.
+''' Passes customer requests to D_Clientes. Each method catches any exception, shows it in a
+''' blocking MsgBox and returns Nothing or False (ExisteCodigo returns True), so callers must check
+''' for those results.
 ''' </summary>
 Public Class N_Clientes
 
@@ -88,8 +88,8 @@ Public Class N_Clientes
     End Function
 
     ''' <summary>
-    ''' A failure is silent and returns False, the same result as an unused code. xid is forwarded
-    ''' unchanged and defaults to 0.
+    ''' A failure shows its message and returns True, so the code is treated as already in use. xid
+    ''' is forwarded unchanged and defaults to 0.
     ''' </summary>
     Public Function ExisteCodigo(codigo As String, Optional xid As Integer = 0) As Boolean
         Try
@@ -97,7 +97,8 @@ Public Class N_Clientes
             Dim r As Boolean = D.ExisteCodigo(codigo, xid)
             Return r
         Catch ex As Exception
-            Return False
+            MsgBox(ex.Message)
+            Return True
         End Try
     End Function
 

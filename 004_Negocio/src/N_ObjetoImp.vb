@@ -2,7 +2,7 @@ Imports Datos
 Imports Entidades
 
 ''' <summary>
-''' Passes tax object catalogue (c_ObjetoImp) requests to D_ObjetoImp. Errors are shown in a MsgBox and answered with Nothing or False.
+''' Passes tax object catalogue (c_ObjetoImp) requests to D_ObjetoImp. Errors are shown in a MsgBox and answered with Nothing or False (True in ExisteCodigo).
 ''' </summary>
 Public Class N_ObjetoImp
 
@@ -71,7 +71,8 @@ Public Class N_ObjetoImp
             Dim D As New D_ObjetoImp
             Return D.ExisteCodigo(codigo, xid)
         Catch ex As Exception
-            Return False
+            MsgBox(ex.Message)
+            Return True
         End Try
     End Function
 

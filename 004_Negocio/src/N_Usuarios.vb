@@ -85,8 +85,8 @@ Public Class N_Usuarios
             Return objcd.ExisteUsuario(Usuario, xid)
         Catch ex As Exception
             MsgBox(ex.Message)
-            ' An exception also yields False, the same answer as a name that was not found.
-            Return False
+            ' An exception yields True, so the name is treated as already taken.
+            Return True
         End Try
     End Function
 
