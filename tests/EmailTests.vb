@@ -1,7 +1,7 @@
 Imports System.Text.RegularExpressions
 
 ''' <summary>
-''' clsEmail (003_Presentacion/src/clsEmail.vb) through the local SMTP server
+''' clsEmail (Presentacion/src/clsEmail.vb) through the local SMTP server
 ''' of stubs/smtp on port 2525 of the host that the SMTP_Host setting of tests/App.config gives, with
 ''' STARTTLS under a certificate for that host that Mono trusts (cert-sync), as the README says.
 ''' </summary>

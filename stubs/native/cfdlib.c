@@ -1,5 +1,5 @@
 /*
- * Stand-in for CFDLib.dll, the native stamping engine that 004_Negocio/src/DLL_Integradora.vb
+ * Stand-in for CFDLib.dll, the native stamping engine that Negocio/src/DLL_Integradora.vb
  * calls through Declare; the original cannot be had. Built as libCFDLib.so and mapped for Mono
  * by Negocio.dll.config.
  *

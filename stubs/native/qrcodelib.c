@@ -1,5 +1,5 @@
 /*
- * Stand-in for QRCodeLib.dll, the native QR code library that 004_Negocio/src/DLL_Integradora.vb
+ * Stand-in for QRCodeLib.dll, the native QR code library that Negocio/src/DLL_Integradora.vb
  * calls through Declare (FastQRCode in CrearCBB); the original cannot be had. Built as
  * libQRCodeLib.so and mapped for Mono by Negocio.dll.config. The code is made by libqrencode
  * and written as a 24-bit BMP. FullQRCode and QRCodeLibVer are declared but never called, so
