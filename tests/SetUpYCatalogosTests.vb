@@ -3,7 +3,7 @@ Imports Negocio
 Imports PdfSharpCore.Drawing
 
 ''' <summary>
-''' The set-up and catalogue jobs (JOBS.md 4 to 12) through the classes their screens call, and the
+''' The set-up and catalogue jobs through the classes their screens call, and the
 ''' rules they rest on: RFC validation, unique codes, the default currency and PPD payment form
 ''' flags, folio numbering. The D_ level of each catalogue is in CatalogosTests.
 ''' </summary>
