@@ -125,14 +125,14 @@ Public Class D_Bancos
         Dim SQL As String = "SELECT Id, codigo, Banco FROM c_Bancos WHERE (Id = " + Id.ToString + ")"
         Try
             ' With no matching row, the Bancos object is returned as its constructor left it.
-            Dim dt = New Bancos
+            Dim Obj = New Bancos
             Using cmd As OleDbCommand = New OleDbCommand(SQL, ConexionBase)
                 cmd.CommandType = CommandType.Text
                 ConexionBase.Open()
                 Using dr As OleDbDataReader = cmd.ExecuteReader
                     If dr.HasRows Then
                         While dr.Read
-                            With dt
+                            With Obj
                                 .Id = CType(IIf(IsNumeric(dr("Id")), dr("Id"), 0), Integer)
                                 ' The SQL selects "codigo" while the reader asks for "Codigo"; the
                                 ' reader's column lookup falls back to a case-insensitive match,
@@ -145,7 +145,7 @@ Public Class D_Bancos
                 End Using
             End Using
             ConexionBase.Close()
-            Return dt
+            Return Obj
         Catch ex As Exception
             ConexionBase.Close()
             MsgBox(ex.Message)

@@ -306,7 +306,7 @@ Public Class D_Clientes
         Try
             _DML = "SELECT Count(Id) AS Cantidad FROM Facturas WHERE Id_Cliente = @Id_Cliente"
 
-            Dim Existe As Integer = 0
+            Dim CantidadFacturas As Integer = 0
             Using _Comando As New OleDbCommand(_DML, Me.ConexionBase)
                 _Comando.CommandType = CommandType.Text
 
@@ -317,7 +317,7 @@ Public Class D_Clientes
                 Using _Reader As OleDbDataReader = _Comando.ExecuteReader()
                     If _Reader.HasRows Then
                         While _Reader.Read()
-                            Existe = IIf(Not IsDBNull(_Reader("Cantidad")), _Reader("Cantidad"), "")
+                            CantidadFacturas = IIf(Not IsDBNull(_Reader("Cantidad")), _Reader("Cantidad"), "")
                         End While
                     End If
                 End Using
@@ -325,8 +325,8 @@ Public Class D_Clientes
             Me.ConexionBase.Close()
             ' The customer is refused, not deleted, while any invoice row references it, whatever
             ' that invoice's status.
-            If Existe > 0 Then
-                MessageBox.Show("El cliente tiene " & (Existe.ToString()) & " facturas registradas.", "No se puede borrar el registro.", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            If CantidadFacturas > 0 Then
+                MessageBox.Show("El cliente tiene " & (CantidadFacturas.ToString()) & " facturas registradas.", "No se puede borrar el registro.", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
             End If
         Catch ex As Exception

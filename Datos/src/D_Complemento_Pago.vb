@@ -52,8 +52,8 @@ Public Class D_Complemento_Pago
 
         ' Pagina is 1-based. Example: Pagina 3 with TamPagina 20 keeps row indexes 40 through 59.
         ' Pagina 0 or lower keeps nothing.
-        Dim RowCount As Integer = Pagina * TamPagina - TamPagina
-        Dim LastCount As Integer = Pagina * TamPagina - 1
+        Dim FilaInicio As Integer = Pagina * TamPagina - TamPagina
+        Dim FilaFin As Integer = Pagina * TamPagina - 1
         Dim RowIndex As Integer
         Dim DataReader As OleDbDataReader
         Dim DataTable As DataTable
@@ -72,7 +72,7 @@ Public Class D_Complemento_Pago
             ' table holds at most TamPagina rows.
             For Each Row As DataRow In DataTable.Rows
 
-                If RowIndex >= RowCount And RowIndex <= LastCount Then
+                If RowIndex >= FilaInicio And RowIndex <= FilaFin Then
                     'Row it's ok
                 Else
                     Row.Delete()
@@ -486,7 +486,7 @@ Public Class D_Complemento_Pago
         Dim xSql As String
 
         xSql = "SELECT MAX(ComplementoPagos_Detalles.Id) AS Max_ID FROM ComplementosPagos INNER JOIN ComplementoPagos_Detalles ON ComplementosPagos.Id = ComplementoPagos_Detalles.Id_ComplementoPago WHERE (((ComplementoPagos_Detalles.Id_Factura)=" & Id_Factura.ToString & ") And ((ComplementosPagos.status)='TIMBRADO'))"
-        Dim Cant As Integer = 0
+        Dim IdUltimoDetalle As Integer = 0
         Dim xSaldoInsoluto As Decimal = 0
 
         Try
@@ -495,10 +495,10 @@ Public Class D_Complemento_Pago
                 ConexionBase.Open()
                 Using dr As OleDbDataReader = comando.ExecuteReader
                     If dr.HasRows Then
-                        ' Cant keeps the highest matching line Id, that is, the latest line.
-                        ' MAX over no matching rows yields NULL, which becomes 0.
+                        ' IdUltimoDetalle keeps the highest matching line Id, that is, the latest
+                        ' line. MAX over no matching rows yields NULL, which becomes 0.
                         While dr.Read
-                            Cant = IIf(IsNumeric(dr.Item("Max_ID")), dr.Item("Max_ID"), 0)
+                            IdUltimoDetalle = IIf(IsNumeric(dr.Item("Max_ID")), dr.Item("Max_ID"), 0)
                         End While
                     End If
                 End Using
@@ -512,11 +512,11 @@ Public Class D_Complemento_Pago
             Return 0
         End Try
 
-        If Cant > 0 Then
+        If IdUltimoDetalle > 0 Then
             Dim D_ComplPago_Detalles As D_ComplementoPago_Detalles = New D_ComplementoPago_Detalles
             Dim ComplPago_Detalles As Entidades.ComplementoPago_Detalles
 
-            ComplPago_Detalles = D_ComplPago_Detalles.Cargar(Cant)
+            ComplPago_Detalles = D_ComplPago_Detalles.Cargar(IdUltimoDetalle)
             xSaldoInsoluto = ComplPago_Detalles.SaldoInsoluto
         End If
 
@@ -556,7 +556,7 @@ Public Class D_Complemento_Pago
         ' SUM over no matching rows yields NULL. IsNumeric rejects it below, so an invoice with no
         ' stamped payments returns 0.
         xSql = "SELECT SUM(ImporteCobrado) AS Cant FROM ComplementosPagos INNER JOIN ComplementoPagos_Detalles ON ComplementosPagos.Id = ComplementoPagos_Detalles.Id_ComplementoPago WHERE (((ComplementosPagos.status)='TIMBRADO') AND ((ComplementoPagos_Detalles.Id_Factura)=" & xId_Factura.ToString & "))"
-        Dim Cant As Decimal = 0
+        Dim TotalPagado As Decimal = 0
         Try
             Using comando As New OleDbCommand(xSql, ConexionBase)
                 comando.CommandType = CommandType.Text
@@ -564,13 +564,13 @@ Public Class D_Complemento_Pago
                 Using dr As OleDbDataReader = comando.ExecuteReader
                     If dr.HasRows Then
                         While dr.Read
-                            Cant = IIf(IsNumeric(dr.Item("Cant")), dr.Item("Cant"), 0)
+                            TotalPagado = IIf(IsNumeric(dr.Item("Cant")), dr.Item("Cant"), 0)
                         End While
                     End If
                 End Using
             End Using
             ConexionBase.Close()
-            Return Cant
+            Return TotalPagado
         Catch ex As Exception
             ConexionBase.Close()
             Throw ex

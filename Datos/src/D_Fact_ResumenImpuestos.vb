@@ -158,7 +158,7 @@ Public Class D_Fact_ResumenImpuestos
         Dim Cadena As String = "SELECT * FROM Fact_ResumenImpuestos WHERE (Id_Factura = " & xId_Factura.ToString & ")"
 
         Try
-            Dim Obj As New List(Of Fact_ResumenImpuestos)
+            Dim Lista As New List(Of Fact_ResumenImpuestos)
             Dim oleDbCommand1 = New OleDbCommand(Cadena, ConexionBase) With {
                 .CommandType = CommandType.Text
                 }
@@ -178,13 +178,13 @@ Public Class D_Fact_ResumenImpuestos
                             .Base = IIf(IsNumeric(drd.Item("Base")), drd.Item("Base"), 0)
                             .Total_Impuestos = IIf(IsNumeric(drd.Item("Total_Impuestos")), drd.Item("Total_Impuestos"), 0)
                         End With
-                        Obj.Add(X)
+                        Lista.Add(X)
                     End While
                 End If
             End Using
 
             ConexionBase.Close()
-            Return Obj
+            Return Lista
 
         Catch ex As Exception
             ConexionBase.Close()

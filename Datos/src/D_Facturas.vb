@@ -516,9 +516,9 @@ Public Class D_Facturas
             ' UBound is the element count minus one. Writing that many bytes drops the trailing
             ' zero added on store, so a 1001-byte value is written back as the original 1000
             ' bytes.
-            Dim i As Long = UBound(myData)
+            Dim xNumBytes As Long = UBound(myData)
             Dim SaveFile As New System.IO.FileStream(PathArchivo, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
-            SaveFile.Write(myData, 0, i)
+            SaveFile.Write(myData, 0, xNumBytes)
             SaveFile.Close()
             SaveFile = Nothing
             Return True
@@ -639,7 +639,7 @@ Public Class D_Facturas
         Dim id1 As Integer = 0
 
         Try
-            Dim objFacturas1 = New Factura()
+            Dim objFactura = New Factura()
             Using cmd As New OleDbCommand(strSql, ConexionBase)
                 cmd.CommandType = System.Data.CommandType.Text
                 cmd.Parameters.AddWithValue("@UUID", strUUID)
@@ -648,7 +648,7 @@ Public Class D_Facturas
                     If reader.HasRows Then
                         Dim d As Factura
                         While reader.Read()
-                            d = objFacturas1
+                            d = objFactura
                             d.Id = IIf(IsNumeric(reader("Id")), reader("Id"), 0)
                             id1 = d.Id
                             d.Id_Cliente = IIf(IsNumeric(reader("Id_Cliente")), reader("Id_Cliente"), 0)
@@ -688,7 +688,7 @@ Public Class D_Facturas
                 End Using
             End Using
             ConexionBase.Close()
-            Return objFacturas1
+            Return objFactura
 
         Catch ex As Exception
             ConexionBase.Close()
@@ -751,7 +751,7 @@ Public Class D_Facturas
         Dim Ids As New List(Of Integer)
 
         Try
-            Dim dtDatosNC As New D_NotasDeCredito()
+            Dim D_NC As New D_NotasDeCredito()
             Using cmd = New OleDbCommand(strSql, ConexionBase)
                 cmd.CommandType = CommandType.Text
                 ConexionBase.Open()
@@ -769,7 +769,7 @@ Public Class D_Facturas
 
             ConexionBase.Close()
             For Each Id In Ids
-                ListaNC.Add(dtDatosNC.Cargar(Id))
+                ListaNC.Add(D_NC.Cargar(Id))
             Next
 
             Return ListaNC
@@ -784,7 +784,7 @@ Public Class D_Facturas
         Dim Id As Integer
         Dim ListaREP As New List(Of Complemento_Pago)
         Dim Ids As New List(Of Integer)
-        Dim dt As New D_Complemento_Pago
+        Dim D_REP As New D_Complemento_Pago
         ' The join returns one row per detail line. A payment complement with several detail rows
         ' for this invoice is therefore loaded and added once for each of those rows.
         Dim strSql As String = "SELECT ComplementosPagos.Id FROM ComplementosPagos INNER JOIN ComplementoPagos_Detalles ON ComplementosPagos.Id = ComplementoPagos_Detalles.Id_ComplementoPago WHERE (ComplementoPagos_Detalles.Id_Factura=" + xId_Factura.ToString + ")"
@@ -807,7 +807,7 @@ Public Class D_Facturas
             ConexionBase.Close()
             ' The payment complements are loaded after the shared connection is closed.
             For Each Id In Ids
-                ListaREP.Add(dt.Cargar(Id))
+                ListaREP.Add(D_REP.Cargar(Id))
             Next
             Return ListaREP
 

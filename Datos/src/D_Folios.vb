@@ -14,14 +14,14 @@ Public Class D_Folios
     Public Function Cargar() As Folios
         Dim SQL As String = "SELECT UltimoFolioNotaDeVenta, UltimoFolioFactura, UltimoFolioNotaCredito, UltimoFolioComplementoPago, SerieNotaDeVenta, SerieFactura, SerieNotaCredito, SerieComplementoPago FROM Folios WHERE (Id=1)"
         Try
-            Dim dt = New Folios
+            Dim Obj = New Folios
             Using cmd As OleDbCommand = New OleDbCommand(SQL, ConexionBase)
                 cmd.CommandType = CommandType.Text
                 ConexionBase.Open()
                 Using dr As OleDbDataReader = cmd.ExecuteReader
                     If dr.HasRows Then
                         While dr.Read
-                            With dt
+                            With Obj
                                 ' A value that is not numeric, including DBNull, is read as 0, so
                                 ' an empty column behaves like "no folio used yet".
                                 .UltimoFolioNotaDeVenta = CType(IIf(IsNumeric(dr("UltimoFolioNotaDeVenta")), dr("UltimoFolioNotaDeVenta"), 0), Integer)
@@ -40,7 +40,7 @@ Public Class D_Folios
                 End Using
             End Using
             ConexionBase.Close()
-            Return dt
+            Return Obj
         Catch ex As Exception
             ConexionBase.Close()
             Throw (ex)

@@ -14,16 +14,16 @@ Public Class D_GestionSaldoCFDI
         Dim TotalNCs As Decimal = Me.Get_TotalEnNC(xId_Factura)
         Try
             Dim F As New D_Facturas
-            Dim x As Entidades.Factura = F.Cargar(xId_Factura)
+            Dim Factura As Entidades.Factura = F.Cargar(xId_Factura)
             ' Recorded Pagado is converted to pesos for comparison. For example, 100 at Cotizacion
             ' 20 gives 2000, and the invoice is written only when the stamped total differs.
-            Dim PagadoEnPesos = x.Pagado * x.Cotizacion
+            Dim PagadoEnPesos = Factura.Pagado * Factura.Cotizacion
             If (TotalNCs + Pagado) <> PagadoEnPesos Then
                 ' Written back in the invoice's currency, as Pagado is read above.
-                x.Pagado = (TotalNCs + Pagado) / x.Cotizacion
+                Factura.Pagado = (TotalNCs + Pagado) / Factura.Cotizacion
                 ' Example: Total 5000, credit notes 1000 and receipts 1500 give 3500.
-                x.Saldo = x.Total - x.Pagado
-                F.Actualizar(x, False)
+                Factura.Saldo = Factura.Total - Factura.Pagado
+                F.Actualizar(Factura, False)
             End If
             Return True
         Catch ex As Exception
@@ -35,7 +35,7 @@ Public Class D_GestionSaldoCFDI
         Dim SQL As String = "SELECT NotasDeCredito.Id_Factura, NotasDeCredito.Total *  NotasDeCredito.Cotizacion as " _
         & "TotalNC_EnPesos FROM NotasDeCredito WHERE (((NotasDeCredito.Id_Factura)=?) AND " _
         & "((NotasDeCredito.Status)='TIMBRADO'))"
-        Dim Pagos As Decimal
+        Dim TotalNC As Decimal
         Try
             If Me.ConexionBase.State = ConnectionState.Closed Then Me.ConexionBase.Open()
             Using Cmd As New OleDbCommand(SQL, Me.ConexionBase)
@@ -47,13 +47,13 @@ Public Class D_GestionSaldoCFDI
                         Do While Dr.Read
                             ' A non-numeric amount, such as one from a null Total or Cotizacion,
                             ' adds 0.
-                            Pagos = Pagos + IIf(IsNumeric(Dr("TotalNC_EnPesos")) = True, Dr("TotalNC_EnPesos"), 0)
+                            TotalNC = TotalNC + IIf(IsNumeric(Dr("TotalNC_EnPesos")) = True, Dr("TotalNC_EnPesos"), 0)
                         Loop
                     End If
                 End Using
             End Using
             If Me.ConexionBase.State = ConnectionState.Open Then Me.ConexionBase.Close()
-            Return Pagos
+            Return TotalNC
         Catch ex As Exception
             Me.ConexionBase.Close()
             MsgBox(ex.Message)

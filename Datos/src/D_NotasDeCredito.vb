@@ -461,8 +461,8 @@ Public Class D_NotasDeCredito
                 Using dr As OleDb.OleDbDataReader = cmd.ExecuteReader
                     If dr.HasRows Then
                         While dr.Read
-                            Dim lFactC As New Entidades.NotasDeCredito_Conceptos
-                            With lFactC
+                            Dim Concepto As New Entidades.NotasDeCredito_Conceptos
+                            With Concepto
                                 .Id = IIf(IsNumeric(dr("Id")), dr("Id"), 0)
                                 .Id_NotaDeCredito = IIf(IsNumeric(dr("Id_NotaDeCredito")), dr("Id_NotaDeCredito"), 0)
                                 .Codigo = IIf(Not IsDBNull(dr("Codigo")), dr("Codigo"), "")
@@ -496,7 +496,7 @@ Public Class D_NotasDeCredito
 
                             End With
 
-                            Lista.Add(lFactC)
+                            Lista.Add(Concepto)
 
                         End While
                     End If
@@ -531,15 +531,15 @@ Public Class D_NotasDeCredito
         Try
             ' The whole file is read into memory and sent as a single binary parameter.
             Dim fs As New System.IO.FileStream(PathArchivo, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-            Dim ArrBits(fs.Length) As Byte
-            fs.Read(ArrBits, 0, fs.Length)
+            Dim ArrBytes(fs.Length) As Byte
+            fs.Read(ArrBytes, 0, fs.Length)
             fs.Close()
 
             Using cmd As New OleDb.OleDbCommand(Consulta, Me.ConexionBase)
                 cmd.CommandType = CommandType.Text
                 ' The parameter name lacks the @ used in the SQL. This still binds because OleDb
                 ' matches parameters by position.
-                cmd.Parameters.AddWithValue("Archivo_XML", ArrBits)
+                cmd.Parameters.AddWithValue("Archivo_XML", ArrBytes)
                 Me.ConexionBase.Open()
                 cmd.ExecuteNonQuery()
             End Using
@@ -584,12 +584,12 @@ Public Class D_NotasDeCredito
             ' already been deleted.
             If ArrBytes Is Nothing Then Return False
 
-            Dim x As Long = UBound(ArrBytes)
+            Dim xNumBytes As Long = UBound(ArrBytes)
             Dim fs As New System.IO.FileStream(PathArchivo,
                                                System.IO.FileMode.OpenOrCreate,
                                                System.IO.FileAccess.Write)
 
-            fs.Write(ArrBytes, 0, x)
+            fs.Write(ArrBytes, 0, xNumBytes)
             fs.Close()
             fs = Nothing
 

@@ -10,16 +10,16 @@ Public Class D_Uso_CFDI
     Public Function Listar() As DataTable
         Dim Consulta As String = "SELECT Id, Codigo, Uso FROM c_Uso_CFDI ORDER BY Codigo, Uso"
         Try
-            Dim res As OleDbDataReader
+            Dim Dr As OleDbDataReader
             Using tabla As New DataTable
                 Using cmd As New OleDbCommand(Consulta, ConexionBase)
                     cmd.CommandType = CommandType.Text
                     ConexionBase.Open()
-                    res = cmd.ExecuteReader
+                    Dr = cmd.ExecuteReader
                 End Using
                 ' The reader needs the connection open while the table loads, so Close must come
                 ' after Load.
-                tabla.Load(res)
+                tabla.Load(Dr)
                 ConexionBase.Close()
                 Return tabla
             End Using
@@ -38,20 +38,20 @@ Public Class D_Uso_CFDI
                 cmd.CommandType = CommandType.Text
                 cmd.Parameters.AddWithValue("@Id", Id)
                 ConexionBase.Open()
-                Using res As OleDbDataReader = cmd.ExecuteReader
+                Using Dr As OleDbDataReader = cmd.ExecuteReader
                     ' If no row matches, the empty new object comes back with its default values,
                     ' never Nothing. If several rows match, the last one read wins.
-                    If res.HasRows Then
-                        Do While res.Read
+                    If Dr.HasRows Then
+                        Do While Dr.Read
                             With Obj
                                 ' A non-numeric or null Id, P_Fisica or P_Moral becomes 0, and a
                                 ' null text column becomes "".
-                                .Id = IIf(IsNumeric(res.Item("Id")), res.Item("Id"), 0)
-                                .Codigo = IIf(Not IsDBNull(res.Item("Codigo")), res.Item("Codigo"), "")
-                                .Uso = IIf(Not IsDBNull(res.Item("Uso")), res.Item("Uso"), "")
-                                .P_Fisica = IIf(IsNumeric(res.Item("P_Fisica")), res.Item("P_Fisica"), 0)
-                                .P_Moral = IIf(IsNumeric(res.Item("P_Moral")), res.Item("P_Moral"), 0)
-                                .Regimen_Receptor = IIf(Not IsDBNull(res.Item("Regimen_Receptor")), res.Item("Regimen_Receptor"), "")
+                                .Id = IIf(IsNumeric(Dr.Item("Id")), Dr.Item("Id"), 0)
+                                .Codigo = IIf(Not IsDBNull(Dr.Item("Codigo")), Dr.Item("Codigo"), "")
+                                .Uso = IIf(Not IsDBNull(Dr.Item("Uso")), Dr.Item("Uso"), "")
+                                .P_Fisica = IIf(IsNumeric(Dr.Item("P_Fisica")), Dr.Item("P_Fisica"), 0)
+                                .P_Moral = IIf(IsNumeric(Dr.Item("P_Moral")), Dr.Item("P_Moral"), 0)
+                                .Regimen_Receptor = IIf(Not IsDBNull(Dr.Item("Regimen_Receptor")), Dr.Item("Regimen_Receptor"), "")
                             End With
                         Loop
                     End If
@@ -74,18 +74,18 @@ Public Class D_Uso_CFDI
                 cmd.CommandType = CommandType.Text
                 cmd.Parameters.AddWithValue("@Codigo", codigo)
                 ConexionBase.Open()
-                Using res As OleDbDataReader = cmd.ExecuteReader
-                    If res.HasRows Then
-                        Do While res.Read
+                Using Dr As OleDbDataReader = cmd.ExecuteReader
+                    If Dr.HasRows Then
+                        Do While Dr.Read
                             With Obj
                                 ' Codigo is not assumed unique here. With duplicate codes, the
                                 ' fields of the last row read are kept.
-                                .Id = IIf(IsNumeric(res.Item("Id")), res.Item("Id"), 0)
-                                .Codigo = IIf(Not IsDBNull(res.Item("Codigo")), res.Item("Codigo"), "")
-                                .Uso = IIf(Not IsDBNull(res.Item("Uso")), res.Item("Uso"), "")
-                                .P_Fisica = IIf(IsNumeric(res.Item("P_Fisica")), res.Item("P_Fisica"), 0)
-                                .P_Moral = IIf(IsNumeric(res.Item("P_Moral")), res.Item("P_Moral"), 0)
-                                .Regimen_Receptor = IIf(Not IsDBNull(res.Item("Regimen_Receptor")), res.Item("Regimen_Receptor"), "")
+                                .Id = IIf(IsNumeric(Dr.Item("Id")), Dr.Item("Id"), 0)
+                                .Codigo = IIf(Not IsDBNull(Dr.Item("Codigo")), Dr.Item("Codigo"), "")
+                                .Uso = IIf(Not IsDBNull(Dr.Item("Uso")), Dr.Item("Uso"), "")
+                                .P_Fisica = IIf(IsNumeric(Dr.Item("P_Fisica")), Dr.Item("P_Fisica"), 0)
+                                .P_Moral = IIf(IsNumeric(Dr.Item("P_Moral")), Dr.Item("P_Moral"), 0)
+                                .Regimen_Receptor = IIf(Not IsDBNull(Dr.Item("Regimen_Receptor")), Dr.Item("Regimen_Receptor"), "")
                             End With
                         Loop
                     End If
@@ -104,7 +104,7 @@ Public Class D_Uso_CFDI
         Dim Consulta As String = "SELECT Id, Codigo, Uso FROM c_Uso_CFDI" &
                                  " Where (Codigo LIKE @Valor1) OR (Uso LIKE @Valor2) ORDER BY Codigo, Uso "
         Try
-            Dim res As OleDbDataReader
+            Dim Dr As OleDbDataReader
             Using tabla As New DataTable
                 Using cmd As New OleDbCommand(Consulta, ConexionBase)
                     cmd.CommandType = CommandType.Text
@@ -115,9 +115,9 @@ Public Class D_Uso_CFDI
                     cmd.Parameters.AddWithValue("@Valor1", "%" & valor & "%")
                     cmd.Parameters.AddWithValue("@Valor2", "%" & valor & "%")
                     ConexionBase.Open()
-                    res = cmd.ExecuteReader
+                    Dr = cmd.ExecuteReader
                 End Using
-                tabla.Load(res)
+                tabla.Load(Dr)
                 ConexionBase.Close()
                 Return tabla
             End Using
@@ -209,9 +209,9 @@ Public Class D_Uso_CFDI
                 cmd.Parameters.AddWithValue("@Codigo", codigo)
                 cmd.Parameters.AddWithValue("@id", xid)
                 ConexionBase.Open()
-                Using rrd As OleDbDataReader = cmd.ExecuteReader
-                    If rrd.HasRows = True Then
-                        Do While rrd.Read = True
+                Using Dr As OleDbDataReader = cmd.ExecuteReader
+                    If Dr.HasRows = True Then
+                        Do While Dr.Read = True
                             ' Any matching row makes the code count as taken.
                             res = True
                         Loop
