@@ -178,20 +178,20 @@ Public Class DLL_Integradora
     Public Function ConsultarSaldoTimbres() As String
         Dim N_Em As New N_Emisor
         Dim Dt_Em As Emisor = N_Em.Cargar
-        Dim strNombreArchInicial As String = Dt_Em.Path_Comprobantes_Timbrados & "\ConsultaSaldo.ini"
-        Dim strInicialString As String = Armar_String_ArchivoIni_SaldoTimbres()
-        Grabar_Archivo_Ini(strInicialString, strNombreArchInicial)
+        Dim strNombreArchIni As String = Dt_Em.Path_Comprobantes_Timbrados & "\ConsultaSaldo.ini"
+        Dim strStringArchIni As String = Armar_String_ArchivoIni_SaldoTimbres()
+        Grabar_Archivo_Ini(strStringArchIni, strNombreArchIni)
 
 
         Dim intErrCode As TError
-        intErrCode = ConsultaSaldo(strNombreArchInicial)
+        intErrCode = ConsultaSaldo(strNombreArchIni)
 
         Dim Res As String
 
         ' After a successful call the library has written the [Saldo] section into the same INI
         ' that was passed in.
         If intErrCode = TError.OK Then
-            Dim obj_Archivo_De_Salida As New Archivos_INI(strNombreArchInicial)
+            Dim obj_Archivo_De_Salida As New Archivos_INI(strNombreArchIni)
             ' A Datos value of "OK" means the counts are present. Any other value is the
             ' provider's message and is returned as is; an empty Datos returns an empty string.
             If obj_Archivo_De_Salida.GetString("Saldo", "Datos", "") = "OK" Then
@@ -310,17 +310,17 @@ Public Class DLL_Integradora
 
         ' This INI name is fixed, so two downloads running at once in the same folder would
         ' overwrite each other's input.
-        Dim strNombreArchInicial As String = Dt_Em.Path_Comprobantes_Timbrados & "\Acuse_Cancelacion_ECODEX.ini"
+        Dim strNombreArchIni As String = Dt_Em.Path_Comprobantes_Timbrados & "\Acuse_Cancelacion_ECODEX.ini"
 
         ' The output name embeds the UUID, so each cancelled document gets its own acknowledgement
         ' file, and a repeated download overwrites the earlier copy.
         Dim strNombreArchResp As String = Dt_Em.Path_Comprobantes_Timbrados & "\Acuse_de_Cancelacion_" & strUUID & ".XML"
 
 
-        Dim strInicialString As String = Armar_String_ArchivoIni_ECODEX_RecuperaAcuseCancelacion(strRFC, strUUID, strNombreArchResp)
+        Dim strStringArchIni As String = Armar_String_ArchivoIni_ECODEX_RecuperaAcuseCancelacion(strRFC, strUUID, strNombreArchResp)
         ' The INI is not deleted afterwards, whether the call succeeds or fails.
-        If Grabar_Archivo_Ini(strInicialString, strNombreArchInicial) Then
-            If RecuperaAcuseCancelacion(strNombreArchInicial) = TError.OK Then
+        If Grabar_Archivo_Ini(strStringArchIni, strNombreArchIni) Then
+            If RecuperaAcuseCancelacion(strNombreArchIni) = TError.OK Then
                 MsgBox("El Acuse de Cancelación del PAC ECODEX ha sido descargado en el archivo " & strNombreArchResp, MsgBoxStyle.Information, "Acuse de Cancelación registrado!")
                 Return True
             Else
@@ -1012,7 +1012,7 @@ Public Class DLL_Integradora
         Dim N_RegF As New N_RegimenFiscal
         Dim Dt_Fact As Factura = N_Fact.Cargar(xId_Factura)
         Dim Dt_Em As Emisor = N_Em.Cargar
-        Dim Dt_RegFEMen As Regimen_Fiscal = N_RegF.Cargar(Dt_Em.Id_RegimenFiscal)
+        Dim Dt_RegFEm As Regimen_Fiscal = N_RegF.Cargar(Dt_Em.Id_RegimenFiscal)
 
         'Datos necesarios para armar el ini
         Dim N_Fol As New N_Folios
@@ -1024,12 +1024,12 @@ Public Class DLL_Integradora
         ' on each call.
         strNombreArchRespuesta = strPathDestino & "\" & "Factura_" & N_Fol.Get_Serie_Facturas & N_Fol.SiguienteFactura.ToString & ".xml"
 
-        Dim Total_Iva_Retenido As Decimal = 0
+        Dim Total_Impuestos_Retenidos As Decimal = 0
         Dim Total_Iva_Trasladado As Decimal = 0
-        Dim Iva_16_Trasladado As Decimal = 0
+        Dim Total_Iva_Trasladado_Base As Decimal = 0
         Dim Total_ISR_Retenido_Base As Decimal = 0
         Dim Total_Iva_Retenido_Base As Decimal = 0
-        Dim Iva_16_Retenido As Decimal = 0
+        Dim Importe_Iva_Retenido As Decimal = 0
         Dim Total_ISR_Retenido As Decimal = 0
 
         Dim Contador As Integer = 0
@@ -1096,7 +1096,7 @@ Public Class DLL_Integradora
         stCadena += "[Emisor]" & vbNewLine
         stCadena += "Rfc=" & Dt_Em.RFC & vbNewLine
         stCadena += "Nombre=" & GetNombreEmisor() & vbNewLine
-        stCadena += "RegimenFiscal=" & Dt_RegFEMen.Codigo & vbNewLine
+        stCadena += "RegimenFiscal=" & Dt_RegFEm.Codigo & vbNewLine
 
         stCadena += vbNewLine
         stCadena += "[Receptor] " & vbNewLine
@@ -1142,9 +1142,9 @@ Public Class DLL_Integradora
                 Total_ISR_Retenido += cr.ISR_Retenido
                 stCadena += vbNewLine
 
-                ' Total_Iva_Retenido collects every retained amount, IVA and ISR alike, and
-                ' becomes TotalImpuestosRetenidos below.
-                Total_Iva_Retenido += cr.ISR_Retenido
+                ' Total_Impuestos_Retenidos collects every retained amount, IVA and ISR alike,
+                ' and becomes TotalImpuestosRetenidos below.
+                Total_Impuestos_Retenidos += cr.ISR_Retenido
             End If
             If cr.Traslada_IVA = False And cr.Retiene_IVA = True And cr.Retiene_ISR = False Then
                 stCadena += "RetencionBase1=" & cr.Base_IVA_Retenido.ToString & vbNewLine
@@ -1153,9 +1153,9 @@ Public Class DLL_Integradora
                 stCadena += "RetencionTipoFactor1=Tasa" & vbNewLine
                 stCadena += "RetencionTasaOCuota1=" & cr.Tasa_IVA_Retenido.ToString & vbNewLine
                 stCadena += "RetencionImporte1= " & cr.IVA_Retenido.ToString & vbNewLine
-                Iva_16_Retenido += cr.IVA_Retenido
+                Importe_Iva_Retenido += cr.IVA_Retenido
                 stCadena += vbNewLine
-                Total_Iva_Retenido += cr.IVA_Retenido
+                Total_Impuestos_Retenidos += cr.IVA_Retenido
             End If
             If cr.Traslada_IVA = False And cr.Retiene_IVA = True And cr.Retiene_ISR = True Then
                 stCadena += "RetencionBase1= " & cr.Base_IVA_Retenido.ToString & vbNewLine
@@ -1164,7 +1164,7 @@ Public Class DLL_Integradora
                 stCadena += "RetencionTipoFactor1=Tasa" & vbNewLine
                 stCadena += "RetencionTasaOCuota1=" & cr.Tasa_IVA_Retenido.ToString & vbNewLine
                 stCadena += "RetencionImporte1= " & cr.IVA_Retenido.ToString & vbNewLine
-                Iva_16_Retenido += cr.IVA_Retenido
+                Importe_Iva_Retenido += cr.IVA_Retenido
                 stCadena += vbNewLine
                 stCadena += "RetencionBase2= " & cr.Base_ISR_Retenido.ToString & vbNewLine
                 Total_ISR_Retenido_Base += cr.Base_ISR_Retenido
@@ -1174,13 +1174,13 @@ Public Class DLL_Integradora
                 stCadena += "RetencionImporte2= " & cr.ISR_Retenido.ToString & vbNewLine
                 Total_ISR_Retenido += cr.ISR_Retenido
                 stCadena += vbNewLine
-                Total_Iva_Retenido += cr.IVA_Retenido + cr.ISR_Retenido
+                Total_Impuestos_Retenidos += cr.IVA_Retenido + cr.ISR_Retenido
             End If
             If cr.Traslada_IVA = True And cr.Retiene_IVA = False And cr.Retiene_ISR = False Then
                 stCadena += "TrasladoBase1=" & cr.Base_IVA_Trasladado.ToString & vbNewLine
-                ' Iva_16_Trasladado adds the traslado base, not the tax, whatever the concept's
-                ' rate. The tax goes to Total_Iva_Trasladado.
-                Iva_16_Trasladado += cr.Base_IVA_Trasladado
+                ' Total_Iva_Trasladado_Base adds the traslado base, not the tax, whatever the
+                ' concept's rate. The tax goes to Total_Iva_Trasladado.
+                Total_Iva_Trasladado_Base += cr.Base_IVA_Trasladado
                 stCadena += "TrasladoImpuesto1=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota1=" & cr.Tasa_IVA_Trasladado.ToString & vbNewLine
@@ -1190,7 +1190,7 @@ Public Class DLL_Integradora
             End If
             If cr.Traslada_IVA = True And cr.Retiene_IVA = False And cr.Retiene_ISR = True Then
                 stCadena += "TrasladoBase1=" & cr.Base_IVA_Trasladado.ToString & vbNewLine
-                Iva_16_Trasladado += cr.Base_IVA_Trasladado
+                Total_Iva_Trasladado_Base += cr.Base_IVA_Trasladado
                 stCadena += "TrasladoImpuesto1=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota1=" & cr.Tasa_IVA_Trasladado.ToString & vbNewLine
@@ -1204,12 +1204,12 @@ Public Class DLL_Integradora
                 stCadena += "RetencionImporte1= " & cr.ISR_Retenido.ToString & vbNewLine
                 Total_ISR_Retenido += cr.ISR_Retenido
                 stCadena += vbNewLine
-                Total_Iva_Retenido += cr.ISR_Retenido
+                Total_Impuestos_Retenidos += cr.ISR_Retenido
                 Total_Iva_Trasladado += cr.IVA_Trasladado
             End If
             If cr.Traslada_IVA = True And cr.Retiene_IVA = True And cr.Retiene_ISR = False Then
                 stCadena += "TrasladoBase1=" & cr.Base_IVA_Trasladado.ToString & vbNewLine
-                Iva_16_Trasladado += cr.Base_IVA_Trasladado
+                Total_Iva_Trasladado_Base += cr.Base_IVA_Trasladado
                 stCadena += "TrasladoImpuesto1=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota1=" & cr.Tasa_IVA_Trasladado.ToString & vbNewLine
@@ -1221,14 +1221,14 @@ Public Class DLL_Integradora
                 stCadena += "RetencionTipoFactor1=Tasa" & vbNewLine
                 stCadena += "RetencionTasaOCuota1=" & cr.Tasa_IVA_Retenido.ToString & vbNewLine
                 stCadena += "RetencionImporte1= " & cr.IVA_Retenido.ToString & vbNewLine
-                Iva_16_Retenido += cr.IVA_Retenido
+                Importe_Iva_Retenido += cr.IVA_Retenido
                 stCadena += vbNewLine
-                Total_Iva_Retenido += cr.IVA_Retenido
+                Total_Impuestos_Retenidos += cr.IVA_Retenido
                 Total_Iva_Trasladado += cr.IVA_Trasladado
             End If
             If cr.Traslada_IVA = True And cr.Retiene_IVA = True And cr.Retiene_ISR = True Then
                 stCadena += "TrasladoBase1=" & cr.Base_IVA_Trasladado.ToString & vbNewLine
-                Iva_16_Trasladado += cr.Base_IVA_Trasladado
+                Total_Iva_Trasladado_Base += cr.Base_IVA_Trasladado
                 stCadena += "TrasladoImpuesto1=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota1=" & cr.Tasa_IVA_Trasladado.ToString & vbNewLine
@@ -1240,7 +1240,7 @@ Public Class DLL_Integradora
                 stCadena += "RetencionTipoFactor1=Tasa" & vbNewLine
                 stCadena += "RetencionTasaOCuota1=" & cr.Tasa_IVA_Retenido.ToString & vbNewLine
                 stCadena += "RetencionImporte1= " & cr.IVA_Retenido.ToString & vbNewLine
-                Iva_16_Retenido += cr.IVA_Retenido
+                Importe_Iva_Retenido += cr.IVA_Retenido
                 stCadena += vbNewLine
                 stCadena += "RetencionBase2= " & cr.Base_ISR_Retenido.ToString & vbNewLine
                 Total_ISR_Retenido_Base += cr.Base_ISR_Retenido
@@ -1250,7 +1250,7 @@ Public Class DLL_Integradora
                 stCadena += "RetencionImporte2= " & cr.ISR_Retenido.ToString & vbNewLine
                 Total_ISR_Retenido += cr.ISR_Retenido
                 stCadena += vbNewLine
-                Total_Iva_Retenido += cr.IVA_Retenido + cr.ISR_Retenido
+                Total_Impuestos_Retenidos += cr.IVA_Retenido + cr.ISR_Retenido
                 Total_Iva_Trasladado += cr.IVA_Trasladado
             End If
         Next
@@ -1258,13 +1258,13 @@ Public Class DLL_Integradora
 
         ' One of eight blocks is written, chosen by which of the three bases is positive. Each
         ' block writes its own [Impuestos] header; with no taxes the section has no keys.
-        If Iva_16_Trasladado = 0 And Total_Iva_Retenido_Base = 0 And Total_ISR_Retenido_Base = 0 Then
+        If Total_Iva_Trasladado_Base = 0 And Total_Iva_Retenido_Base = 0 And Total_ISR_Retenido_Base = 0 Then
             stCadena += "[Impuestos] " & vbNewLine
             stCadena += vbNewLine
         End If
-        If Iva_16_Trasladado = 0 And Total_Iva_Retenido_Base = 0 And Total_ISR_Retenido_Base > 0 Then
+        If Total_Iva_Trasladado_Base = 0 And Total_Iva_Retenido_Base = 0 And Total_ISR_Retenido_Base > 0 Then
             stCadena += "[Impuestos] " & vbNewLine
-            stCadena += "TotalImpuestosRetenidos=" & Math.Round(Total_Iva_Retenido, 2, MidpointRounding.ToEven).ToString & vbNewLine
+            stCadena += "TotalImpuestosRetenidos=" & Math.Round(Total_Impuestos_Retenidos, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
 
             stCadena += "RetencionBase1=" & Math.Round(Total_ISR_Retenido_Base, 2, MidpointRounding.ToEven).ToString & vbNewLine
@@ -1278,22 +1278,22 @@ Public Class DLL_Integradora
             stCadena += vbNewLine
 
         End If
-        If Iva_16_Trasladado = 0 And Total_Iva_Retenido_Base > 0 And Total_ISR_Retenido_Base = 0 Then
+        If Total_Iva_Trasladado_Base = 0 And Total_Iva_Retenido_Base > 0 And Total_ISR_Retenido_Base = 0 Then
             stCadena += "[Impuestos] " & vbNewLine
-            stCadena += "TotalImpuestosRetenidos=" & Math.Round(Total_Iva_Retenido, 2, MidpointRounding.ToEven).ToString & vbNewLine
+            stCadena += "TotalImpuestosRetenidos=" & Math.Round(Total_Impuestos_Retenidos, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
 
             stCadena += "RetencionBase1=" & Math.Round(Total_Iva_Retenido_Base, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += "RetencionImpuesto1=002" & vbNewLine
             stCadena += "RetencionTipoFactor1=Tasa" & vbNewLine
             stCadena += "RetencionTasaOCuota1=" & Dt_tcou.Retension_IVA.ToString & vbNewLine
-            stCadena += "RetencionImporte1=" & Math.Round(Iva_16_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "RetencionImporte1=" & Math.Round(Importe_Iva_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
             stCadena += vbNewLine
 
         End If
-        If Iva_16_Trasladado = 0 And Total_Iva_Retenido_Base > 0 And Total_ISR_Retenido_Base > 0 Then
+        If Total_Iva_Trasladado_Base = 0 And Total_Iva_Retenido_Base > 0 And Total_ISR_Retenido_Base > 0 Then
             stCadena += "[Impuestos] " & vbNewLine
-            stCadena += "TotalImpuestosRetenidos=" & Math.Round(Total_Iva_Retenido, 2, MidpointRounding.ToEven).ToString & vbNewLine
+            stCadena += "TotalImpuestosRetenidos=" & Math.Round(Total_Impuestos_Retenidos, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
 
             ' When both retentions exist, IVA is Retencion1 and ISR is Retencion2, the reverse of
@@ -1302,7 +1302,7 @@ Public Class DLL_Integradora
             stCadena += "RetencionImpuesto1=002" & vbNewLine
             stCadena += "RetencionTipoFactor1=Tasa" & vbNewLine
             stCadena += "RetencionTasaOCuota1=" & Dt_tcou.Retension_IVA.ToString & vbNewLine
-            stCadena += "RetencionImporte1=" & Math.Round(Iva_16_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "RetencionImporte1=" & Math.Round(Importe_Iva_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
             stCadena += vbNewLine
 
             stCadena += "RetencionBase2=" & Math.Round(Total_ISR_Retenido_Base, 2, MidpointRounding.ToEven).ToString & vbNewLine
@@ -1312,25 +1312,25 @@ Public Class DLL_Integradora
             stCadena += "RetencionImporte2=" & Math.Round(Total_ISR_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
             stCadena += vbNewLine
         End If
-        If Iva_16_Trasladado > 0 And Total_Iva_Retenido_Base = 0 And Total_ISR_Retenido_Base = 0 Then
+        If Total_Iva_Trasladado_Base > 0 And Total_Iva_Retenido_Base = 0 And Total_ISR_Retenido_Base = 0 Then
             stCadena += "[Impuestos] " & vbNewLine
             stCadena += "TotalImpuestosTrasladados=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
             stCadena += vbNewLine
 
-            stCadena += "TrasladoBase1=" & Math.Round(Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
+            stCadena += "TrasladoBase1=" & Math.Round(Total_Iva_Trasladado_Base, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += "TrasladoImpuesto1=002" & vbNewLine
             stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
             stCadena += "TrasladoTasaOCuota1=" & Dt_tcou.Traslado_IVA.ToString & vbNewLine
             stCadena += "TrasladoImporte1=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
             stCadena += vbNewLine
         End If
-        If Iva_16_Trasladado > 0 And Total_Iva_Retenido_Base = 0 And Total_ISR_Retenido_Base > 0 Then
+        If Total_Iva_Trasladado_Base > 0 And Total_Iva_Retenido_Base = 0 And Total_ISR_Retenido_Base > 0 Then
             stCadena += "[Impuestos] " & vbNewLine
             stCadena += "TotalImpuestosTrasladados=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
-            stCadena += "TotalImpuestosRetenidos=" & Math.Round(Total_Iva_Retenido, 2, MidpointRounding.ToEven).ToString & vbNewLine
+            stCadena += "TotalImpuestosRetenidos=" & Math.Round(Total_Impuestos_Retenidos, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
 
-            stCadena += "TrasladoBase1=" & Math.Round(Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
+            stCadena += "TrasladoBase1=" & Math.Round(Total_Iva_Trasladado_Base, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += "TrasladoImpuesto1=002" & vbNewLine
             stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
             stCadena += "TrasladoTasaOCuota1=" & Dt_tcou.Traslado_IVA.ToString & vbNewLine
@@ -1345,13 +1345,13 @@ Public Class DLL_Integradora
             stCadena += vbNewLine
 
         End If
-        If Iva_16_Trasladado > 0 And Total_Iva_Retenido_Base > 0 And Total_ISR_Retenido_Base = 0 Then
+        If Total_Iva_Trasladado_Base > 0 And Total_Iva_Retenido_Base > 0 And Total_ISR_Retenido_Base = 0 Then
             stCadena += "[Impuestos] " & vbNewLine
             stCadena += "TotalImpuestosTrasladados=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
-            stCadena += "TotalImpuestosRetenidos=" & Math.Round(Total_Iva_Retenido, 2).ToString & vbNewLine
+            stCadena += "TotalImpuestosRetenidos=" & Math.Round(Total_Impuestos_Retenidos, 2).ToString & vbNewLine
             stCadena += vbNewLine
 
-            stCadena += "TrasladoBase1=" & Math.Round(Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
+            stCadena += "TrasladoBase1=" & Math.Round(Total_Iva_Trasladado_Base, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += "TrasladoImpuesto1=002" & vbNewLine
             stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
             stCadena += "TrasladoTasaOCuota1=" & Dt_tcou.Traslado_IVA.ToString & vbNewLine
@@ -1362,17 +1362,17 @@ Public Class DLL_Integradora
             stCadena += "RetencionImpuesto1=002" & vbNewLine
             stCadena += "RetencionTipoFactor1=Tasa" & vbNewLine
             stCadena += "RetencionTasaOCuota1=" & Dt_tcou.Retension_IVA.ToString & vbNewLine
-            stCadena += "RetencionImporte1=" & Math.Round(Iva_16_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "RetencionImporte1=" & Math.Round(Importe_Iva_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
             stCadena += vbNewLine
 
         End If
-        If Iva_16_Trasladado > 0 And Total_Iva_Retenido_Base > 0 And Total_ISR_Retenido_Base > 0 Then
+        If Total_Iva_Trasladado_Base > 0 And Total_Iva_Retenido_Base > 0 And Total_ISR_Retenido_Base > 0 Then
             stCadena += "[Impuestos] " & vbNewLine
             stCadena += "TotalImpuestosTrasladados=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
-            stCadena += "TotalImpuestosRetenidos=" & Math.Round(Total_Iva_Retenido, 2, MidpointRounding.ToEven).ToString & vbNewLine
+            stCadena += "TotalImpuestosRetenidos=" & Math.Round(Total_Impuestos_Retenidos, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
 
-            stCadena += "TrasladoBase1=" & Math.Round(Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
+            stCadena += "TrasladoBase1=" & Math.Round(Total_Iva_Trasladado_Base, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += "TrasladoImpuesto1=002" & vbNewLine
             stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
             stCadena += "TrasladoTasaOCuota1=" & Dt_tcou.Traslado_IVA.ToString & vbNewLine
@@ -1383,7 +1383,7 @@ Public Class DLL_Integradora
             stCadena += "RetencionImpuesto1=002" & vbNewLine
             stCadena += "RetencionTipoFactor1=Tasa" & vbNewLine
             stCadena += "RetencionTasaOCuota1=" & Dt_tcou.Retension_IVA.ToString & vbNewLine
-            stCadena += "RetencionImporte1=" & Math.Round(Iva_16_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "RetencionImporte1=" & Math.Round(Importe_Iva_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
             stCadena += vbNewLine
 
             stCadena += "RetencionBase2=" & Math.Round(Total_ISR_Retenido_Base, 2, MidpointRounding.ToEven).ToString & vbNewLine
@@ -1412,7 +1412,7 @@ Public Class DLL_Integradora
         Dim Dt_Em As Emisor = N_Em.Cargar
         Dim Dt_Rec As Clientes = N_Rec.Cargar(Dt_Fact.Id_Cliente)
 
-        Dim Dt_RegFEMen As Regimen_Fiscal = N_RegF.Cargar(Dt_Em.Id_RegimenFiscal)
+        Dim Dt_RegFEm As Regimen_Fiscal = N_RegF.Cargar(Dt_Em.Id_RegimenFiscal)
         Dim Dt_RegFReceptor As Regimen_Fiscal = N_RegF.Cargar(Dt_Rec.Id_RegimenFiscal)
 
 
@@ -1423,16 +1423,16 @@ Public Class DLL_Integradora
         ' get the same number.
         strNombreArchRespuesta = strPathDestino & "\" & "Factura_" & N_Fol.Get_Serie_Facturas & N_Fol.SiguienteFactura.ToString & ".xml"
 
-        Dim Total_IVA_Retenido As Decimal = 0
+        Dim Total_Impuestos_Retenidos As Decimal = 0
         Dim Total_Iva_Trasladado As Decimal = 0
-        Dim Iva_16_Trasladado As Decimal = 0
-        Dim Iva_8_Trasladado As Decimal = 0
-        Dim Iva_Exento_Trasladado As Decimal = 0
-        Dim Total_Iva_16_Trasladado As Decimal = 0
-        Dim Total_Iva_8_Trasladado As Decimal = 0
+        Dim Base_Iva_16_Trasladado As Decimal = 0
+        Dim Base_Iva_8_Trasladado As Decimal = 0
+        Dim Base_Iva_0_Trasladado As Decimal = 0
+        Dim Importe_Iva_16_Trasladado As Decimal = 0
+        Dim Importe_Iva_8_Trasladado As Decimal = 0
         Dim TotalIsrRetenido_Base As Decimal = 0
         Dim Iva_Retenido_Base As Decimal = 0
-        Dim Iva_16_Retenido As Decimal = 0
+        Dim Importe_Iva_Retenido As Decimal = 0
         Dim TotalIsrRetenido As Decimal = 0
 
 
@@ -1490,24 +1490,24 @@ Public Class DLL_Integradora
         'SECCION DE RELACIONES (Tipos de relacion y UUIDs)
         stCadena += vbNewLine
         'OBTENEMOS UNA LISTA DE TODAS LAS RELACIONES QUE TIENE LA FACTURA....Y PARA CADA UNA SE ARMA UNA SECION
-        Dim N_dtRelaciones As New N_Facturas_Relaciones
+        Dim N_Relaciones As New N_Facturas_Relaciones
         ' Each relation row becomes CFDIRelacionados{n}TipoRelacion, and each of its UUIDs becomes
         ' CFDIRelacionados{n}CfdiRelacionado{m}, both counted from 1. For example, a second
         ' relation with two UUIDs writes CFDIRelacionados2CfdiRelacionado1 and
         ' CFDIRelacionados2CfdiRelacionado2. With no rows, nothing is written.
-        Dim dtRela As DataTable = N_dtRelaciones.Get_ListaDeRelacionesDeFactura(xId_Factura)
+        Dim dtRela As DataTable = N_Relaciones.Get_ListaDeRelacionesDeFactura(xId_Factura)
         Dim contador_de_relaciones As Integer = 0
         For Each dr As DataRow In dtRela.Rows
             contador_de_relaciones += 1
 
             stCadena += "CFDIRelacionados" & contador_de_relaciones.ToString & "TipoRelacion=" & dr("TipoRelacion") & vbNewLine
             'Aqui itero sobre el DataTable de UUIDs de cada relacion...
-            Dim dt As DataTable = N_dtRelaciones.Get_UUIDsDeUnaRelacion(dr("Id"))
-            Dim R2 As Integer = 0
-            For Each UU As DataRow In dt.Rows
-                R2 += 1
+            Dim dt As DataTable = N_Relaciones.Get_UUIDsDeUnaRelacion(dr("Id"))
+            Dim contador_de_uuids As Integer = 0
+            For Each drUUID As DataRow In dt.Rows
+                contador_de_uuids += 1
 
-                stCadena += "CFDIRelacionados" & contador_de_relaciones.ToString & "CfdiRelacionado" & R2.ToString & "=" & UU("UUID") & vbNewLine
+                stCadena += "CFDIRelacionados" & contador_de_relaciones.ToString & "CfdiRelacionado" & contador_de_uuids.ToString & "=" & drUUID("UUID") & vbNewLine
             Next
 
 
@@ -1518,7 +1518,7 @@ Public Class DLL_Integradora
         stCadena += "[Emisor]" & vbNewLine
         stCadena += "Rfc=" & Dt_Em.RFC & vbNewLine
         stCadena += "Nombre=" & Dt_Em.Nombre & vbNewLine
-        stCadena += "RegimenFiscal=" & Dt_RegFEMen.Codigo & vbNewLine
+        stCadena += "RegimenFiscal=" & Dt_RegFEm.Codigo & vbNewLine
 
         stCadena += vbNewLine
         'Preparo el nomb`re del receptor para soportar comillas dobles si las hubiere
@@ -1561,7 +1561,7 @@ Public Class DLL_Integradora
             stCadena += vbNewLine
             ' The flag split is the same as in the other builders. Inside each traslado branch the
             ' lines are further split by rate; 0% lines write a fixed zero amount and add only
-            ' their base to Iva_Exento_Trasladado.
+            ' their base to Base_Iva_0_Trasladado.
             If cr.Traslada_IVA = False And cr.Retiene_IVA = False And cr.Retiene_ISR = True Then
                 stCadena += "RetencionBase1= " & cr.Base_ISR_Retenido.ToString & vbNewLine
                 stCadena += "RetencionImpuesto1=001" & vbNewLine
@@ -1572,9 +1572,9 @@ Public Class DLL_Integradora
                 stCadena += vbNewLine
                 TotalIsrRetenido_Base += cr.Base_ISR_Retenido
                 TotalIsrRetenido += cr.ISR_Retenido
-                ' Total_IVA_Retenido collects both IVA and ISR retentions and feeds
+                ' Total_Impuestos_Retenidos collects both IVA and ISR retentions and feeds
                 ' TotalImpuestosRetenidos.
-                Total_IVA_Retenido += cr.ISR_Retenido
+                Total_Impuestos_Retenidos += cr.ISR_Retenido
             End If
             If cr.Traslada_IVA = False And cr.Retiene_IVA = True And cr.Retiene_ISR = False Then
                 stCadena += "RetencionBase1=" & cr.Base_IVA_Retenido.ToString & vbNewLine
@@ -1584,9 +1584,9 @@ Public Class DLL_Integradora
                 stCadena += "RetencionTasaOCuota1=" & cr.Tasa_IVA_Retenido.ToString & vbNewLine
                 stCadena += "RetencionImporte1= " & Math.Round(cr.IVA_Retenido, 2) & vbNewLine
                 stCadena += vbNewLine
-                Iva_16_Retenido += cr.IVA_Retenido
+                Importe_Iva_Retenido += cr.IVA_Retenido
                 Iva_Retenido_Base += cr.Base_IVA_Retenido
-                Total_IVA_Retenido += cr.IVA_Retenido
+                Total_Impuestos_Retenidos += cr.IVA_Retenido
             End If
             If cr.Traslada_IVA = False And cr.Retiene_IVA = True And cr.Retiene_ISR = True Then
                 stCadena += "RetencionBase1= " & cr.Base_IVA_Retenido.ToString & vbNewLine
@@ -1597,7 +1597,7 @@ Public Class DLL_Integradora
                 stCadena += "RetencionImporte1= " & Math.Round(cr.IVA_Retenido, 2) & vbNewLine
                 stCadena += vbNewLine
                 Iva_Retenido_Base += cr.Base_IVA_Retenido
-                Iva_16_Retenido += cr.IVA_Retenido
+                Importe_Iva_Retenido += cr.IVA_Retenido
                 stCadena += "RetencionBase2= " & cr.Base_ISR_Retenido.ToString & vbNewLine
                 stCadena += "RetencionImpuesto2=001" & vbNewLine
 
@@ -1607,7 +1607,7 @@ Public Class DLL_Integradora
                 stCadena += vbNewLine
                 TotalIsrRetenido_Base += cr.Base_ISR_Retenido
                 TotalIsrRetenido += cr.ISR_Retenido
-                Total_IVA_Retenido += cr.IVA_Retenido + cr.ISR_Retenido
+                Total_Impuestos_Retenidos += cr.IVA_Retenido + cr.ISR_Retenido
             End If
             If cr.Traslada_IVA = True And cr.Retiene_IVA = False And cr.Retiene_ISR = False Then
                 ' Rate tests are exact: 0.16 and 0.160000 match, but 0.1600001 matches none of the
@@ -1620,8 +1620,8 @@ Public Class DLL_Integradora
                     stCadena += "TrasladoTasaOCuota1=" & "0.160000" & vbNewLine
                     stCadena += "TrasladoImporte1=" & Math.Round(cr.IVA_Trasladado, 2) & vbNewLine
                     stCadena += vbNewLine
-                    Iva_16_Trasladado += cr.Base_IVA_Trasladado
-                    Total_Iva_16_Trasladado += cr.IVA_Trasladado
+                    Base_Iva_16_Trasladado += cr.Base_IVA_Trasladado
+                    Importe_Iva_16_Trasladado += cr.IVA_Trasladado
                 End If
 
                 If cr.Tasa_IVA_Trasladado = 0.08 Then
@@ -1631,8 +1631,8 @@ Public Class DLL_Integradora
                     stCadena += "TrasladoTasaOCuota1=" & "0.080000" & vbNewLine
                     stCadena += "TrasladoImporte1=" & Math.Round(cr.IVA_Trasladado, 2) & vbNewLine
                     stCadena += vbNewLine
-                    Iva_8_Trasladado += cr.Base_IVA_Trasladado
-                    Total_Iva_8_Trasladado += cr.IVA_Trasladado
+                    Base_Iva_8_Trasladado += cr.Base_IVA_Trasladado
+                    Importe_Iva_8_Trasladado += cr.IVA_Trasladado
                 End If
                 If cr.Tasa_IVA_Trasladado = 0 Then
                     stCadena += "TrasladoBase1=" & cr.Base_IVA_Trasladado.ToString & vbNewLine
@@ -1641,7 +1641,7 @@ Public Class DLL_Integradora
                     stCadena += "TrasladoTasaOCuota1=" & "0.000000" & vbNewLine
                     stCadena += "TrasladoImporte1=0" & vbNewLine
                     stCadena += vbNewLine
-                    Iva_Exento_Trasladado += cr.Base_IVA_Trasladado
+                    Base_Iva_0_Trasladado += cr.Base_IVA_Trasladado
                 End If
                 Total_Iva_Trasladado += cr.IVA_Trasladado
             End If
@@ -1653,8 +1653,8 @@ Public Class DLL_Integradora
                     stCadena += "TrasladoTasaOCuota1=" & "0.160000" & vbNewLine
                     stCadena += "TrasladoImporte1=" & Math.Round(cr.IVA_Trasladado, 2) & vbNewLine
                     stCadena += vbNewLine
-                    Iva_16_Trasladado += cr.Base_IVA_Trasladado
-                    Total_Iva_16_Trasladado += cr.IVA_Trasladado
+                    Base_Iva_16_Trasladado += cr.Base_IVA_Trasladado
+                    Importe_Iva_16_Trasladado += cr.IVA_Trasladado
                 End If
 
                 If cr.Tasa_IVA_Trasladado = 0.08 Then
@@ -1664,8 +1664,8 @@ Public Class DLL_Integradora
                     stCadena += "TrasladoTasaOCuota1=" & "0.080000" & vbNewLine
                     stCadena += "TrasladoImporte1=" & Math.Round(cr.IVA_Trasladado, 2) & vbNewLine
                     stCadena += vbNewLine
-                    Iva_8_Trasladado += cr.Base_IVA_Trasladado
-                    Total_Iva_8_Trasladado += cr.IVA_Trasladado
+                    Base_Iva_8_Trasladado += cr.Base_IVA_Trasladado
+                    Importe_Iva_8_Trasladado += cr.IVA_Trasladado
                 End If
 
                 If cr.Tasa_IVA_Trasladado = 0 Then
@@ -1675,7 +1675,7 @@ Public Class DLL_Integradora
                     stCadena += "TrasladoTasaOCuota1=" & "0.0000" & vbNewLine
                     stCadena += "TrasladoImporte1=0" & vbNewLine
                     stCadena += vbNewLine
-                    Iva_Exento_Trasladado += cr.Base_IVA_Trasladado
+                    Base_Iva_0_Trasladado += cr.Base_IVA_Trasladado
                 End If
                 Total_Iva_Trasladado += cr.IVA_Trasladado
 
@@ -1688,7 +1688,7 @@ Public Class DLL_Integradora
                 stCadena += vbNewLine
                 TotalIsrRetenido_Base += cr.Base_ISR_Retenido
                 TotalIsrRetenido += cr.ISR_Retenido
-                Total_IVA_Retenido += cr.ISR_Retenido
+                Total_Impuestos_Retenidos += cr.ISR_Retenido
             End If
             If cr.Traslada_IVA = True And cr.Retiene_IVA = True And cr.Retiene_ISR = False Then
                 If cr.Tasa_IVA_Trasladado = 0.16 Then
@@ -1698,8 +1698,8 @@ Public Class DLL_Integradora
                     stCadena += "TrasladoTasaOCuota1=" & "0.160000" & vbNewLine
                     stCadena += "TrasladoImporte1=" & Math.Round(cr.IVA_Trasladado, 2) & vbNewLine
                     stCadena += vbNewLine
-                    Iva_16_Trasladado += cr.Base_IVA_Trasladado
-                    Total_Iva_16_Trasladado += cr.IVA_Trasladado
+                    Base_Iva_16_Trasladado += cr.Base_IVA_Trasladado
+                    Importe_Iva_16_Trasladado += cr.IVA_Trasladado
                 End If
 
                 If cr.Tasa_IVA_Trasladado = 0.08 Then
@@ -1709,8 +1709,8 @@ Public Class DLL_Integradora
                     stCadena += "TrasladoTasaOCuota1=" & "0.080000" & vbNewLine
                     stCadena += "TrasladoImporte1=" & Math.Round(cr.IVA_Trasladado, 2) & vbNewLine
                     stCadena += vbNewLine
-                    Iva_8_Trasladado += cr.Base_IVA_Trasladado
-                    Total_Iva_8_Trasladado += cr.IVA_Trasladado
+                    Base_Iva_8_Trasladado += cr.Base_IVA_Trasladado
+                    Importe_Iva_8_Trasladado += cr.IVA_Trasladado
                 End If
                 If cr.Tasa_IVA_Trasladado = 0 Then
                     stCadena += "TrasladoBase1=" & cr.Base_IVA_Trasladado.ToString & vbNewLine
@@ -1719,7 +1719,7 @@ Public Class DLL_Integradora
                     stCadena += "TrasladoTasaOCuota1=" & "0.000000" & vbNewLine
                     stCadena += "TrasladoImporte1=0" & vbNewLine
                     stCadena += vbNewLine
-                    Iva_Exento_Trasladado += cr.Base_IVA_Trasladado
+                    Base_Iva_0_Trasladado += cr.Base_IVA_Trasladado
                 End If
                 stCadena += "RetencionBase1= " & cr.Base_IVA_Retenido.ToString & vbNewLine
                 stCadena += "RetencionImpuesto1=002" & vbNewLine
@@ -1729,10 +1729,10 @@ Public Class DLL_Integradora
                 stCadena += "RetencionImporte1= " & Math.Round(cr.IVA_Retenido, 2) & vbNewLine
                 stCadena += vbNewLine
 
-                Total_IVA_Retenido += cr.IVA_Retenido
+                Total_Impuestos_Retenidos += cr.IVA_Retenido
                 Total_Iva_Trasladado += cr.IVA_Trasladado
                 Iva_Retenido_Base += cr.Base_IVA_Retenido
-                Iva_16_Retenido += cr.IVA_Retenido
+                Importe_Iva_Retenido += cr.IVA_Retenido
             End If
             If cr.Traslada_IVA = True And cr.Retiene_IVA = True And cr.Retiene_ISR = True Then
                 If cr.Tasa_IVA_Trasladado = 0.16 Then
@@ -1742,8 +1742,8 @@ Public Class DLL_Integradora
                     stCadena += "TrasladoTasaOCuota1=" & "0.160000" & vbNewLine
                     stCadena += "TrasladoImporte1=" & Math.Round(cr.IVA_Trasladado, 2) & vbNewLine
                     stCadena += vbNewLine
-                    Iva_16_Trasladado += cr.Base_IVA_Trasladado
-                    Total_Iva_16_Trasladado += cr.IVA_Trasladado
+                    Base_Iva_16_Trasladado += cr.Base_IVA_Trasladado
+                    Importe_Iva_16_Trasladado += cr.IVA_Trasladado
                 End If
 
                 If cr.Tasa_IVA_Trasladado = 0.08 Then
@@ -1753,8 +1753,8 @@ Public Class DLL_Integradora
                     stCadena += "TrasladoTasaOCuota1=" & "0.080000" & vbNewLine
                     stCadena += "TrasladoImporte1=" & Math.Round(cr.IVA_Trasladado, 2) & vbNewLine
                     stCadena += vbNewLine
-                    Iva_8_Trasladado += cr.Base_IVA_Trasladado
-                    Total_Iva_8_Trasladado += cr.IVA_Trasladado
+                    Base_Iva_8_Trasladado += cr.Base_IVA_Trasladado
+                    Importe_Iva_8_Trasladado += cr.IVA_Trasladado
                 End If
                 If cr.Tasa_IVA_Trasladado = 0 Then
                     stCadena += "TrasladoBase1=" & cr.Base_IVA_Trasladado.ToString & vbNewLine
@@ -1763,7 +1763,7 @@ Public Class DLL_Integradora
                     stCadena += "TrasladoTasaOCuota1=" & "0.000000" & vbNewLine
                     stCadena += "TrasladoImporte1=0" & vbNewLine
                     stCadena += vbNewLine
-                    Iva_Exento_Trasladado += cr.Base_IVA_Trasladado
+                    Base_Iva_0_Trasladado += cr.Base_IVA_Trasladado
                 End If
                 stCadena += "RetencionBase1= " & cr.Base_IVA_Retenido.ToString & vbNewLine
                 stCadena += "RetencionImpuesto1=002" & vbNewLine
@@ -1771,7 +1771,7 @@ Public Class DLL_Integradora
                 stCadena += "RetencionTipoFactor1=Tasa" & vbNewLine
                 stCadena += "RetencionTasaOCuota1=" & cr.Tasa_IVA_Retenido.ToString & vbNewLine
                 stCadena += "RetencionImporte1= " & Math.Round(cr.IVA_Retenido, 2) & vbNewLine
-                Iva_16_Retenido += cr.IVA_Retenido
+                Importe_Iva_Retenido += cr.IVA_Retenido
                 Iva_Retenido_Base += cr.Base_IVA_Retenido
                 stCadena += vbNewLine
                 stCadena += "RetencionBase2= " & cr.Base_ISR_Retenido.ToString & vbNewLine
@@ -1783,7 +1783,7 @@ Public Class DLL_Integradora
                 stCadena += vbNewLine
                 TotalIsrRetenido_Base += cr.Base_ISR_Retenido
                 TotalIsrRetenido += cr.ISR_Retenido
-                Total_IVA_Retenido += cr.IVA_Retenido + cr.ISR_Retenido
+                Total_Impuestos_Retenidos += cr.IVA_Retenido + cr.ISR_Retenido
                 Total_Iva_Trasladado += cr.IVA_Trasladado
             End If
             If cr.IVA_Exento = True And cr.Retiene_ISR = True Then
@@ -1803,7 +1803,7 @@ Public Class DLL_Integradora
         ' amount is positive, otherwise in the Else branch below. The section is therefore always
         ' present, even with no taxes.
         Dim Secc_impuestos_ya_escrito As Boolean = False
-        If Total_Iva_Trasladado + Total_IVA_Retenido > 0 Then
+        If Total_Iva_Trasladado + Total_Impuestos_Retenidos > 0 Then
             stCadena += "[Impuestos] " & vbNewLine
             Secc_impuestos_ya_escrito = True
         End If
@@ -1814,91 +1814,91 @@ Public Class DLL_Integradora
             stCadena += "TotalImpuestosTrasladados=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
             stCadena += vbNewLine
 
-            If Iva_16_Trasladado = 0 And Iva_8_Trasladado = 0 And Iva_Exento_Trasladado > 0 Then
-                stCadena += "TrasladoBase1=" & Math.Round(Iva_Exento_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
+            If Base_Iva_16_Trasladado = 0 And Base_Iva_8_Trasladado = 0 And Base_Iva_0_Trasladado > 0 Then
+                stCadena += "TrasladoBase1=" & Math.Round(Base_Iva_0_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += "TrasladoImpuesto1=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota1=" & "0.000000" & vbNewLine
                 stCadena += "TrasladoImporte1=0" & vbNewLine
                 stCadena += vbNewLine
             End If
-            If Iva_16_Trasladado = 0 And Iva_8_Trasladado > 0 And Iva_Exento_Trasladado = 0 Then
-                stCadena += "TrasladoBase1=" & Math.Round(Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
+            If Base_Iva_16_Trasladado = 0 And Base_Iva_8_Trasladado > 0 And Base_Iva_0_Trasladado = 0 Then
+                stCadena += "TrasladoBase1=" & Math.Round(Base_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += "TrasladoImpuesto1=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota1=" & "0.080000" & vbNewLine
-                stCadena += "TrasladoImporte1=" & Math.Round(Total_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "TrasladoImporte1=" & Math.Round(Importe_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
                 stCadena += vbNewLine
             End If
-            If Iva_16_Trasladado = 0 And Iva_8_Trasladado > 0 And Iva_Exento_Trasladado > 0 Then
-                stCadena += "TrasladoBase1=" & Math.Round(Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
+            If Base_Iva_16_Trasladado = 0 And Base_Iva_8_Trasladado > 0 And Base_Iva_0_Trasladado > 0 Then
+                stCadena += "TrasladoBase1=" & Math.Round(Base_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += "TrasladoImpuesto1=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota1=" & "0.080000" & vbNewLine
-                stCadena += "TrasladoImporte1=" & Math.Round(Total_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "TrasladoImporte1=" & Math.Round(Importe_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
                 stCadena += vbNewLine
 
-                stCadena += "TrasladoBase2=" & Math.Round(Iva_Exento_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
+                stCadena += "TrasladoBase2=" & Math.Round(Base_Iva_0_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += "TrasladoImpuesto2=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor2=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota2=" & "0.000000" & vbNewLine
                 stCadena += "TrasladoImporte2=0" & vbNewLine
                 stCadena += vbNewLine
             End If
-            If Iva_16_Trasladado > 0 And Iva_8_Trasladado = 0 And Iva_Exento_Trasladado = 0 Then
-                stCadena += "TrasladoBase1=" & Math.Round(Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
+            If Base_Iva_16_Trasladado > 0 And Base_Iva_8_Trasladado = 0 And Base_Iva_0_Trasladado = 0 Then
+                stCadena += "TrasladoBase1=" & Math.Round(Base_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += "TrasladoImpuesto1=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota1=" & "0.160000" & vbNewLine
-                stCadena += "TrasladoImporte1=" & Math.Round(Total_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "TrasladoImporte1=" & Math.Round(Importe_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
                 stCadena += vbNewLine
             End If
-            If Iva_16_Trasladado > 0 And Iva_8_Trasladado = 0 And Iva_Exento_Trasladado > 0 Then
-                stCadena += "TrasladoBase1=" & Math.Round(Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
+            If Base_Iva_16_Trasladado > 0 And Base_Iva_8_Trasladado = 0 And Base_Iva_0_Trasladado > 0 Then
+                stCadena += "TrasladoBase1=" & Math.Round(Base_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += "TrasladoImpuesto1=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota1=" & "0.160000" & vbNewLine
-                stCadena += "TrasladoImporte1=" & Math.Round(Total_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "TrasladoImporte1=" & Math.Round(Importe_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
                 stCadena += vbNewLine
 
-                stCadena += "TrasladoBase2=" & Math.Round(Iva_Exento_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
+                stCadena += "TrasladoBase2=" & Math.Round(Base_Iva_0_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += "TrasladoImpuesto2=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor2=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota2=" & "0.000000" & vbNewLine
                 stCadena += "TrasladoImporte2=" & "00" & vbNewLine
                 stCadena += vbNewLine
             End If
-            If Iva_16_Trasladado > 0 And Iva_8_Trasladado > 0 And Iva_Exento_Trasladado = 0 Then
-                stCadena += "TrasladoBase1=" & Math.Round(Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
+            If Base_Iva_16_Trasladado > 0 And Base_Iva_8_Trasladado > 0 And Base_Iva_0_Trasladado = 0 Then
+                stCadena += "TrasladoBase1=" & Math.Round(Base_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += "TrasladoImpuesto1=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota1=" & "0.160000" & vbNewLine
-                stCadena += "TrasladoImporte1=" & Math.Round(Total_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "TrasladoImporte1=" & Math.Round(Importe_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
                 stCadena += vbNewLine
 
-                stCadena += "TrasladoBase2=" & Math.Round(Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
+                stCadena += "TrasladoBase2=" & Math.Round(Base_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += "TrasladoImpuesto2=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor2=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota2=" & "0.080000" & vbNewLine
-                stCadena += "TrasladoImporte2=" & Math.Round(Total_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "TrasladoImporte2=" & Math.Round(Importe_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
                 stCadena += vbNewLine
             End If
-            If Iva_16_Trasladado > 0 And Iva_8_Trasladado > 0 And Iva_Exento_Trasladado > 0 Then
-                stCadena += "TrasladoBase1=" & Math.Round(Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
+            If Base_Iva_16_Trasladado > 0 And Base_Iva_8_Trasladado > 0 And Base_Iva_0_Trasladado > 0 Then
+                stCadena += "TrasladoBase1=" & Math.Round(Base_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += "TrasladoImpuesto1=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota1=" & "0.160000" & vbNewLine
-                stCadena += "TrasladoImporte1=" & Math.Round(Total_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "TrasladoImporte1=" & Math.Round(Importe_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
                 stCadena += vbNewLine
 
-                stCadena += "TrasladoBase2=" & Math.Round(Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
+                stCadena += "TrasladoBase2=" & Math.Round(Base_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += "TrasladoImpuesto2=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor2=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota2=" & "0.080000" & vbNewLine
-                stCadena += "TrasladoImporte2=" & Math.Round(Total_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "TrasladoImporte2=" & Math.Round(Importe_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
                 stCadena += vbNewLine
 
-                stCadena += "TrasladoBase3=" & Math.Round(Iva_Exento_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
+                stCadena += "TrasladoBase3=" & Math.Round(Base_Iva_0_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += "TrasladoImpuesto3=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor3=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota3=" & "0.000000" & vbNewLine
@@ -1911,10 +1911,10 @@ Public Class DLL_Integradora
             End If
             ' With only 0% concepts the traslado total is zero, so this branch writes
             ' TotalImpuestosTrasladados=0 and a single 0% line.
-            If Iva_Exento_Trasladado > 0 Then
+            If Base_Iva_0_Trasladado > 0 Then
                 stCadena += "TotalImpuestosTrasladados=0" & vbNewLine
                 stCadena += vbNewLine
-                stCadena += "TrasladoBase1=" & Math.Round(Iva_Exento_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
+                stCadena += "TrasladoBase1=" & Math.Round(Base_Iva_0_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += "TrasladoImpuesto1=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota1=" & "0.000000" & vbNewLine
@@ -1924,8 +1924,8 @@ Public Class DLL_Integradora
         End If
         ' Retention blocks use the defaults-table rates, as in the global builder. When both are
         ' present, IVA comes first.
-        If Total_IVA_Retenido > 0 Then ' --------------------------------Aqui se escriben los datos totalizados de impuestos retenidos y la seccion de los mismos
-            stCadena += "TotalImpuestosRetenidos=" & Math.Round(Total_IVA_Retenido, 2, MidpointRounding.ToEven).ToString & vbNewLine
+        If Total_Impuestos_Retenidos > 0 Then ' --------------------------------Aqui se escriben los datos totalizados de impuestos retenidos y la seccion de los mismos
+            stCadena += "TotalImpuestosRetenidos=" & Math.Round(Total_Impuestos_Retenidos, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
 
             If Iva_Retenido_Base = 0 And TotalIsrRetenido_Base > 0 Then
@@ -1941,7 +1941,7 @@ Public Class DLL_Integradora
                 stCadena += "RetencionImpuesto1=002" & vbNewLine
                 stCadena += "RetencionTipoFactor1=Tasa" & vbNewLine
                 stCadena += "RetencionTasaOCuota1=" & Dt_tcou.Retension_IVA.ToString & vbNewLine
-                stCadena += "RetencionImporte1=" & Math.Round(Iva_16_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "RetencionImporte1=" & Math.Round(Importe_Iva_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
                 stCadena += vbNewLine
             End If
             If Iva_Retenido_Base > 0 And TotalIsrRetenido_Base > 0 Then
@@ -1949,7 +1949,7 @@ Public Class DLL_Integradora
                 stCadena += "RetencionImpuesto1=002" & vbNewLine
                 stCadena += "RetencionTipoFactor1=Tasa" & vbNewLine
                 stCadena += "RetencionTasaOCuota1=" & Dt_tcou.Retension_IVA.ToString & vbNewLine
-                stCadena += "RetencionImporte1=" & Math.Round(Iva_16_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "RetencionImporte1=" & Math.Round(Importe_Iva_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
                 stCadena += vbNewLine
 
                 stCadena += "RetencionBase2=" & Math.Round(TotalIsrRetenido_Base, 2, MidpointRounding.ToEven).ToString & vbNewLine
@@ -2218,8 +2218,8 @@ Public Class DLL_Integradora
 
 
         'Cuando las traslación y retención son del método 'INVERSO, se crean las siguientes variables
-        Dim TotalTrasl_RET_IVA_16 As Decimal = 0
-        Dim TotalTrasl_RET_IVA_8 As Decimal = 0
+        Dim Total_IVA_16_Importe As Decimal = 0
+        Dim Total_IVA_8_Importe As Decimal = 0
         '--------------------------------------------------Comienzo de la cadena
         strCadena += "[Parametros]" & vbNewLine
         strCadena += "Certificado=" & Dt_Em.Archivo_CER & vbNewLine
@@ -2376,23 +2376,23 @@ Public Class DLL_Integradora
         Dim N_FrIm As New N_Fact_ResumenImpuestos
         Dim contador_ As Integer = 0
 
-        Dim ImporteIVARET As Decimal
         Dim ImporteISRRet As Decimal
-        Dim ImporteIVATRA16 As Decimal
-        Dim ImporteIVATRA08 As Decimal
-        Dim ImporteIVATRA0 As Decimal
-        Dim ImporteIVATRAExe As Decimal
+        Dim ImporteIVARET As Decimal
+        Dim BaseIVATRA16 As Decimal
+        Dim BaseIVATRA08 As Decimal
+        Dim BaseIVATRA0 As Decimal
+        Dim BaseIVATRAExe As Decimal
 
         ' Each detail row becomes a DocumentoRelacionado{n} group, numbered from 1, and its tax
         ' data is looked up by the row's Id_Factura.
         For Each Dr As ComplementoPago_Detalles In N_CP.Get_Lista_Detalles(xId_CP)
             contador_ += 1
-            ImporteIVARET = N_FrIm.TotalRetencionesISR(Dr.Id_Factura)
-            ImporteISRRet = N_FrIm.TotalRetencionesIVA(Dr.Id_Factura)
-            ImporteIVATRA16 = N_FrIm.TotalTrasladosBaseIVA16(Dr.Id_Factura)
-            ImporteIVATRA08 = N_FrIm.TotalTrasladosBaseIVA8(Dr.Id_Factura)
-            ImporteIVATRA0 = N_FrIm.TotalTrasladosBaseIVA0(Dr.Id_Factura)
-            ImporteIVATRAExe = N_FrIm.TotalTrasladosBaseIVA_Excento(Dr.Id_Factura)
+            ImporteISRRet = N_FrIm.TotalRetencionesISR(Dr.Id_Factura)
+            ImporteIVARET = N_FrIm.TotalRetencionesIVA(Dr.Id_Factura)
+            BaseIVATRA16 = N_FrIm.TotalTrasladosBaseIVA16(Dr.Id_Factura)
+            BaseIVATRA08 = N_FrIm.TotalTrasladosBaseIVA8(Dr.Id_Factura)
+            BaseIVATRA0 = N_FrIm.TotalTrasladosBaseIVA0(Dr.Id_Factura)
+            BaseIVATRAExe = N_FrIm.TotalTrasladosBaseIVA_Excento(Dr.Id_Factura)
             Dim ImporteImpuestoIVA16 As Decimal = N_FrIm.TotalTrasladosImpuestoIVA16(Dr.Id_Factura)
             Dim ImporteImpuestoIVA8 As Decimal = N_FrIm.TotalTrasladosImpuestoIVA8(Dr.Id_Factura)
 
@@ -2435,8 +2435,8 @@ Public Class DLL_Integradora
             ' retention branch that uses it runs.
             Dim Factor_ITCE As Decimal = N_FrIm.Obtener_Factor_Inverso(Dr.Id_Factura)
             'Recorrido para Retenciones de IVA
-            Dim ImporteSinRedondear As Double
-            Dim milesima As Double
+            Dim ImporteRedondeado As Double
+            Dim centesima As Double
             Dim String_CorregirBuggRedondeo As String
 
             Dim ImporteImpuestoAPagar As Decimal
@@ -2444,7 +2444,7 @@ Public Class DLL_Integradora
             ' The paid amount is rounded to two decimals before any base is derived from it.
             ImporteAPagar = Math.Round(Dr.ImporteCobrado, 2)
 
-            If ImporteIVARET = 0 And ImporteISRRet > 0 Then
+            If ImporteISRRet = 0 And ImporteIVARET > 0 Then
                 For Each Ri As DataRow In dtIRET.Rows 'Aqui se inician los atributos de declaracion de importes a la factura.
                     contador_IRet += 1
                     ' BaseDR is rounded to six decimals before it is multiplied by the rate, so
@@ -2464,7 +2464,7 @@ Public Class DLL_Integradora
                 Next
             End If
 
-            If ImporteIVARET > 0 And ImporteISRRet = 0 Then
+            If ImporteISRRet > 0 And ImporteIVARET = 0 Then
                 For Each RISR As DataRow In dtISR.Rows
                     contador_IRet += 1
                     BaseDR = MontoTotal / Factor_ITCE
@@ -2485,7 +2485,7 @@ Public Class DLL_Integradora
                 Next
             End If
 
-            If ImporteIVARET > 0 And ImporteISRRet > 0 Then
+            If ImporteISRRet > 0 And ImporteIVARET > 0 Then
 
 
                 For Each Ri As DataRow In dtIRET.Rows 'Aqui se inician los atributos de declaracion de importes a la factura.
@@ -2498,16 +2498,16 @@ Public Class DLL_Integradora
 
                     'HABRÀ QUE TRUNCAR A 2 DECIMALES DEBIDO A UN BUG DEL PROG VB.NET / 
 
-                    ImporteSinRedondear = Math.Round(ImporteImpuestoAPagar, 2)
-                    milesima = 0.01
-                    If ImporteSinRedondear > ImporteImpuestoAPagar Then
-                        ImporteSinRedondear = ImporteSinRedondear - milesima
-                    ElseIf ImporteSinRedondear < ImporteImpuestoAPagar Then
-                        ImporteSinRedondear = ImporteSinRedondear + milesima
+                    ImporteRedondeado = Math.Round(ImporteImpuestoAPagar, 2)
+                    centesima = 0.01
+                    If ImporteRedondeado > ImporteImpuestoAPagar Then
+                        ImporteRedondeado = ImporteRedondeado - centesima
+                    ElseIf ImporteRedondeado < ImporteImpuestoAPagar Then
+                        ImporteRedondeado = ImporteRedondeado + centesima
                     End If
                     ' F2 always prints two decimals, using the current culture's decimal
                     ' separator: 5.1 becomes 5.10.
-                    String_CorregirBuggRedondeo = String.Format("{0:F2}", ImporteSinRedondear)
+                    String_CorregirBuggRedondeo = String.Format("{0:F2}", ImporteRedondeado)
 
                     strCadena += "DocumentoRelacionado" & contador_.ToString & "ImpuestosDRRetencionesDR" & contador_IRet.ToString & "BaseDR=" & BaseDR.ToString & vbNewLine
                     strCadena += "DocumentoRelacionado" & contador_.ToString & "ImpuestosDRRetencionesDR" & contador_IRet.ToString & "ImpuestoDR=" & "002" & vbNewLine
@@ -2536,7 +2536,7 @@ Public Class DLL_Integradora
                     strCadena += vbNewLine
                 Next
             End If
-            If (ImporteIVATRA16 + ImporteIVATRA08 + ImporteIVATRA0 + ImporteIVATRAExe) > 0 Then
+            If (BaseIVATRA16 + BaseIVATRA08 + BaseIVATRA0 + BaseIVATRAExe) > 0 Then
                 contador_ITras = 0
 
                 For Each Ri As DataRow In dtITCE.Rows 'Aqui se inician los atributos de declaracion de importes a la factura.
@@ -2551,7 +2551,7 @@ Public Class DLL_Integradora
                             BaseDR = (Dr.ImporteCobrado / Factor_ITCE)
                             BaseDR = Math.Round(BaseDR, 2)
                             Total_IVA_16_Base += BaseDR
-                            TotalTrasl_RET_IVA_16 += (Math.Round(BaseDR * 0.16, 2))
+                            Total_IVA_16_Importe += (Math.Round(BaseDR * 0.16, 2))
                         End If
 
                         ' For 8% the divisor is the fixed 1.08, not the invoice factor: 108.00
@@ -2560,7 +2560,7 @@ Public Class DLL_Integradora
                             BaseDR = Dr.ImporteCobrado / 1.08
                             BaseDR = Math.Round(BaseDR, 2)
                             Total_IVA_8_Base += BaseDR
-                            TotalTrasl_RET_IVA_8 += (Math.Round(BaseDR * 0.08, 2))
+                            Total_IVA_8_Importe += (Math.Round(BaseDR * 0.08, 2))
                         End If
                         ' At 0% the whole paid amount is the base, and no tax is added to any
                         ' total.
@@ -2622,7 +2622,7 @@ Public Class DLL_Integradora
             strCadena += "ImpuestosPTrasladosP1ImpuestoP=002" & vbNewLine
             strCadena += "ImpuestosPTrasladosP1TipoFactorP=Tasa" & vbNewLine
             strCadena += "ImpuestosPTrasladosP1TasaOCuotaP=0.080000" & vbNewLine
-            strCadena += "ImpuestosPTrasladosP1ImporteP=" & Math.Round(TotalTrasl_RET_IVA_8, 2) & vbNewLine
+            strCadena += "ImpuestosPTrasladosP1ImporteP=" & Math.Round(Total_IVA_8_Importe, 2) & vbNewLine
             strCadena += vbNewLine
 
         End If
@@ -2631,7 +2631,7 @@ Public Class DLL_Integradora
             strCadena += "ImpuestosPTrasladosP1ImpuestoP=002" & vbNewLine
             strCadena += "ImpuestosPTrasladosP1TipoFactorP=Tasa" & vbNewLine
             strCadena += "ImpuestosPTrasladosP1TasaOCuotaP=0.080000" & vbNewLine
-            strCadena += "ImpuestosPTrasladosP1ImporteP=" & Math.Round(TotalTrasl_RET_IVA_8, 2) & vbNewLine
+            strCadena += "ImpuestosPTrasladosP1ImporteP=" & Math.Round(Total_IVA_8_Importe, 2) & vbNewLine
             strCadena += vbNewLine
 
             strCadena += "ImpuestosPTrasladosP2BaseP=" & Math.Round(Total_IVA_0_Base, 2) & vbNewLine
@@ -2646,7 +2646,7 @@ Public Class DLL_Integradora
             strCadena += "ImpuestosPTrasladosP1ImpuestoP=002" & vbNewLine
             strCadena += "ImpuestosPTrasladosP1TipoFactorP=Tasa" & vbNewLine
             strCadena += "ImpuestosPTrasladosP1TasaOCuotaP=0.160000" & vbNewLine
-            strCadena += "ImpuestosPTrasladosP1ImporteP=" & Math.Round(TotalTrasl_RET_IVA_16, 2) & vbNewLine
+            strCadena += "ImpuestosPTrasladosP1ImporteP=" & Math.Round(Total_IVA_16_Importe, 2) & vbNewLine
             strCadena += vbNewLine
         End If
         If Dt_Cp.TotalTrasladosBaseIVA16 > 0 And Dt_Cp.TotalTrasladosBaseIVA8 = 0 And Dt_Cp.TotalTrasladosBaseIVA0 > 0 Then
@@ -2654,7 +2654,7 @@ Public Class DLL_Integradora
             strCadena += "ImpuestosPTrasladosP1ImpuestoP=002" & vbNewLine
             strCadena += "ImpuestosPTrasladosP1TipoFactorP=Tasa" & vbNewLine
             strCadena += "ImpuestosPTrasladosP1TasaOCuotaP=0.160000" & vbNewLine
-            strCadena += "ImpuestosPTrasladosP1ImporteP=" & Math.Round(TotalTrasl_RET_IVA_16, 2) & vbNewLine
+            strCadena += "ImpuestosPTrasladosP1ImporteP=" & Math.Round(Total_IVA_16_Importe, 2) & vbNewLine
             strCadena += vbNewLine
 
             strCadena += "ImpuestosPTrasladosP2BaseP=" & Math.Round(Total_IVA_0_Base, 2) & vbNewLine
@@ -2669,14 +2669,14 @@ Public Class DLL_Integradora
             strCadena += "ImpuestosPTrasladosP1ImpuestoP=002" & vbNewLine
             strCadena += "ImpuestosPTrasladosP1TipoFactorP=Tasa" & vbNewLine
             strCadena += "ImpuestosPTrasladosP1TasaOCuotaP=0.160000" & vbNewLine
-            strCadena += "ImpuestosPTrasladosP1ImporteP=" & Math.Round(TotalTrasl_RET_IVA_16, 2) & vbNewLine
+            strCadena += "ImpuestosPTrasladosP1ImporteP=" & Math.Round(Total_IVA_16_Importe, 2) & vbNewLine
             strCadena += vbNewLine
 
             strCadena += "ImpuestosPTrasladosP2BaseP=" & Math.Round(Total_IVA_8_Base, 2) & vbNewLine
             strCadena += "ImpuestosPTrasladosP2ImpuestoP=002" & vbNewLine
             strCadena += "ImpuestosPTrasladosP2TipoFactorP=Tasa" & vbNewLine
             strCadena += "ImpuestosPTrasladosP2TasaOCuotaP=0.080000" & vbNewLine
-            strCadena += "ImpuestosPTrasladosP2ImporteP=" & Math.Round(TotalTrasl_RET_IVA_8, 2) & vbNewLine
+            strCadena += "ImpuestosPTrasladosP2ImporteP=" & Math.Round(Total_IVA_8_Importe, 2) & vbNewLine
             strCadena += vbNewLine
         End If
         If Dt_Cp.TotalTrasladosBaseIVA16 > 0 And Dt_Cp.TotalTrasladosBaseIVA8 > 0 And Dt_Cp.TotalTrasladosBaseIVA0 > 0 Then
@@ -2684,14 +2684,14 @@ Public Class DLL_Integradora
             strCadena += "ImpuestosPTrasladosP1ImpuestoP=002" & vbNewLine
             strCadena += "ImpuestosPTrasladosP1TipoFactorP=Tasa" & vbNewLine
             strCadena += "ImpuestosPTrasladosP1TasaOCuotaP=0.160000" & vbNewLine
-            strCadena += "ImpuestosPTrasladosP1ImporteP=" & Math.Round(TotalTrasl_RET_IVA_16, 2) & vbNewLine
+            strCadena += "ImpuestosPTrasladosP1ImporteP=" & Math.Round(Total_IVA_16_Importe, 2) & vbNewLine
             strCadena += vbNewLine
 
             strCadena += "ImpuestosPTrasladosP2BaseP=" & Math.Round(Total_IVA_8_Base, 2) & vbNewLine
             strCadena += "ImpuestosPTrasladosP2ImpuestoP=002" & vbNewLine
             strCadena += "ImpuestosPTrasladosP2TipoFactorP=Tasa" & vbNewLine
             strCadena += "ImpuestosPTrasladosP2TasaOCuotaP=0.080000" & vbNewLine
-            strCadena += "ImpuestosPTrasladosP2ImporteP=" & Math.Round(TotalTrasl_RET_IVA_8, 2) & vbNewLine
+            strCadena += "ImpuestosPTrasladosP2ImporteP=" & Math.Round(Total_IVA_8_Importe, 2) & vbNewLine
             strCadena += vbNewLine
 
             strCadena += "ImpuestosPTrasladosP3BaseP=" & Math.Round(Total_IVA_0_Base, 2) & vbNewLine

@@ -9,9 +9,9 @@ Imports Entidades
 Public Class N_FormasDePago
     Public Function Listar() As DataTable
         Try
-            Dim LN_FormasDePago As New D_FormasDePago
+            Dim LD_FormasDePago As New D_FormasDePago
             Dim DT As New DataTable
-            DT = LN_FormasDePago.Listar
+            DT = LD_FormasDePago.Listar
             Return DT
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -23,9 +23,9 @@ Public Class N_FormasDePago
 
     Public Function Buscar(ByVal Valor As String) As DataTable
         Try
-            Dim LN_FormasDePago As New D_FormasDePago
+            Dim LD_FormasDePago As New D_FormasDePago
             Dim DT As New DataTable
-            DT = LN_FormasDePago.Buscar(Valor)
+            DT = LD_FormasDePago.Buscar(Valor)
             Return DT
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -12,9 +12,9 @@ Public Class N_Meses
     ''' </summary>
     Public Function Listar() As DataTable
         Try
-            Dim LN_Meses As New D_Meses
+            Dim LD_Meses As New D_Meses
             Dim DT As New DataTable
-            DT = LN_Meses.Listar
+            DT = LD_Meses.Listar
             Return DT
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -25,9 +25,9 @@ Public Class N_Meses
     Public Function Buscar(ByVal Valor As String) As DataTable
 
         Try
-            Dim LN_Meses As New D_Meses
+            Dim LD_Meses As New D_Meses
             Dim DT As New DataTable
-            DT = LN_Meses.Buscar(Valor)
+            DT = LD_Meses.Buscar(Valor)
             Return DT
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -8,9 +8,9 @@ Imports Entidades
 Public Class N_Paises
     Public Function Listar() As DataTable
         Try
-            Dim LN_Paises As New D_Paises
+            Dim LD_Paises As New D_Paises
             Dim DT As New DataTable
-            DT = LN_Paises.Listar
+            DT = LD_Paises.Listar
             Return DT
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -26,9 +26,9 @@ Public Class N_Paises
     Public Function Buscar(ByVal Valor As String) As DataTable
 
         Try
-            Dim LN_Paises As New D_Paises
+            Dim LD_Paises As New D_Paises
             Dim DT As New DataTable
-            DT = LN_Paises.Buscar(Valor)
+            DT = LD_Paises.Buscar(Valor)
             Return DT
         Catch ex As Exception
             MsgBox(ex.Message)

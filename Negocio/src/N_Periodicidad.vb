@@ -8,9 +8,9 @@ Imports Entidades
 Public Class N_Periodicidad
     Public Function Listar() As DataTable
         Try
-            Dim LN_Periodicidad As New D_Periodicidad
+            Dim LD_Periodicidad As New D_Periodicidad
             Dim DT As New DataTable
-            DT = LN_Periodicidad.Listar
+            DT = LD_Periodicidad.Listar
             Return DT
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -21,9 +21,9 @@ Public Class N_Periodicidad
     Public Function Buscar(ByVal Valor As String) As DataTable
 
         Try
-            Dim LN_Periodicidad As New D_Periodicidad
+            Dim LD_Periodicidad As New D_Periodicidad
             Dim DT As New DataTable
-            DT = LN_Periodicidad.Buscar(Valor)
+            DT = LD_Periodicidad.Buscar(Valor)
             Return DT
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -12,9 +12,9 @@ Public Class N_UnidadesDeMedida
     ''' </summary>
     Public Function Listar() As DataTable
         Try
-            Dim LN_UnidadesDeMedida As New D_Unidades_Medidas
+            Dim LD_UnidadesDeMedida As New D_Unidades_Medidas
             Dim DT As New DataTable
-            DT = LN_UnidadesDeMedida.Listar
+            DT = LD_UnidadesDeMedida.Listar
             Return DT
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -24,9 +24,9 @@ Public Class N_UnidadesDeMedida
 
     Public Function Buscar(ByVal Valor As String) As DataTable
         Try
-            Dim LN_UnidadesDeMedida As New D_Unidades_Medidas
+            Dim LD_UnidadesDeMedida As New D_Unidades_Medidas
             Dim DT As New DataTable
-            DT = LN_UnidadesDeMedida.Buscar(Valor)
+            DT = LD_UnidadesDeMedida.Buscar(Valor)
             Return DT
         Catch ex As Exception
             MsgBox(ex.Message)

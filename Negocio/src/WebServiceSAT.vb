@@ -10,7 +10,7 @@ Public Class WebServiceSAT
 
     Public Function ValidaCFDI(rfcEmisor As String, rfcReceptor As String, Total As String, UUID As String) As String
         Try
-            Dim xmlresult As String = Nothing
+            Dim resultado As String = Nothing
             Dim request As HttpWebRequest
             Dim soapEnvelopeXml As XmlDocument = Nothing
             Dim resultadoAsync As IAsyncResult
@@ -42,9 +42,9 @@ Public Class WebServiceSAT
                 End Using
             End Using
             If Not String.IsNullOrEmpty(soapResult) Then
-                xmlresult = ProcesaResultado(soapResult)
+                resultado = ProcesaResultado(soapResult)
             End If
-            ValidaCFDI = xmlresult
+            ValidaCFDI = resultado
         Catch ex As Exception
             Return Nothing
         End Try
@@ -52,10 +52,10 @@ Public Class WebServiceSAT
 
     Private Shared Function ProcesaResultado(ByVal SoapResult As String) As String
         Try
-            Dim xmlResult As String = Nothing
+            Dim resultado As String = Nothing
             'Cargar cadena XML
             Dim doc As XmlDocument = New XmlDocument()
-            Dim Codigo, Cancelable, Estado, EstStatusCancelcion, ValidacionEfos As String
+            Dim Codigo, Cancelable, Estado, EstatusCancelacion, ValidacionEfos As String
             doc.LoadXml(SoapResult)
 
             ' Tags are matched by qualified name including the "a:" prefix. If one is absent, (0)
@@ -63,14 +63,14 @@ Public Class WebServiceSAT
             Codigo = doc.GetElementsByTagName("a:CodigoEstatus")(0).InnerXml
             Cancelable = doc.GetElementsByTagName("a:EsCancelable")(0).InnerXml
             Estado = doc.GetElementsByTagName("a:Estado")(0).InnerXml
-            EstStatusCancelcion = doc.GetElementsByTagName("a:EstatusCancelacion")(0).InnerXml
+            EstatusCancelacion = doc.GetElementsByTagName("a:EstatusCancelacion")(0).InnerXml
             ValidacionEfos = doc.GetElementsByTagName("a:ValidacionEFOS")(0).InnerXml
 
             ' Fixed field order, e.g.
             ' "Estado;EstatusCancelacion;EsCancelable;CodigoEstatus;ValidacionEFOS". A field
             ' containing ';' would shift every later field.
-            xmlResult = Estado & ";" & EstStatusCancelcion & ";" & Cancelable & ";" & Codigo & ";" & ValidacionEfos
-            ProcesaResultado = xmlResult
+            resultado = Estado & ";" & EstatusCancelacion & ";" & Cancelable & ";" & Codigo & ";" & ValidacionEfos
+            ProcesaResultado = resultado
         Catch ex As Exception
             Return Nothing
         End Try
