@@ -205,8 +205,7 @@ Public Class DLL_Integradora
                 Res += "Disponibles: " & TimbresDisponibles & vbNewLine
                 Res += "En el PAC de Respaldo: " & TimbresResp & vbNewLine
             Else
-                Dim strDatos As String = obj_Archivo_De_Salida.GetString("Saldo", "Datos", "")
-                Res = strDatos
+                Res = obj_Archivo_De_Salida.GetString("Saldo", "Datos", "")
             End If
         Else
             Res = "Se produjo un error en la conexion con el PAC para la consulta de Saldo."
@@ -240,9 +239,7 @@ Public Class DLL_Integradora
     Private Function GetNombreEmisor() As String
         Dim N_Em As New N_Emisor
         Dim Dt_Em As Emisor = N_Em.Cargar
-        Dim strNombreEmisor As String = ""
-        strNombreEmisor = Dt_Em.Nombre
-        Return strNombreEmisor
+        Return Dt_Em.Nombre
     End Function
     ''' <summary>
     ''' Checks run in this order and stop at the first failure: both CSD paths set, both files
@@ -947,10 +944,8 @@ Public Class DLL_Integradora
                         .SelloCFD = Ar_Ini.GetString("Timbre", "SelloCFD", "")
                         .NoCertificadoSAT = Ar_Ini.GetString("Timbre", "NoCertificadoSAT", "")
 
-                        Dim stSelloSat As String = Ar_Ini.GetString("Timbre", "SelloSAT", "")
-                        Dim strCadOri As String = Ar_Ini.GetString("Timbre", "CadenaOriginal", "")
-                        .SelloSAT = stSelloSat
-                        .CadenaOriginal = strCadOri
+                        .SelloSAT = Ar_Ini.GetString("Timbre", "SelloSAT", "")
+                        .CadenaOriginal = Ar_Ini.GetString("Timbre", "CadenaOriginal", "")
 
                         ' XMLDestino comes back from the INI, so it carries the folio the builder
                         ' put into the file name.

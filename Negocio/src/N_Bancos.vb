@@ -11,9 +11,7 @@ Public Class N_Bancos
     Public Function Listar() As DataTable
         Try
             Dim D As New D_Bancos
-            Dim Dt As New DataTable
-            Dt = D.Listar
-            Return Dt
+            Return D.Listar
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -23,9 +21,7 @@ Public Class N_Bancos
     Public Function Buscar(Valor As String) As DataTable
         Try
             Dim D As New D_Bancos
-            Dim Dt As New DataTable
-            Dt = D.Buscar(Valor)
-            Return Dt
+            Return D.Buscar(Valor)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -65,9 +61,7 @@ Public Class N_Bancos
     Public Function Cargar(Id As Integer) As Bancos
         Try
             Dim D As New D_Bancos
-            Dim O As Bancos
-            O = D.Cargar(Id)
-            Return O
+            Return D.Cargar(Id)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -81,8 +75,7 @@ Public Class N_Bancos
     Public Function ExisteCodigo(codigo As String, Optional xid As Integer = 0) As Boolean
         Try
             Dim D As New D_Bancos
-            Dim r As Boolean = D.ExisteCodigo(codigo, xid)
-            Return r
+            Return D.ExisteCodigo(codigo, xid)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return True

@@ -11,9 +11,7 @@ Public Class N_Claves_Productos_Servicios
     Public Function Listar() As DataTable
         Try
             Dim D As New D_Claves_Productos_Servicios
-            Dim Dt As New DataTable
-            Dt = D.Listar
-            Return Dt
+            Return D.Listar
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -23,9 +21,7 @@ Public Class N_Claves_Productos_Servicios
     Public Function Buscar(Valor As String) As DataTable
         Try
             Dim D As New D_Claves_Productos_Servicios
-            Dim Dt As New DataTable
-            Dt = D.Buscar(Valor)
-            Return Dt
+            Return D.Buscar(Valor)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -69,9 +65,7 @@ Public Class N_Claves_Productos_Servicios
     Public Function Cargar(Id As Integer) As Claves_Productos_Servicios
         Try
             Dim D As New D_Claves_Productos_Servicios
-            Dim O As Claves_Productos_Servicios
-            O = D.Cargar(Id)
-            Return O
+            Return D.Cargar(Id)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -85,8 +79,7 @@ Public Class N_Claves_Productos_Servicios
     Public Function ExisteCodigo(codigo As String, Optional xid As Integer = 0) As Boolean
         Try
             Dim D As New D_Claves_Productos_Servicios
-            Dim r As Boolean = D.ExisteCodigo(codigo, xid)
-            Return r
+            Return D.ExisteCodigo(codigo, xid)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return True

@@ -11,9 +11,7 @@ Public Class N_Claves_Unidades_Medidas
     Public Function Listar() As DataTable
         Try
             Dim D As New D_Claves_Unidades_Medidas
-            Dim Dt As New DataTable
-            Dt = D.Listar
-            Return Dt
+            Return D.Listar
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -23,9 +21,7 @@ Public Class N_Claves_Unidades_Medidas
     Public Function Buscar(Valor As String) As DataTable
         Try
             Dim D As New D_Claves_Unidades_Medidas
-            Dim Dt As New DataTable
-            Dt = D.Buscar(Valor)
-            Return Dt
+            Return D.Buscar(Valor)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -82,8 +78,7 @@ Public Class N_Claves_Unidades_Medidas
     Public Function ExisteCodigo(codigo As String, Optional xid As Integer = 0) As Boolean
         Try
             Dim D As New D_Claves_Unidades_Medidas
-            Dim r As Boolean = D.ExisteCodigo(codigo, xid)
-            Return r
+            Return D.ExisteCodigo(codigo, xid)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return True

@@ -11,9 +11,7 @@ Public Class N_Clientes
     Public Function Listar() As DataTable
         Try
             Dim D As New D_Clientes
-            Dim Dt As New DataTable
-            Dt = D.Listar
-            Return Dt
+            Return D.Listar
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -36,9 +34,7 @@ Public Class N_Clientes
     Public Function ListadoReducido() As DataTable
         Try
             Dim D As New D_Clientes
-            Dim Dt As New DataTable
-            Dt = D.ListadoReducido
-            Return Dt
+            Return D.ListadoReducido
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -48,9 +44,7 @@ Public Class N_Clientes
     Public Function Buscar(Valor As String) As DataTable
         Try
             Dim D As New D_Clientes
-            Dim Dt As New DataTable
-            Dt = D.Buscar(Valor)
-            Return Dt
+            Return D.Buscar(Valor)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -94,8 +88,7 @@ Public Class N_Clientes
     Public Function ExisteCodigo(codigo As String, Optional xid As Integer = 0) As Boolean
         Try
             Dim D As New D_Clientes
-            Dim r As Boolean = D.ExisteCodigo(codigo, xid)
-            Return r
+            Return D.ExisteCodigo(codigo, xid)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return True
@@ -108,9 +101,7 @@ Public Class N_Clientes
     Public Function Listar_Clientes_con_Facturas_PPD() As DataTable
         Try
             Dim D As New D_Clientes
-            Dim Dt As New DataTable
-            Dt = D.Listar_Clientes_con_Facturas_PPD
-            Return Dt
+            Return D.Listar_Clientes_con_Facturas_PPD
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing

@@ -28,9 +28,7 @@ Public Class N_Conceptos
     Public Function Listar(Pagina As Integer, TamPagina As Integer) As DataTable
         Try
             Dim D As New D_Conceptos
-            Dim Dt As New DataTable
-            Dt = D.Listar(Pagina, TamPagina)
-            Return Dt
+            Return D.Listar(Pagina, TamPagina)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -40,9 +38,7 @@ Public Class N_Conceptos
     Public Function ListarConceptos() As DataTable
         Try
             Dim D As New D_Conceptos
-            Dim Dt As New DataTable
-            Dt = D.ListarConceptos
-            Return Dt
+            Return D.ListarConceptos
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -52,9 +48,7 @@ Public Class N_Conceptos
     Public Function Buscar(Valor As String) As DataTable
         Try
             Dim D As New D_Conceptos
-            Dim Dt As New DataTable
-            Dt = D.Buscar(Valor)
-            Return Dt
+            Return D.Buscar(Valor)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -108,8 +102,7 @@ Public Class N_Conceptos
     Public Function ExisteCodigo(codigo As String, Optional xid As Integer = 0) As Boolean
         Try
             Dim D As New D_Conceptos
-            Dim r As Boolean = D.ExisteCodigo(codigo, xid)
-            Return r
+            Return D.ExisteCodigo(codigo, xid)
         Catch ex As Exception
             Return True
         End Try

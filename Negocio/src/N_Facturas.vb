@@ -12,11 +12,9 @@ Public Class N_Facturas
     Public Function Listar(Pagina As Integer, TamPagina As Integer) As DataTable
         Try
             Dim objdatos As New Datos.D_Facturas
-            Dim Facturas As New DataTable
             ' Pagina and TamPagina are passed unchanged; this layer does no range checking on
             ' them.
-            Facturas = objdatos.Listar(Pagina, TamPagina)
-            Return Facturas
+            Return objdatos.Listar(Pagina, TamPagina)
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -32,9 +30,7 @@ Public Class N_Facturas
     Public Function Buscar(Valor As String) As DataTable
         Try
             Dim objdatos As New Datos.D_Facturas
-            Dim Facturas As New DataTable
-            Facturas = objdatos.Buscar(Valor)
-            Return Facturas
+            Return objdatos.Buscar(Valor)
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -102,9 +98,8 @@ Public Class N_Facturas
         Try
 
             Dim objdatos As New Datos.D_Facturas
-            Dim ObjetoDirecto As Entidades.Factura = objdatos.Cargar(Id)
 
-            Return ObjetoDirecto
+            Return objdatos.Cargar(Id)
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -212,9 +207,7 @@ Public Class N_Facturas
     Public Function Listar_Comprobantes_De_Clientes(xId_Cliente As Integer, xId_FacturaExcluida As Integer) As DataTable
         Try
             Dim objdatos As New Datos.D_Facturas
-            Dim Ingresos As New DataTable
-            Ingresos = objdatos.Listar_Comprobantes_De_Clientes(xId_Cliente, xId_FacturaExcluida)
-            Return Ingresos
+            Return objdatos.Listar_Comprobantes_De_Clientes(xId_Cliente, xId_FacturaExcluida)
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -232,8 +225,7 @@ Public Class N_Facturas
         Try
 
             Dim objdatos As New Datos.D_Facturas
-            Dim ObjetoDirecto As Entidades.Factura = objdatos.Cargar_Por_UUID(strUUID)
-            Return ObjetoDirecto
+            Return objdatos.Cargar_Por_UUID(strUUID)
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -266,11 +258,9 @@ Public Class N_Facturas
     Public Function Listar_Facturas_PPD_De_Cliente(sql As String) As DataTable
         Try
             Dim objdatos As New Datos.D_Facturas
-            Dim Facturas As New DataTable
             ' The sql text is forwarded unchanged; whatever the caller builds is what the data
             ' layer receives.
-            Facturas = objdatos.Listar_Facturas_PPD_De_Cliente(sql)
-            Return Facturas
+            Return objdatos.Listar_Facturas_PPD_De_Cliente(sql)
 
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -12,9 +12,8 @@ Public Class N_Folios
         Try
 
             Dim LD_Folios As New D_Folios
-            Dim d As Entidades.Folios = LD_Folios.Cargar
 
-            Return d
+            Return LD_Folios.Cargar
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing

@@ -10,9 +10,7 @@ Public Class N_FormasDePago
     Public Function Listar() As DataTable
         Try
             Dim LD_FormasDePago As New D_FormasDePago
-            Dim DT As New DataTable
-            DT = LD_FormasDePago.Listar
-            Return DT
+            Return LD_FormasDePago.Listar
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -24,9 +22,7 @@ Public Class N_FormasDePago
     Public Function Buscar(ByVal Valor As String) As DataTable
         Try
             Dim LD_FormasDePago As New D_FormasDePago
-            Dim DT As New DataTable
-            DT = LD_FormasDePago.Buscar(Valor)
-            Return DT
+            Return LD_FormasDePago.Buscar(Valor)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing

@@ -13,9 +13,7 @@ Public Class N_Meses
     Public Function Listar() As DataTable
         Try
             Dim LD_Meses As New D_Meses
-            Dim DT As New DataTable
-            DT = LD_Meses.Listar
-            Return DT
+            Return LD_Meses.Listar
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -26,9 +24,7 @@ Public Class N_Meses
 
         Try
             Dim LD_Meses As New D_Meses
-            Dim DT As New DataTable
-            DT = LD_Meses.Buscar(Valor)
-            Return DT
+            Return LD_Meses.Buscar(Valor)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing

@@ -13,10 +13,7 @@ Public Class N_Metodos_de_Pago
     Public Function Listar() As DataTable
         Try
             Dim LDAT As New D_MetodosDePagos
-            ' This empty table is discarded; the data layer's result replaces it.
-            Dim Tabla As New DataTable
-            Tabla = LDAT.Listar()
-            Return Tabla
+            Return LDAT.Listar()
         Catch ex As Exception
             ' The message box is raised from the business layer, so these calls need an
             ' interactive session and block until the user closes it.
@@ -28,9 +25,7 @@ Public Class N_Metodos_de_Pago
     Public Function Buscar(Valor As String) As DataTable
         Try
             Dim LDAT As New D_MetodosDePagos
-            Dim Tabla As New DataTable
-            Tabla = LDAT.Buscar(Valor)
-            Return Tabla
+            Return LDAT.Buscar(Valor)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing

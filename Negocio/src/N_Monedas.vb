@@ -12,9 +12,7 @@ Public Class N_Monedas
     Public Function Listar() As DataTable
         Try
             Dim LDAT As New D_Monedas
-            Dim Tabla As New DataTable
-            Tabla = LDAT.Listar()
-            Return Tabla
+            Return LDAT.Listar()
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -24,9 +22,7 @@ Public Class N_Monedas
     Public Function Buscar(Valor As String) As DataTable
         Try
             Dim LDAT As New D_Monedas
-            Dim Tabla As New DataTable
-            Tabla = LDAT.Buscar(Valor)
-            Return Tabla
+            Return LDAT.Buscar(Valor)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing

@@ -9,9 +9,7 @@ Public Class N_Paises
     Public Function Listar() As DataTable
         Try
             Dim LD_Paises As New D_Paises
-            Dim DT As New DataTable
-            DT = LD_Paises.Listar
-            Return DT
+            Return LD_Paises.Listar
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -27,9 +25,7 @@ Public Class N_Paises
 
         Try
             Dim LD_Paises As New D_Paises
-            Dim DT As New DataTable
-            DT = LD_Paises.Buscar(Valor)
-            Return DT
+            Return LD_Paises.Buscar(Valor)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing

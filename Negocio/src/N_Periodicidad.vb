@@ -9,9 +9,7 @@ Public Class N_Periodicidad
     Public Function Listar() As DataTable
         Try
             Dim LD_Periodicidad As New D_Periodicidad
-            Dim DT As New DataTable
-            DT = LD_Periodicidad.Listar
-            Return DT
+            Return LD_Periodicidad.Listar
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -22,9 +20,7 @@ Public Class N_Periodicidad
 
         Try
             Dim LD_Periodicidad As New D_Periodicidad
-            Dim DT As New DataTable
-            DT = LD_Periodicidad.Buscar(Valor)
-            Return DT
+            Return LD_Periodicidad.Buscar(Valor)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing

@@ -12,12 +12,10 @@ Public Class N_RegimenFiscal
         Try
 
             Dim objdatos As New Datos.D_Regimen_Fiscal
-            Dim ListaUsuarios As New DataTable
 
             ' On failure the caller gets Nothing, not an empty table, so check for Nothing before
             ' binding.
-            ListaUsuarios = objdatos.Listar()
-            Return ListaUsuarios
+            Return objdatos.Listar()
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -30,10 +28,8 @@ Public Class N_RegimenFiscal
         Try
 
             Dim objdatos As New Datos.D_Regimen_Fiscal
-            Dim ListaUsuarios As New DataTable
 
-            ListaUsuarios = objdatos.Buscar(Valor)
-            Return ListaUsuarios
+            Return objdatos.Buscar(Valor)
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -46,9 +42,8 @@ Public Class N_RegimenFiscal
         Try
 
             Dim objdatos As New Datos.D_Regimen_Fiscal
-            Dim ObjetoDirecto As Entidades.Regimen_Fiscal = objdatos.Cargar(id)
 
-            Return ObjetoDirecto
+            Return objdatos.Cargar(id)
 
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -7,9 +7,8 @@ Public Class N_TasasOCUotas_Default
         Try
 
             Dim objdatos As New Datos.D_TasasOCUotas_Default
-            Dim ObjetoDirecto As Entidades.TasasOCUotas_Default = objdatos.Cargar()
 
-            Return ObjetoDirecto
+            Return objdatos.Cargar()
 
         Catch ex As Exception
             MsgBox(ex.Message)

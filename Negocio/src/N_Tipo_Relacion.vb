@@ -11,10 +11,8 @@ Public Class N_Tipo_Relacion
         Try
 
             Dim objdatos As New Datos.D_Tipo_Relacion
-            Dim ListaUsuarios As New DataTable
 
-            ListaUsuarios = objdatos.Listar()
-            Return ListaUsuarios
+            Return objdatos.Listar()
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -27,11 +25,9 @@ Public Class N_Tipo_Relacion
         Try
 
             Dim objdatos As New Datos.D_Tipo_Relacion
-            Dim ListaUsuarios As New DataTable
 
             ' Returns Nothing, not an empty table, when the search throws.
-            ListaUsuarios = objdatos.Buscar(Valor)
-            Return ListaUsuarios
+            Return objdatos.Buscar(Valor)
 
         Catch ex As Exception
             MsgBox(ex.Message)

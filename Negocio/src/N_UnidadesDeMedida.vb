@@ -13,9 +13,7 @@ Public Class N_UnidadesDeMedida
     Public Function Listar() As DataTable
         Try
             Dim LD_UnidadesDeMedida As New D_Unidades_Medidas
-            Dim DT As New DataTable
-            DT = LD_UnidadesDeMedida.Listar
-            Return DT
+            Return LD_UnidadesDeMedida.Listar
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -25,9 +23,7 @@ Public Class N_UnidadesDeMedida
     Public Function Buscar(ByVal Valor As String) As DataTable
         Try
             Dim LD_UnidadesDeMedida As New D_Unidades_Medidas
-            Dim DT As New DataTable
-            DT = LD_UnidadesDeMedida.Buscar(Valor)
-            Return DT
+            Return LD_UnidadesDeMedida.Buscar(Valor)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing

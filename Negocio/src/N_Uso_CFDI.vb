@@ -10,10 +10,8 @@ Public Class N_Uso_CFDI
         Try
 
             Dim objdatos As New Datos.D_Uso_CFDI
-            Dim ListaUsuarios As New DataTable
 
-            ListaUsuarios = objdatos.Listar()
-            Return ListaUsuarios
+            Return objdatos.Listar()
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -55,10 +53,8 @@ Public Class N_Uso_CFDI
         Try
 
             Dim objdatos As New Datos.D_Uso_CFDI
-            Dim ListaUsuarios As New DataTable
 
-            ListaUsuarios = objdatos.Buscar(Valor)
-            Return ListaUsuarios
+            Return objdatos.Buscar(Valor)
 
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -11,9 +11,7 @@ Public Class N_Usuarios
     Public Function Listar() As DataTable
         Try
             Dim objcd As New D_Usuarios
-            Dim dtTabla As New DataTable
-            dtTabla = objcd.Listar()
-            Return dtTabla
+            Return objcd.Listar()
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing
@@ -23,9 +21,7 @@ Public Class N_Usuarios
     Public Function Buscar(ByVal valor As String) As DataTable
         Try
             Dim objcd As New D_Usuarios
-            Dim dtTabla As New DataTable
-            dtTabla = objcd.Buscar(valor)
-            Return dtTabla
+            Return objcd.Buscar(valor)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return Nothing

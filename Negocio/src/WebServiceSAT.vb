@@ -52,7 +52,6 @@ Public Class WebServiceSAT
 
     Private Shared Function ProcesaResultado(ByVal SoapResult As String) As String
         Try
-            Dim resultado As String = Nothing
             'Cargar cadena XML
             Dim doc As XmlDocument = New XmlDocument()
             Dim Codigo, Cancelable, Estado, EstatusCancelacion, ValidacionEfos As String
@@ -69,8 +68,7 @@ Public Class WebServiceSAT
             ' Fixed field order, e.g.
             ' "Estado;EstatusCancelacion;EsCancelable;CodigoEstatus;ValidacionEFOS". A field
             ' containing ';' would shift every later field.
-            resultado = Estado & ";" & EstatusCancelacion & ";" & Cancelable & ";" & Codigo & ";" & ValidacionEfos
-            ProcesaResultado = resultado
+            Return Estado & ";" & EstatusCancelacion & ";" & Cancelable & ";" & Codigo & ";" & ValidacionEfos
         Catch ex As Exception
             Return Nothing
         End Try
@@ -199,12 +197,9 @@ Public Class WebServiceSAT
         Dim receptor As String = ""
         Dim total As String = ""
         Dim uuid As String = ""
-        Dim resultado As String = ""
         ' Values not found stay "" and are sent to the service as empty parameters.
         leerXML(strPathXML, emisor, receptor, total, uuid)
-        resultado = ValidaCFDI(emisor, receptor, total, uuid)
-
-        Return resultado
+        Return ValidaCFDI(emisor, receptor, total, uuid)
 
     End Function
 
