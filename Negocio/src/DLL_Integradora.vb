@@ -344,8 +344,6 @@ Public Class DLL_Integradora
         Dim N_Cli As New N_Clientes
         Dim N_Em As New N_Emisor
         Dim N_RegF As New N_RegimenFiscal
-        Dim N_fol As New N_Folios
-        Dim N_Conc As New N_Conceptos
 
         Dim Dt_Nc As NotaDeCredito = N_Nc.Cargar(xId_NC)
         Dim Dt_Fact As Factura = N_Fact.Cargar(Dt_Nc.Id_Factura)
@@ -1105,7 +1103,6 @@ Public Class DLL_Integradora
         stCadena += vbNewLine
 
 
-        Dim N_Conc As New N_Conceptos
         For Each cr As Facturas_Conceptos In N_Fact.Get_ListaConceptos(Dt_Fact.Id)
             Contador = Contador + 1
             stCadena += "[Concepto" & Contador.ToString.Trim & "]" & vbNewLine
@@ -1533,8 +1530,6 @@ Public Class DLL_Integradora
         stCadena += "RegimenFiscalReceptor=" & Dt_RegFReceptor.Codigo & vbNewLine
         stCadena += "UsoCFDI=" & Dt_Fact.Uso_Del_CFDI & vbNewLine
         stCadena += vbNewLine
-
-        Dim N_Conc_ As New N_Conceptos
 
         For Each cr As Facturas_Conceptos In N_Fact.Get_ListaConceptos(Dt_Fact.Id)
             Contador = Contador + 1
@@ -1975,7 +1970,6 @@ Public Class DLL_Integradora
         Dim strNombreCertificado As String = Dt_em.Archivo_CER
         Dim strNombreKey As String = Dt_em.Archivo_KEY
         Dim strClaveLlavePrivada As String = Dt_em.Clave_Privada
-        Dim strRFCemisor As String = Dt_em.RFC
 
 
         strCadena += "[Parametros]" & vbNewLine
