@@ -1105,7 +1105,7 @@ Public Class DLL_Integradora
 
         For Each cr As Facturas_Conceptos In N_Fact.Get_ListaConceptos(Dt_Fact.Id)
             Contador = Contador + 1
-            stCadena += "[Concepto" & Contador.ToString.Trim & "]" & vbNewLine
+            stCadena += "[Concepto" & Contador.ToString & "]" & vbNewLine
             ' Every global concept gets Cantidad 1, the fixed product and unit keys, and a
             ' ValorUnitario equal to Importe equal to the concept's SubTotal1, written unrounded.
             stCadena += "NoIdentificacion=" & N_Fol.SiguienteFactura.ToString & vbNewLine
@@ -1266,7 +1266,7 @@ Public Class DLL_Integradora
             ' The summary rate comes from the defaults table, not from the concepts, so it matches
             ' the concept lines only when every concept uses the default rates.
             stCadena += "RetencionTasaOCuota1=" & Dt_tcou.Retension_ISR.ToString & vbNewLine
-            stCadena += "RetencionImporte1=" & Math.Round(Total_ISR_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "RetencionImporte1=" & Math.Round(Total_ISR_Retenido, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
 
         End If
@@ -1279,7 +1279,7 @@ Public Class DLL_Integradora
             stCadena += "RetencionImpuesto1=002" & vbNewLine
             stCadena += "RetencionTipoFactor1=Tasa" & vbNewLine
             stCadena += "RetencionTasaOCuota1=" & Dt_tcou.Retension_IVA.ToString & vbNewLine
-            stCadena += "RetencionImporte1=" & Math.Round(Importe_Iva_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "RetencionImporte1=" & Math.Round(Importe_Iva_Retenido, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
 
         End If
@@ -1294,31 +1294,31 @@ Public Class DLL_Integradora
             stCadena += "RetencionImpuesto1=002" & vbNewLine
             stCadena += "RetencionTipoFactor1=Tasa" & vbNewLine
             stCadena += "RetencionTasaOCuota1=" & Dt_tcou.Retension_IVA.ToString & vbNewLine
-            stCadena += "RetencionImporte1=" & Math.Round(Importe_Iva_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "RetencionImporte1=" & Math.Round(Importe_Iva_Retenido, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
 
             stCadena += "RetencionBase2=" & Math.Round(Total_ISR_Retenido_Base, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += "RetencionImpuesto2=001" & vbNewLine
             stCadena += "RetencionTipoFactor2=Tasa" & vbNewLine
             stCadena += "RetencionTasaOCuota2=" & Dt_tcou.Retension_ISR.ToString & vbNewLine
-            stCadena += "RetencionImporte2=" & Math.Round(Total_ISR_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "RetencionImporte2=" & Math.Round(Total_ISR_Retenido, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
         End If
         If Total_Iva_Trasladado_Base > 0 And Total_Iva_Retenido_Base = 0 And Total_ISR_Retenido_Base = 0 Then
             stCadena += "[Impuestos] " & vbNewLine
-            stCadena += "TotalImpuestosTrasladados=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "TotalImpuestosTrasladados=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
 
             stCadena += "TrasladoBase1=" & Math.Round(Total_Iva_Trasladado_Base, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += "TrasladoImpuesto1=002" & vbNewLine
             stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
             stCadena += "TrasladoTasaOCuota1=" & Dt_tcou.Traslado_IVA.ToString & vbNewLine
-            stCadena += "TrasladoImporte1=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "TrasladoImporte1=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
         End If
         If Total_Iva_Trasladado_Base > 0 And Total_Iva_Retenido_Base = 0 And Total_ISR_Retenido_Base > 0 Then
             stCadena += "[Impuestos] " & vbNewLine
-            stCadena += "TotalImpuestosTrasladados=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "TotalImpuestosTrasladados=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += "TotalImpuestosRetenidos=" & Math.Round(Total_Impuestos_Retenidos, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
 
@@ -1326,20 +1326,20 @@ Public Class DLL_Integradora
             stCadena += "TrasladoImpuesto1=002" & vbNewLine
             stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
             stCadena += "TrasladoTasaOCuota1=" & Dt_tcou.Traslado_IVA.ToString & vbNewLine
-            stCadena += "TrasladoImporte1=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "TrasladoImporte1=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
 
             stCadena += "RetencionBase1=" & Math.Round(Total_ISR_Retenido_Base, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += "RetencionImpuesto1=001" & vbNewLine
             stCadena += "RetencionTipoFactor1=Tasa" & vbNewLine
             stCadena += "RetencionTasaOCuota1=" & Dt_tcou.Retension_ISR.ToString & vbNewLine
-            stCadena += "RetencionImporte1=" & Math.Round(Total_ISR_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "RetencionImporte1=" & Math.Round(Total_ISR_Retenido, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
 
         End If
         If Total_Iva_Trasladado_Base > 0 And Total_Iva_Retenido_Base > 0 And Total_ISR_Retenido_Base = 0 Then
             stCadena += "[Impuestos] " & vbNewLine
-            stCadena += "TotalImpuestosTrasladados=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "TotalImpuestosTrasladados=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += "TotalImpuestosRetenidos=" & Math.Round(Total_Impuestos_Retenidos, 2).ToString & vbNewLine
             stCadena += vbNewLine
 
@@ -1347,20 +1347,20 @@ Public Class DLL_Integradora
             stCadena += "TrasladoImpuesto1=002" & vbNewLine
             stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
             stCadena += "TrasladoTasaOCuota1=" & Dt_tcou.Traslado_IVA.ToString & vbNewLine
-            stCadena += "TrasladoImporte1=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "TrasladoImporte1=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
 
             stCadena += "RetencionBase1=" & Math.Round(Total_Iva_Retenido_Base, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += "RetencionImpuesto1=002" & vbNewLine
             stCadena += "RetencionTipoFactor1=Tasa" & vbNewLine
             stCadena += "RetencionTasaOCuota1=" & Dt_tcou.Retension_IVA.ToString & vbNewLine
-            stCadena += "RetencionImporte1=" & Math.Round(Importe_Iva_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "RetencionImporte1=" & Math.Round(Importe_Iva_Retenido, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
 
         End If
         If Total_Iva_Trasladado_Base > 0 And Total_Iva_Retenido_Base > 0 And Total_ISR_Retenido_Base > 0 Then
             stCadena += "[Impuestos] " & vbNewLine
-            stCadena += "TotalImpuestosTrasladados=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "TotalImpuestosTrasladados=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += "TotalImpuestosRetenidos=" & Math.Round(Total_Impuestos_Retenidos, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
 
@@ -1368,21 +1368,21 @@ Public Class DLL_Integradora
             stCadena += "TrasladoImpuesto1=002" & vbNewLine
             stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
             stCadena += "TrasladoTasaOCuota1=" & Dt_tcou.Traslado_IVA.ToString & vbNewLine
-            stCadena += "TrasladoImporte1=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "TrasladoImporte1=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
 
             stCadena += "RetencionBase1=" & Math.Round(Total_Iva_Retenido_Base, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += "RetencionImpuesto1=002" & vbNewLine
             stCadena += "RetencionTipoFactor1=Tasa" & vbNewLine
             stCadena += "RetencionTasaOCuota1=" & Dt_tcou.Retension_IVA.ToString & vbNewLine
-            stCadena += "RetencionImporte1=" & Math.Round(Importe_Iva_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "RetencionImporte1=" & Math.Round(Importe_Iva_Retenido, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
 
             stCadena += "RetencionBase2=" & Math.Round(Total_ISR_Retenido_Base, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += "RetencionImpuesto2=001" & vbNewLine
             stCadena += "RetencionTipoFactor2=Tasa" & vbNewLine
             stCadena += "RetencionTasaOCuota2=" & Dt_tcou.Retension_ISR.ToString & vbNewLine
-            stCadena += "RetencionImporte2=" & Math.Round(Total_ISR_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "RetencionImporte2=" & Math.Round(Total_ISR_Retenido, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
         End If
         Return stCadena
@@ -1533,7 +1533,7 @@ Public Class DLL_Integradora
 
         For Each cr As Facturas_Conceptos In N_Fact.Get_ListaConceptos(Dt_Fact.Id)
             Contador = Contador + 1
-            stCadena += "[Concepto" & Contador.ToString.Trim & "]" & vbNewLine
+            stCadena += "[Concepto" & Contador.ToString & "]" & vbNewLine
             stCadena += "NoIdentificacion=" & cr.NoIdentificacion & vbNewLine
             stCadena += "ClaveProdServ=" & cr.ClaveProdServ & vbNewLine
             stCadena += "ClaveUnidad=" & cr.ClaveUnidad & vbNewLine
@@ -1801,7 +1801,7 @@ Public Class DLL_Integradora
         ' order 16, 8, 0. For example, bases of 100.00 at 16% and 50.00 at 0% write Traslado1 with
         ' base 100.00 and amount 16.00, then Traslado2 with base 50.00 and a zero amount.
         If Total_Iva_Trasladado > 0 Then '------------------------------------Escribo totales de impuestos trasladados y datos de la seccion de traslados
-            stCadena += "TotalImpuestosTrasladados=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+            stCadena += "TotalImpuestosTrasladados=" & Math.Round(Total_Iva_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
             stCadena += vbNewLine
 
             If Base_Iva_16_Trasladado = 0 And Base_Iva_8_Trasladado = 0 And Base_Iva_0_Trasladado > 0 Then
@@ -1817,7 +1817,7 @@ Public Class DLL_Integradora
                 stCadena += "TrasladoImpuesto1=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota1=" & "0.080000" & vbNewLine
-                stCadena += "TrasladoImporte1=" & Math.Round(Importe_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "TrasladoImporte1=" & Math.Round(Importe_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += vbNewLine
             End If
             If Base_Iva_16_Trasladado = 0 And Base_Iva_8_Trasladado > 0 And Base_Iva_0_Trasladado > 0 Then
@@ -1825,7 +1825,7 @@ Public Class DLL_Integradora
                 stCadena += "TrasladoImpuesto1=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota1=" & "0.080000" & vbNewLine
-                stCadena += "TrasladoImporte1=" & Math.Round(Importe_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "TrasladoImporte1=" & Math.Round(Importe_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += vbNewLine
 
                 stCadena += "TrasladoBase2=" & Math.Round(Base_Iva_0_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
@@ -1840,7 +1840,7 @@ Public Class DLL_Integradora
                 stCadena += "TrasladoImpuesto1=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota1=" & "0.160000" & vbNewLine
-                stCadena += "TrasladoImporte1=" & Math.Round(Importe_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "TrasladoImporte1=" & Math.Round(Importe_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += vbNewLine
             End If
             If Base_Iva_16_Trasladado > 0 And Base_Iva_8_Trasladado = 0 And Base_Iva_0_Trasladado > 0 Then
@@ -1848,7 +1848,7 @@ Public Class DLL_Integradora
                 stCadena += "TrasladoImpuesto1=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota1=" & "0.160000" & vbNewLine
-                stCadena += "TrasladoImporte1=" & Math.Round(Importe_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "TrasladoImporte1=" & Math.Round(Importe_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += vbNewLine
 
                 stCadena += "TrasladoBase2=" & Math.Round(Base_Iva_0_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
@@ -1863,14 +1863,14 @@ Public Class DLL_Integradora
                 stCadena += "TrasladoImpuesto1=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota1=" & "0.160000" & vbNewLine
-                stCadena += "TrasladoImporte1=" & Math.Round(Importe_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "TrasladoImporte1=" & Math.Round(Importe_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += vbNewLine
 
                 stCadena += "TrasladoBase2=" & Math.Round(Base_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += "TrasladoImpuesto2=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor2=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota2=" & "0.080000" & vbNewLine
-                stCadena += "TrasladoImporte2=" & Math.Round(Importe_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "TrasladoImporte2=" & Math.Round(Importe_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += vbNewLine
             End If
             If Base_Iva_16_Trasladado > 0 And Base_Iva_8_Trasladado > 0 And Base_Iva_0_Trasladado > 0 Then
@@ -1878,14 +1878,14 @@ Public Class DLL_Integradora
                 stCadena += "TrasladoImpuesto1=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor1=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota1=" & "0.160000" & vbNewLine
-                stCadena += "TrasladoImporte1=" & Math.Round(Importe_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "TrasladoImporte1=" & Math.Round(Importe_Iva_16_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += vbNewLine
 
                 stCadena += "TrasladoBase2=" & Math.Round(Base_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += "TrasladoImpuesto2=002" & vbNewLine
                 stCadena += "TrasladoTipoFactor2=Tasa" & vbNewLine
                 stCadena += "TrasladoTasaOCuota2=" & "0.080000" & vbNewLine
-                stCadena += "TrasladoImporte2=" & Math.Round(Importe_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "TrasladoImporte2=" & Math.Round(Importe_Iva_8_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += vbNewLine
 
                 stCadena += "TrasladoBase3=" & Math.Round(Base_Iva_0_Trasladado, 2, MidpointRounding.ToEven).ToString & vbNewLine
@@ -1923,7 +1923,7 @@ Public Class DLL_Integradora
                 stCadena += "RetencionImpuesto1=001" & vbNewLine
                 stCadena += "RetencionTipoFactor1=Tasa" & vbNewLine
                 stCadena += "RetencionTasaOCuota1=" & Dt_tcou.Retension_ISR.ToString & vbNewLine
-                stCadena += "RetencionImporte1=" & Math.Round(TotalIsrRetenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "RetencionImporte1=" & Math.Round(TotalIsrRetenido, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += vbNewLine
             End If
             If Iva_Retenido_Base > 0 And TotalIsrRetenido_Base = 0 Then
@@ -1931,7 +1931,7 @@ Public Class DLL_Integradora
                 stCadena += "RetencionImpuesto1=002" & vbNewLine
                 stCadena += "RetencionTipoFactor1=Tasa" & vbNewLine
                 stCadena += "RetencionTasaOCuota1=" & Dt_tcou.Retension_IVA.ToString & vbNewLine
-                stCadena += "RetencionImporte1=" & Math.Round(Importe_Iva_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "RetencionImporte1=" & Math.Round(Importe_Iva_Retenido, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += vbNewLine
             End If
             If Iva_Retenido_Base > 0 And TotalIsrRetenido_Base > 0 Then
@@ -1939,14 +1939,14 @@ Public Class DLL_Integradora
                 stCadena += "RetencionImpuesto1=002" & vbNewLine
                 stCadena += "RetencionTipoFactor1=Tasa" & vbNewLine
                 stCadena += "RetencionTasaOCuota1=" & Dt_tcou.Retension_IVA.ToString & vbNewLine
-                stCadena += "RetencionImporte1=" & Math.Round(Importe_Iva_Retenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "RetencionImporte1=" & Math.Round(Importe_Iva_Retenido, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += vbNewLine
 
                 stCadena += "RetencionBase2=" & Math.Round(TotalIsrRetenido_Base, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += "RetencionImpuesto2=001" & vbNewLine
                 stCadena += "RetencionTipoFactor2=Tasa" & vbNewLine
                 stCadena += "RetencionTasaOCuota2=" & Dt_tcou.Retension_ISR.ToString & vbNewLine
-                stCadena += "RetencionImporte2=" & Math.Round(TotalIsrRetenido, 2, MidpointRounding.ToEven).ToString.ToString & vbNewLine
+                stCadena += "RetencionImporte2=" & Math.Round(TotalIsrRetenido, 2, MidpointRounding.ToEven).ToString & vbNewLine
                 stCadena += vbNewLine
             End If
         End If
