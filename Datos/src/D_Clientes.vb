@@ -281,9 +281,8 @@ Public Class D_Clientes
                 _Comando.Parameters.Add("@Email", OleDb.OleDbType.VarWChar).Value = Obj.Email.ToString
                 _Comando.Parameters.Add("@Notas", OleDb.OleDbType.VarWChar).Value = Obj.Notas.ToString
                 _Comando.Parameters.Add("@Contacto", OleDb.OleDbType.VarWChar).Value = Obj.Contacto.ToString
-                ' Int rounds down, not to nearest: 3.7 gives 3 and -3.2 gives -4.
-                _Comando.Parameters.Add("@Id_Uso_CFDI", OleDb.OleDbType.Integer).Value = Int(Obj.Id_Uso_CFDI)
-                _Comando.Parameters.Add("@Id_RegimenFiscal", OleDb.OleDbType.Integer).Value = Int(Obj.Id_RegimenFiscal)
+                _Comando.Parameters.Add("@Id_Uso_CFDI", OleDb.OleDbType.Integer).Value = Obj.Id_Uso_CFDI
+                _Comando.Parameters.Add("@Id_RegimenFiscal", OleDb.OleDbType.Integer).Value = Obj.Id_RegimenFiscal
                 _Comando.Parameters.Add("@Id", OleDb.OleDbType.Integer).Value = Obj.Id
 
                 _Comando.ExecuteNonQuery()

@@ -182,16 +182,16 @@ Public Class D_Complemento_Pago
                 ' OLE DB binds parameters by position, not by name, so the order of these calls
                 ' must match the order of the placeholders in xSql. @Id has to stay last because
                 ' it is the last placeholder, in the WHERE clause.
-                comando.Parameters.AddWithValue("@Id_Cliente", Int(Obj.Id_Cliente))
+                comando.Parameters.AddWithValue("@Id_Cliente", Obj.Id_Cliente)
                 ' Only the date part is stored, and the time of day is dropped. Insertar does the
                 ' same.
                 comando.Parameters.AddWithValue("@Fecha", Obj.Fecha.Date)
                 comando.Parameters.AddWithValue("@Comprobante", Obj.Comprobante.ToString)
                 comando.Parameters.AddWithValue("@Serie", Obj.Serie.ToString)
-                comando.Parameters.AddWithValue("@Folio", Int(Obj.Folio))
+                comando.Parameters.AddWithValue("@Folio", Obj.Folio)
                 comando.Parameters.AddWithValue("@Notas", Obj.Notas.ToString)
                 comando.Parameters.AddWithValue("@status", Obj.Status.ToString)
-                comando.Parameters.AddWithValue("@Id_FormaDePago", Int(Obj.Id_FormaDePago))
+                comando.Parameters.AddWithValue("@Id_FormaDePago", Obj.Id_FormaDePago)
                 comando.Parameters.AddWithValue("@Moneda", Obj.Moneda)
                 comando.Parameters.AddWithValue("@TipoDeCambio", Obj.TipoDeCambio)
                 comando.Parameters.AddWithValue("@Monto", Obj.Monto)
@@ -258,14 +258,14 @@ Public Class D_Complemento_Pago
                 ' Parameters are positional under OLE DB. This list must follow the column order
                 ' of the VALUES clause exactly, or values land in the wrong columns without any
                 ' error.
-                comando.Parameters.AddWithValue("@Id_Cliente", Int(Obj.Id_Cliente))
+                comando.Parameters.AddWithValue("@Id_Cliente", Obj.Id_Cliente)
                 comando.Parameters.AddWithValue("@Fecha", Obj.Fecha.Date)
                 comando.Parameters.AddWithValue("@Comprobante", Obj.Comprobante.ToString)
                 comando.Parameters.AddWithValue("@Serie", Obj.Serie.ToString)
-                comando.Parameters.AddWithValue("@Folio", Int(Obj.Folio))
+                comando.Parameters.AddWithValue("@Folio", Obj.Folio)
                 comando.Parameters.AddWithValue("@Notas", Obj.Notas.ToString)
                 comando.Parameters.AddWithValue("@status", Obj.Status.ToString)
-                comando.Parameters.AddWithValue("@Id_FormaDePago", Int(Obj.Id_FormaDePago))
+                comando.Parameters.AddWithValue("@Id_FormaDePago", Obj.Id_FormaDePago)
                 comando.Parameters.AddWithValue("@Moneda", Obj.Moneda.ToString)
                 comando.Parameters.AddWithValue("@TipoDeCambio", Obj.TipoDeCambio)
                 comando.Parameters.AddWithValue("@Monto", Obj.Monto)
@@ -424,17 +424,13 @@ Public Class D_Complemento_Pago
         xSql = "SELECT MAX(id) AS Id FROM ComplementosPagos"
 
         Try
-            Dim obj As Entidades.Complemento_Pago
-            obj = New Entidades.Complemento_Pago
             Using comando As New OleDbCommand(xSql, ConexionBase)
                 comando.CommandType = CommandType.Text
                 ConexionBase.Open()
                 Using dr As OleDbDataReader = comando.ExecuteReader
                     If dr.HasRows Then
                         While dr.Read
-                            With obj
-                                xId = IIf(IsNumeric(dr.Item("Id")), dr.Item("Id"), 0)
-                            End With
+                            xId = IIf(IsNumeric(dr.Item("Id")), dr.Item("Id"), 0)
                         End While
                     End If
                 End Using
@@ -587,38 +583,34 @@ Public Class D_Complemento_Pago
 
 
         Try
-            Dim obj As Entidades.Complemento_Pago
-            obj = New Entidades.Complemento_Pago
             Using comando As New OleDbCommand(xSql, ConexionBase)
                 comando.CommandType = CommandType.Text
                 ConexionBase.Open()
                 Using dr As OleDbDataReader = comando.ExecuteReader
                     If dr.HasRows Then
                         While dr.Read
-                            With obj
-                                Dim Detalle As Entidades.ComplementoPago_Detalles = New Entidades.ComplementoPago_Detalles
-                                With Detalle
-                                    .Id = IIf(IsNumeric(dr.Item("Id")), dr.Item("Id"), 0)
-                                    .Id_ComplementoPago = IIf(IsNumeric(dr.Item("Id_ComplementoPago")), dr.Item("Id_ComplementoPago"), 0)
-                                    .Id_Factura = IIf(IsNumeric(dr.Item("Id_Factura")), dr.Item("Id_Factura"), 0)
-                                    .NumParcialidad = IIf(IsNumeric(dr.Item("NumParcialidad")), dr.Item("NumParcialidad"), 0)
-                                    .UUID = IIf(Not IsDBNull(dr.Item("UUID")), dr.Item("UUID"), "")
-                                    .Serie = IIf(Not IsDBNull(dr.Item("Serie")), dr.Item("Serie"), "")
-                                    .Folio = IIf(IsNumeric(dr.Item("Folio")), dr.Item("Folio"), 0)
-                                    .Fecha = IIf(Not IsDBNull(dr.Item("Fecha")), dr.Item("Fecha"), Date.Now)
-                                    .Total = IIf(IsNumeric(dr.Item("Total")), dr.Item("Total"), 0)
-                                    .Moneda = IIf(Not IsDBNull(dr.Item("Moneda")), dr.Item("Moneda"), "")
-                                    .Cot = IIf(IsNumeric(dr.Item("Cot")), dr.Item("Cot"), 0)
-                                    .SaldoAnterior = IIf(IsNumeric(dr.Item("SaldoAnterior")), dr.Item("SaldoAnterior"), 0)
-                                    .SaldoPagado = IIf(IsNumeric(dr.Item("SaldoPagado")), dr.Item("SaldoPagado"), 0)
-                                    .SaldoInsoluto = IIf(IsNumeric(dr.Item("SaldoInsoluto")), dr.Item("SaldoInsoluto"), 0)
-                                    .ImporteCobrado = IIf(IsNumeric(dr.Item("ImporteCobrado")), dr.Item("ImporteCobrado"), 0)
-                                End With
-                                Lista_De_Detalles.Add(Detalle)
-                                ' This only clears the local variable. The list still holds the
-                                ' entity.
-                                Detalle = Nothing
+                            Dim Detalle As Entidades.ComplementoPago_Detalles = New Entidades.ComplementoPago_Detalles
+                            With Detalle
+                                .Id = IIf(IsNumeric(dr.Item("Id")), dr.Item("Id"), 0)
+                                .Id_ComplementoPago = IIf(IsNumeric(dr.Item("Id_ComplementoPago")), dr.Item("Id_ComplementoPago"), 0)
+                                .Id_Factura = IIf(IsNumeric(dr.Item("Id_Factura")), dr.Item("Id_Factura"), 0)
+                                .NumParcialidad = IIf(IsNumeric(dr.Item("NumParcialidad")), dr.Item("NumParcialidad"), 0)
+                                .UUID = IIf(Not IsDBNull(dr.Item("UUID")), dr.Item("UUID"), "")
+                                .Serie = IIf(Not IsDBNull(dr.Item("Serie")), dr.Item("Serie"), "")
+                                .Folio = IIf(IsNumeric(dr.Item("Folio")), dr.Item("Folio"), 0)
+                                .Fecha = IIf(Not IsDBNull(dr.Item("Fecha")), dr.Item("Fecha"), Date.Now)
+                                .Total = IIf(IsNumeric(dr.Item("Total")), dr.Item("Total"), 0)
+                                .Moneda = IIf(Not IsDBNull(dr.Item("Moneda")), dr.Item("Moneda"), "")
+                                .Cot = IIf(IsNumeric(dr.Item("Cot")), dr.Item("Cot"), 0)
+                                .SaldoAnterior = IIf(IsNumeric(dr.Item("SaldoAnterior")), dr.Item("SaldoAnterior"), 0)
+                                .SaldoPagado = IIf(IsNumeric(dr.Item("SaldoPagado")), dr.Item("SaldoPagado"), 0)
+                                .SaldoInsoluto = IIf(IsNumeric(dr.Item("SaldoInsoluto")), dr.Item("SaldoInsoluto"), 0)
+                                .ImporteCobrado = IIf(IsNumeric(dr.Item("ImporteCobrado")), dr.Item("ImporteCobrado"), 0)
                             End With
+                            Lista_De_Detalles.Add(Detalle)
+                            ' This only clears the local variable. The list still holds the
+                            ' entity.
+                            Detalle = Nothing
                         End While
                     End If
                 End Using

@@ -124,8 +124,7 @@ Public Class D_Emisor : Inherits Conexion
         ' depends on D_Regimen_Fiscal.Cargar.
         Dim _RF As Regimen_Fiscal = _D_RF.Cargar(_oEmisor.Id_RegimenFiscal)
         ' There is no Try block here, so errors from either load reach the caller unchanged.
-        Dim _Codigo As String = _RF.Codigo
-        Return _Codigo
+        Return _RF.Codigo
     End Function
 
 End Class

@@ -209,7 +209,6 @@ Public Class D_Fact_ResumenImpuestos
         Dim Lista_IVA_Trasladado As New List(Of Fact_ResumenImpuestos)
         Dim Lista_IVA_Retenido As New List(Of Fact_ResumenImpuestos)
         Dim Lista_ISR_Retenido As New List(Of Fact_ResumenImpuestos)
-        Dim Lista_Resumen As New List(Of Fact_ResumenImpuestos)
 
         'ELABORAR LA LISTA CORRESPONDIENTE A LOS IVA EXENTOS
         Cadena = "SELECT DISTINCTROW Sum(Facturas_Conceptos.SubTotalFinal) AS SumaDeSubTotalFinal " &
@@ -408,17 +407,10 @@ Public Class D_Fact_ResumenImpuestos
         End Try
 
         'INSERTAR TODAS LAS LISTAS
-        For Each Item As Fact_ResumenImpuestos In Lista_Resumen
+        For Each Item As Fact_ResumenImpuestos In Lista_IVA_Trasladado
             ' Insertar either returns True or throws. An insert failure leaves this method as an
             ' exception after the earlier rows are already stored; it does not set the result to
             ' False.
-            If Not Insertar(Item) Then
-                Resultado = False
-                Exit For
-            End If
-        Next
-
-        For Each Item As Fact_ResumenImpuestos In Lista_IVA_Trasladado
             If Not Insertar(Item) Then
                 Resultado = False
                 Exit For
@@ -525,9 +517,8 @@ Public Class D_Fact_ResumenImpuestos
 
     End Function
     Public Function GetListaTrasladosIVA(xIdFactura As Integer) As DataTable
-        Dim Cadena As String = "SELECT Tasa, Base, Total_Impuestos FROM Fact_ResumenImpuestos WHERE (Impuesto = 'IVA') AND (Tras_Ret = 'TRAS') AND (Id_factura = " & xIdFactura.ToString & ")"
-        ' Also returns Tras_Ret, so callers get the columns Tasa, Base, Total_Impuestos and
-        ' Tras_Ret.
+        Dim Cadena As String
+        ' Callers get the columns Tasa, Base, Total_Impuestos and Tras_Ret.
         Cadena = "SELECT Tasa, Base, Total_Impuestos, Tras_Ret FROM Fact_ResumenImpuestos WHERE (Impuesto='IVA') AND (Id_factura=" & xIdFactura.ToString & ") AND (Tras_Ret ='TRAS')"
         Try
             Dim DR As OleDbDataReader
@@ -942,7 +933,6 @@ Public Class D_Fact_ResumenImpuestos
         Dim Cadena As String = "SELECT * FROM Fact_ResumenImpuestos WHERE (Id_Factura = " & xIdFactura.ToString & ")"
 
         Dim Factor As Decimal = 1
-        Dim Impuesto As String = ""
         Dim TrasRet As String = ""
         Dim Tasa As Decimal = 0
 
@@ -963,7 +953,6 @@ Public Class D_Fact_ResumenImpuestos
 
                 'OBTENER EL FACTOR CORRESPONDIENTE
                 For Each row As DataRow In Dt.Rows
-                    Impuesto = row("Impuesto").ToString
                     TrasRet = row("Tras_Ret").ToString
                     ' Tasa is read without a null check. A DBNull here throws, and the catch
                     ' returns 0.
@@ -1236,7 +1225,6 @@ Public Class D_Fact_ResumenImpuestos
 
         Dim Tasa As Decimal = 0
         Dim ImporteDR As Decimal = 0
-        Dim Resultado As Decimal = 0
 
         Try
             Using oleDbCommand1 = New OleDbCommand(Cadena, ConexionBase) With {
@@ -1262,7 +1250,6 @@ Public Class D_Fact_ResumenImpuestos
 
             ConexionBase.Close()
 
-            ImporteDR = Math.Round(ImporteDR, 2)
             Return ImporteDR
 
         Catch ex As Exception
@@ -1285,7 +1272,6 @@ Public Class D_Fact_ResumenImpuestos
 
         Dim Tasa As Decimal = 0
         Dim ImporteDR As Decimal = 0
-        Dim Resultado As Decimal = 0
 
         Try
             Using oleDbCommand1 = New OleDbCommand(Cadena, ConexionBase) With {
@@ -1309,7 +1295,6 @@ Public Class D_Fact_ResumenImpuestos
 
             ConexionBase.Close()
 
-            ImporteDR = Math.Round(ImporteDR, 2)
             Return ImporteDR
 
         Catch ex As Exception

@@ -205,7 +205,6 @@ Public Class D_Facturas
     Public Function Cargar(Id As Integer) As Factura
 
         Dim strSql As String = "SELECT * FROM Facturas WHERE (Id = " + Id.ToString + ")"
-        Dim id1 As Integer = 0
 
         Try
             Dim objFactura = New Factura()
@@ -214,48 +213,47 @@ Public Class D_Facturas
                 ConexionBase.Open()
                 Using reader As OleDbDataReader = cmd.ExecuteReader()
                     If reader.HasRows Then
-                        Dim d As Factura
                         While reader.Read()
-                            d = objFactura
-                            ' IIf evaluates both branches, so each column is read twice. This only
-                            ' works because reading a column has no side effects. Non-numeric or
-                            ' null values fall back to 0 or "".
-                            d.Id = IIf(IsNumeric(reader("Id")), reader("Id"), 0)
-                            id1 = d.Id
-                            d.Id_Cliente = IIf(IsNumeric(reader("Id_Cliente")), reader("Id_Cliente"), 0)
-                            ' A null or non-date Fecha becomes the current time rather than
-                            ' failing the load.
-                            d.Fecha = IIf(IsDate(reader("Fecha")), reader("Fecha"), DateTime.Now)
-                            d.Comprobante = IIf(IsDBNull(reader("Comprobante")) = False, reader("Comprobante"), "")
-                            d.Status = IIf(IsDBNull(reader("Status")) = False, reader("Status"), "")
-                            d.Serie = IIf(IsDBNull(reader("Serie")) = False, reader("Serie"), "")
-                            d.Folio = IIf(IsNumeric(reader("Folio")), reader("Folio"), 0)
-                            d.SubTotal1 = IIf(IsNumeric(reader("SubTotal1")), reader("SubTotal1"), 0)
-                            d.Descuento = IIf(IsNumeric(reader("Descuento")), reader("Descuento"), 0)
-                            d.SubTotalFinal = IIf(IsNumeric(reader("SubTotalFinal")), reader("SubTotalFinal"), 0)
-                            d.IVA_Trasladado = IIf(IsNumeric(reader("IVA_Trasladado")), reader("IVA_Trasladado"), 0)
-                            d.IVA_Retenido = IIf(IsNumeric(reader("IVA_Retenido")), reader("IVA_Retenido"), 0)
-                            d.ISR_Retenido = IIf(IsNumeric(reader("ISR_Retenido")), reader("ISR_Retenido"), 0)
-                            d.Total = IIf(IsNumeric(reader("Total")), reader("Total"), 0)
-                            d.Pagado = IIf(IsNumeric(reader("Pagado")), reader("Pagado"), 0)
-                            d.Saldo = IIf(IsNumeric(reader("Saldo")), reader("Saldo"), 0)
-                            d.Notas = IIf(IsDBNull(reader("Notas")) = False, reader("Notas"), "")
-                            d.FormaPago = IIf(IsDBNull(reader("FormaPago")) = False, reader("FormaPago"), "")
-                            d.MetodoPago = IIf(IsDBNull(reader("MetodoPago")) = False, reader("MetodoPago"), "")
-                            d.Uso_Del_CFDI = IIf(IsDBNull(reader("Uso_Del_CFDI")) = False, reader("Uso_Del_CFDI"), "")
-                            d.CondicionesDePago = IIf(IsDBNull(reader("CondicionesDePago")) = False, reader("CondicionesDePago"), "")
-                            d.Moneda = IIf(IsDBNull(reader("Moneda")) = False, reader("Moneda"), "")
-                            d.Cotizacion = IIf(IsNumeric(reader("Cotizacion")), reader("Cotizacion"), 0)
-                            d.Archivo_txt = IIf(IsDBNull(reader("Archivo_txt")) = False, reader("Archivo_txt"), "")
-                            d.UUID = IIf(IsDBNull(reader("UUID")) = False, reader("UUID"), "")
-                            d.FechaTimbrado = IIf(IsDBNull(reader("FechaTimbrado")) = False, reader("FechaTimbrado"), "")
-                            d.RFCProvCertif = IIf(IsDBNull(reader("RFCProvCertif")) = False, reader("RFCProvCertif"), "")
-                            d.Leyenda = IIf(IsDBNull(reader("Leyenda")) = False, reader("Leyenda"), "")
-                            d.SelloCFD = IIf(IsDBNull(reader("SelloCFD")) = False, reader("SelloCFD"), "")
-                            d.NoCertificadoSAT = IIf(IsDBNull(reader("NoCertificadoSAT")) = False, reader("NoCertificadoSAT"), "")
-                            d.SelloSAT = IIf(IsDBNull(reader("SelloSAT")) = False, reader("SelloSAT"), "")
-                            d.CadenaOriginal = IIf(IsDBNull(reader("CadenaOriginal")) = False, reader("CadenaOriginal"), "")
-                            d.Cadena_Imagen_QR_Code = IIf(IsDBNull(reader("Cadena_Imagen_QR_Code")) = False, reader("Cadena_Imagen_QR_Code"), "")
+                            With objFactura
+                                ' IIf evaluates both branches, so each column is read twice. This
+                                ' only works because reading a column has no side effects.
+                                ' Non-numeric or null values fall back to 0 or "".
+                                .Id = IIf(IsNumeric(reader("Id")), reader("Id"), 0)
+                                .Id_Cliente = IIf(IsNumeric(reader("Id_Cliente")), reader("Id_Cliente"), 0)
+                                ' A null or non-date Fecha becomes the current time rather than
+                                ' failing the load.
+                                .Fecha = IIf(IsDate(reader("Fecha")), reader("Fecha"), DateTime.Now)
+                                .Comprobante = IIf(IsDBNull(reader("Comprobante")) = False, reader("Comprobante"), "")
+                                .Status = IIf(IsDBNull(reader("Status")) = False, reader("Status"), "")
+                                .Serie = IIf(IsDBNull(reader("Serie")) = False, reader("Serie"), "")
+                                .Folio = IIf(IsNumeric(reader("Folio")), reader("Folio"), 0)
+                                .SubTotal1 = IIf(IsNumeric(reader("SubTotal1")), reader("SubTotal1"), 0)
+                                .Descuento = IIf(IsNumeric(reader("Descuento")), reader("Descuento"), 0)
+                                .SubTotalFinal = IIf(IsNumeric(reader("SubTotalFinal")), reader("SubTotalFinal"), 0)
+                                .IVA_Trasladado = IIf(IsNumeric(reader("IVA_Trasladado")), reader("IVA_Trasladado"), 0)
+                                .IVA_Retenido = IIf(IsNumeric(reader("IVA_Retenido")), reader("IVA_Retenido"), 0)
+                                .ISR_Retenido = IIf(IsNumeric(reader("ISR_Retenido")), reader("ISR_Retenido"), 0)
+                                .Total = IIf(IsNumeric(reader("Total")), reader("Total"), 0)
+                                .Pagado = IIf(IsNumeric(reader("Pagado")), reader("Pagado"), 0)
+                                .Saldo = IIf(IsNumeric(reader("Saldo")), reader("Saldo"), 0)
+                                .Notas = IIf(IsDBNull(reader("Notas")) = False, reader("Notas"), "")
+                                .FormaPago = IIf(IsDBNull(reader("FormaPago")) = False, reader("FormaPago"), "")
+                                .MetodoPago = IIf(IsDBNull(reader("MetodoPago")) = False, reader("MetodoPago"), "")
+                                .Uso_Del_CFDI = IIf(IsDBNull(reader("Uso_Del_CFDI")) = False, reader("Uso_Del_CFDI"), "")
+                                .CondicionesDePago = IIf(IsDBNull(reader("CondicionesDePago")) = False, reader("CondicionesDePago"), "")
+                                .Moneda = IIf(IsDBNull(reader("Moneda")) = False, reader("Moneda"), "")
+                                .Cotizacion = IIf(IsNumeric(reader("Cotizacion")), reader("Cotizacion"), 0)
+                                .Archivo_txt = IIf(IsDBNull(reader("Archivo_txt")) = False, reader("Archivo_txt"), "")
+                                .UUID = IIf(IsDBNull(reader("UUID")) = False, reader("UUID"), "")
+                                .FechaTimbrado = IIf(IsDBNull(reader("FechaTimbrado")) = False, reader("FechaTimbrado"), "")
+                                .RFCProvCertif = IIf(IsDBNull(reader("RFCProvCertif")) = False, reader("RFCProvCertif"), "")
+                                .Leyenda = IIf(IsDBNull(reader("Leyenda")) = False, reader("Leyenda"), "")
+                                .SelloCFD = IIf(IsDBNull(reader("SelloCFD")) = False, reader("SelloCFD"), "")
+                                .NoCertificadoSAT = IIf(IsDBNull(reader("NoCertificadoSAT")) = False, reader("NoCertificadoSAT"), "")
+                                .SelloSAT = IIf(IsDBNull(reader("SelloSAT")) = False, reader("SelloSAT"), "")
+                                .CadenaOriginal = IIf(IsDBNull(reader("CadenaOriginal")) = False, reader("CadenaOriginal"), "")
+                                .Cadena_Imagen_QR_Code = IIf(IsDBNull(reader("Cadena_Imagen_QR_Code")) = False, reader("Cadena_Imagen_QR_Code"), "")
+                            End With
                         End While
                     End If
                 End Using
@@ -386,47 +384,45 @@ Public Class D_Facturas
                 Using reader As OleDbDataReader = cmd.ExecuteReader
                     If reader.HasRows Then
                         Dim objFacturas_Conceptos As Facturas_Conceptos
-                        Dim d As Facturas_Conceptos
                         While reader.Read
                             objFacturas_Conceptos = New Facturas_Conceptos()
-                            d = objFacturas_Conceptos
-                            d.Id = IIf(IsNumeric(reader("Id")), reader("Id"), 0)
-                            d.Id_Factura = IIf(IsNumeric(reader("Id_Factura")), reader("Id_Factura"), 0)
-                            d.Codigo = IIf(IsDBNull(reader("Codigo")) = False, reader("Codigo"), "")
-                            d.NoIdentificacion = IIf(IsDBNull(reader("NoIdentificacion")) = False, reader("NoIdentificacion"), "")
-                            d.ClaveProdServ = IIf(IsDBNull(reader("ClaveProdServ")) = False, reader("ClaveProdServ"), "")
-                            d.ClaveUnidad = IIf(IsDBNull(reader("ClaveUnidad")) = False, reader("ClaveUnidad"), "")
-                            d.UnidadMedida = IIf(IsDBNull(reader("UnidadMedida")) = False, reader("UnidadMedida"), "")
-                            d.Concepto = IIf(IsDBNull(reader("Concepto")) = False, reader("Concepto"), "")
-                            d.ObjImponible = IIf(IsDBNull(reader("ObjImponible")) = False, reader("ObjImponible"), "")
+                            With objFacturas_Conceptos
+                                .Id = IIf(IsNumeric(reader("Id")), reader("Id"), 0)
+                                .Id_Factura = IIf(IsNumeric(reader("Id_Factura")), reader("Id_Factura"), 0)
+                                .Codigo = IIf(IsDBNull(reader("Codigo")) = False, reader("Codigo"), "")
+                                .NoIdentificacion = IIf(IsDBNull(reader("NoIdentificacion")) = False, reader("NoIdentificacion"), "")
+                                .ClaveProdServ = IIf(IsDBNull(reader("ClaveProdServ")) = False, reader("ClaveProdServ"), "")
+                                .ClaveUnidad = IIf(IsDBNull(reader("ClaveUnidad")) = False, reader("ClaveUnidad"), "")
+                                .UnidadMedida = IIf(IsDBNull(reader("UnidadMedida")) = False, reader("UnidadMedida"), "")
+                                .Concepto = IIf(IsDBNull(reader("Concepto")) = False, reader("Concepto"), "")
+                                .ObjImponible = IIf(IsDBNull(reader("ObjImponible")) = False, reader("ObjImponible"), "")
 
-                            d.PrecioUnitario = IIf(IsNumeric(reader("PrecioUnitario")), reader("PrecioUnitario"), 0)
-                            d.Cantidad = IIf(IsNumeric(reader("Cantidad")), reader("Cantidad"), 0)
-                            d.SubTotal1 = IIf(IsNumeric(reader("SubTotal1")), reader("SubTotal1"), 0)
-                            d.Descuento = IIf(IsNumeric(reader("Descuento")), reader("Descuento"), 0)
-                            d.SubTotalFinal = IIf(IsNumeric(reader("SubTotalFinal")), reader("SubTotalFinal"), 0)
-                            d.IVA_Trasladado = IIf(IsNumeric(reader("IVA_Trasladado")), reader("IVA_Trasladado"), 0)
-                            d.IVA_Retenido = IIf(IsNumeric(reader("IVA_Retenido")), reader("IVA_Retenido"), 0)
-                            d.ISR_Retenido = IIf(IsNumeric(reader("ISR_Retenido")), reader("ISR_Retenido"), 0)
-                            d.TotalFinal = IIf(IsNumeric(reader("TotalFinal")), reader("TotalFinal"), 0)
+                                .PrecioUnitario = IIf(IsNumeric(reader("PrecioUnitario")), reader("PrecioUnitario"), 0)
+                                .Cantidad = IIf(IsNumeric(reader("Cantidad")), reader("Cantidad"), 0)
+                                .SubTotal1 = IIf(IsNumeric(reader("SubTotal1")), reader("SubTotal1"), 0)
+                                .Descuento = IIf(IsNumeric(reader("Descuento")), reader("Descuento"), 0)
+                                .SubTotalFinal = IIf(IsNumeric(reader("SubTotalFinal")), reader("SubTotalFinal"), 0)
+                                .IVA_Trasladado = IIf(IsNumeric(reader("IVA_Trasladado")), reader("IVA_Trasladado"), 0)
+                                .IVA_Retenido = IIf(IsNumeric(reader("IVA_Retenido")), reader("IVA_Retenido"), 0)
+                                .ISR_Retenido = IIf(IsNumeric(reader("ISR_Retenido")), reader("ISR_Retenido"), 0)
+                                .TotalFinal = IIf(IsNumeric(reader("TotalFinal")), reader("TotalFinal"), 0)
 
-                            d.Tasa_IVA_Trasladado = IIf(IsNumeric(reader("Tasa_IVA_Trasladado")), reader("Tasa_IVA_Trasladado"), 0)
-                            d.Tasa_IVA_Retenido = IIf(IsNumeric(reader("Tasa_IVA_Retenido")), reader("Tasa_IVA_Retenido"), 0)
-                            d.Tasa_ISR_Retenido = IIf(IsNumeric(reader("Tasa_ISR_Retenido")), reader("Tasa_ISR_Retenido"), 0)
+                                .Tasa_IVA_Trasladado = IIf(IsNumeric(reader("Tasa_IVA_Trasladado")), reader("Tasa_IVA_Trasladado"), 0)
+                                .Tasa_IVA_Retenido = IIf(IsNumeric(reader("Tasa_IVA_Retenido")), reader("Tasa_IVA_Retenido"), 0)
+                                .Tasa_ISR_Retenido = IIf(IsNumeric(reader("Tasa_ISR_Retenido")), reader("Tasa_ISR_Retenido"), 0)
 
-                            d.Base_IVA_Trasladado = IIf(IsNumeric(reader("Base_IVA_Trasladado")), reader("Base_IVA_Trasladado"), 0)
-                            d.Base_IVA_Retenido = IIf(IsNumeric(reader("Base_IVA_Retenido")), reader("Base_IVA_Retenido"), 0)
-                            d.Base_ISR_Retenido = IIf(IsNumeric(reader("Base_ISR_Retenido")), reader("Base_ISR_Retenido"), 0)
+                                .Base_IVA_Trasladado = IIf(IsNumeric(reader("Base_IVA_Trasladado")), reader("Base_IVA_Trasladado"), 0)
+                                .Base_IVA_Retenido = IIf(IsNumeric(reader("Base_IVA_Retenido")), reader("Base_IVA_Retenido"), 0)
+                                .Base_ISR_Retenido = IIf(IsNumeric(reader("Base_ISR_Retenido")), reader("Base_ISR_Retenido"), 0)
 
 
-                            ' These flags and exemption markers are read as numbers. A null or
-                            ' non-numeric value reads as 0.
-                            d.Traslada_IVA = IIf(IsNumeric(reader("Traslada_IVA")), reader("Traslada_IVA"), 0)
-                            d.Retiene_IVA = IIf(IsNumeric(reader("Retiene_IVA")), reader("Retiene_IVA"), 0)
-                            d.Retiene_ISR = IIf(IsNumeric(reader("Retiene_ISR")), reader("Retiene_ISR"), 0)
-                            d.IVA_Exento = IIf(IsNumeric(reader("IVA_Exento")), reader("IVA_Exento"), 0)
-
-                            d = Nothing
+                                ' These flags and exemption markers are read as numbers. A null or
+                                ' non-numeric value reads as 0.
+                                .Traslada_IVA = IIf(IsNumeric(reader("Traslada_IVA")), reader("Traslada_IVA"), 0)
+                                .Retiene_IVA = IIf(IsNumeric(reader("Retiene_IVA")), reader("Retiene_IVA"), 0)
+                                .Retiene_ISR = IIf(IsNumeric(reader("Retiene_ISR")), reader("Retiene_ISR"), 0)
+                                .IVA_Exento = IIf(IsNumeric(reader("IVA_Exento")), reader("IVA_Exento"), 0)
+                            End With
                             ListaFacturas_Conceptos.Add(objFacturas_Conceptos)
                             objFacturas_Conceptos = Nothing
                         End While
@@ -453,9 +449,8 @@ Public Class D_Facturas
         End If
 
         Dim strSql As String = "UPDATE Facturas SET Archivo_XML = @Archivo_XML WHERE Id = " + Id_Factura.ToString
-        Dim sFile As String = PathArchivo
         Try
-            Dim fileInput As New IO.FileStream(sFile, IO.FileMode.Open, IO.FileAccess.Read)
+            Dim fileInput As New IO.FileStream(PathArchivo, IO.FileMode.Open, IO.FileAccess.Read)
             ' New Byte(n) creates n + 1 elements, so the stored value is the file bytes plus one
             ' trailing zero byte. For example, a 1000-byte file is stored as 1001 bytes.
             ' Sacar_XML_Timbrado_De_BaseDeDatos relies on this when it writes the file back.
@@ -561,12 +556,10 @@ Public Class D_Facturas
     ''' applied here.
     ''' </summary>
     Public Function Listar_Facturas_PPD_De_Cliente(sql As String) As DataTable
-        Dim strSql As String = sql
-
         Try
             Using dt As New DataTable()
                 Dim reader As OleDbDataReader
-                Using cmd As New OleDbCommand(strSql, ConexionBase)
+                Using cmd As New OleDbCommand(sql, ConexionBase)
                     cmd.CommandType = System.Data.CommandType.Text
                     ConexionBase.Open()
                     reader = cmd.ExecuteReader()
@@ -606,16 +599,14 @@ Public Class D_Facturas
             ConexionBase.Close()
 
             ' Se encontró el total en pesos cobrado de la factura
-            Dim Factura As New Factura
-            Factura = Cargar(xId_Factura)
+            Dim Factura As Factura = Cargar(xId_Factura)
             With Factura
                 Dim SaldoEnPesos As Decimal = .Saldo * .Cotizacion
                 ' Converts back to the invoice currency at the invoice's own Cotizacion. For
                 ' example, a USD invoice with Total 300 and Cotizacion 20, paid 100 at 19 and 50
                 ' at 21, gives 2950 pesos, so Pagado is 147.5 and Saldo is 152.5. A Cotizacion of
                 ' 0 raises an exception here, so the method returns False.
-                Dim Pagado As Decimal = TotalCobradoEnPesos / .Cotizacion
-                .Pagado = Pagado
+                .Pagado = TotalCobradoEnPesos / .Cotizacion
                 .Saldo = .Total - .Pagado
             End With
             ' Actualizar la factura en la tabla facturas
@@ -636,7 +627,6 @@ Public Class D_Facturas
     ''' </summary>
     Public Function Cargar_Por_UUID(strUUID As String) As Factura
         Dim strSql As String = "SELECT * FROM Facturas WHERE (UUID=@UUID)"
-        Dim id1 As Integer = 0
 
         Try
             Dim objFactura = New Factura()
@@ -646,43 +636,42 @@ Public Class D_Facturas
                 ConexionBase.Open()
                 Using reader As OleDbDataReader = cmd.ExecuteReader()
                     If reader.HasRows Then
-                        Dim d As Factura
                         While reader.Read()
-                            d = objFactura
-                            d.Id = IIf(IsNumeric(reader("Id")), reader("Id"), 0)
-                            id1 = d.Id
-                            d.Id_Cliente = IIf(IsNumeric(reader("Id_Cliente")), reader("Id_Cliente"), 0)
-                            d.Fecha = IIf(IsDate(reader("Fecha")), reader("Fecha"), DateTime.Now)
-                            d.Comprobante = IIf(IsDBNull(reader("Comprobante")) = False, reader("Comprobante"), "")
-                            d.Status = IIf(IsDBNull(reader("Status")) = False, reader("Status"), "")
-                            d.Serie = IIf(IsDBNull(reader("Serie")) = False, reader("Serie"), "")
-                            d.Folio = IIf(IsNumeric(reader("Folio")), reader("Folio"), 0)
-                            d.SubTotal1 = IIf(IsNumeric(reader("SubTotal1")), reader("SubTotal1"), 0)
-                            d.Descuento = IIf(IsNumeric(reader("Descuento")), reader("Descuento"), 0)
-                            d.SubTotalFinal = IIf(IsNumeric(reader("SubTotalFinal")), reader("SubTotalFinal"), 0)
-                            d.IVA_Trasladado = IIf(IsNumeric(reader("IVA_Trasladado")), reader("IVA_Trasladado"), 0)
-                            d.IVA_Retenido = IIf(IsNumeric(reader("IVA_Retenido")), reader("IVA_Retenido"), 0)
-                            d.ISR_Retenido = IIf(IsNumeric(reader("ISR_Retenido")), reader("ISR_Retenido"), 0)
-                            d.Total = IIf(IsNumeric(reader("Total")), reader("Total"), 0)
-                            d.Pagado = IIf(IsNumeric(reader("Pagado")), reader("Pagado"), 0)
-                            d.Saldo = IIf(IsNumeric(reader("Saldo")), reader("Saldo"), 0)
-                            d.Notas = IIf(IsDBNull(reader("Notas")) = False, reader("Notas"), "")
-                            d.FormaPago = IIf(IsDBNull(reader("FormaPago")) = False, reader("FormaPago"), "")
-                            d.MetodoPago = IIf(IsDBNull(reader("MetodoPago")) = False, reader("MetodoPago"), "")
-                            d.Uso_Del_CFDI = IIf(IsDBNull(reader("Uso_Del_CFDI")) = False, reader("Uso_Del_CFDI"), "")
-                            d.CondicionesDePago = IIf(IsDBNull(reader("CondicionesDePago")) = False, reader("CondicionesDePago"), "")
-                            d.Moneda = IIf(IsDBNull(reader("Moneda")) = False, reader("Moneda"), "")
-                            d.Cotizacion = IIf(IsNumeric(reader("Cotizacion")), reader("Cotizacion"), 0)
-                            d.Archivo_txt = IIf(IsDBNull(reader("Archivo_txt")) = False, reader("Archivo_txt"), "")
-                            d.UUID = IIf(IsDBNull(reader("UUID")) = False, reader("UUID"), "")
-                            d.FechaTimbrado = IIf(IsDBNull(reader("FechaTimbrado")) = False, reader("FechaTimbrado"), "")
-                            d.RFCProvCertif = IIf(IsDBNull(reader("RFCProvCertif")) = False, reader("RFCProvCertif"), "")
-                            d.Leyenda = IIf(IsDBNull(reader("Leyenda")) = False, reader("Leyenda"), "")
-                            d.SelloCFD = IIf(IsDBNull(reader("SelloCFD")) = False, reader("SelloCFD"), "")
-                            d.NoCertificadoSAT = IIf(IsDBNull(reader("NoCertificadoSAT")) = False, reader("NoCertificadoSAT"), "")
-                            d.SelloSAT = IIf(IsDBNull(reader("SelloSAT")) = False, reader("SelloSAT"), "")
-                            d.CadenaOriginal = IIf(IsDBNull(reader("CadenaOriginal")) = False, reader("CadenaOriginal"), "")
-                            d.Cadena_Imagen_QR_Code = IIf(IsDBNull(reader("Cadena_Imagen_QR_Code")) = False, reader("Cadena_Imagen_QR_Code"), "")
+                            With objFactura
+                                .Id = IIf(IsNumeric(reader("Id")), reader("Id"), 0)
+                                .Id_Cliente = IIf(IsNumeric(reader("Id_Cliente")), reader("Id_Cliente"), 0)
+                                .Fecha = IIf(IsDate(reader("Fecha")), reader("Fecha"), DateTime.Now)
+                                .Comprobante = IIf(IsDBNull(reader("Comprobante")) = False, reader("Comprobante"), "")
+                                .Status = IIf(IsDBNull(reader("Status")) = False, reader("Status"), "")
+                                .Serie = IIf(IsDBNull(reader("Serie")) = False, reader("Serie"), "")
+                                .Folio = IIf(IsNumeric(reader("Folio")), reader("Folio"), 0)
+                                .SubTotal1 = IIf(IsNumeric(reader("SubTotal1")), reader("SubTotal1"), 0)
+                                .Descuento = IIf(IsNumeric(reader("Descuento")), reader("Descuento"), 0)
+                                .SubTotalFinal = IIf(IsNumeric(reader("SubTotalFinal")), reader("SubTotalFinal"), 0)
+                                .IVA_Trasladado = IIf(IsNumeric(reader("IVA_Trasladado")), reader("IVA_Trasladado"), 0)
+                                .IVA_Retenido = IIf(IsNumeric(reader("IVA_Retenido")), reader("IVA_Retenido"), 0)
+                                .ISR_Retenido = IIf(IsNumeric(reader("ISR_Retenido")), reader("ISR_Retenido"), 0)
+                                .Total = IIf(IsNumeric(reader("Total")), reader("Total"), 0)
+                                .Pagado = IIf(IsNumeric(reader("Pagado")), reader("Pagado"), 0)
+                                .Saldo = IIf(IsNumeric(reader("Saldo")), reader("Saldo"), 0)
+                                .Notas = IIf(IsDBNull(reader("Notas")) = False, reader("Notas"), "")
+                                .FormaPago = IIf(IsDBNull(reader("FormaPago")) = False, reader("FormaPago"), "")
+                                .MetodoPago = IIf(IsDBNull(reader("MetodoPago")) = False, reader("MetodoPago"), "")
+                                .Uso_Del_CFDI = IIf(IsDBNull(reader("Uso_Del_CFDI")) = False, reader("Uso_Del_CFDI"), "")
+                                .CondicionesDePago = IIf(IsDBNull(reader("CondicionesDePago")) = False, reader("CondicionesDePago"), "")
+                                .Moneda = IIf(IsDBNull(reader("Moneda")) = False, reader("Moneda"), "")
+                                .Cotizacion = IIf(IsNumeric(reader("Cotizacion")), reader("Cotizacion"), 0)
+                                .Archivo_txt = IIf(IsDBNull(reader("Archivo_txt")) = False, reader("Archivo_txt"), "")
+                                .UUID = IIf(IsDBNull(reader("UUID")) = False, reader("UUID"), "")
+                                .FechaTimbrado = IIf(IsDBNull(reader("FechaTimbrado")) = False, reader("FechaTimbrado"), "")
+                                .RFCProvCertif = IIf(IsDBNull(reader("RFCProvCertif")) = False, reader("RFCProvCertif"), "")
+                                .Leyenda = IIf(IsDBNull(reader("Leyenda")) = False, reader("Leyenda"), "")
+                                .SelloCFD = IIf(IsDBNull(reader("SelloCFD")) = False, reader("SelloCFD"), "")
+                                .NoCertificadoSAT = IIf(IsDBNull(reader("NoCertificadoSAT")) = False, reader("NoCertificadoSAT"), "")
+                                .SelloSAT = IIf(IsDBNull(reader("SelloSAT")) = False, reader("SelloSAT"), "")
+                                .CadenaOriginal = IIf(IsDBNull(reader("CadenaOriginal")) = False, reader("CadenaOriginal"), "")
+                                .Cadena_Imagen_QR_Code = IIf(IsDBNull(reader("Cadena_Imagen_QR_Code")) = False, reader("Cadena_Imagen_QR_Code"), "")
+                            End With
                         End While
                     End If
                 End Using

@@ -229,7 +229,6 @@ Public Class D_Facturas_Relaciones
     ''' 7 the text "3,7," becomes "(3,7)". Ids of 0 or below are skipped.
     ''' </summary>
     Private Function Get_VectorRelaciones(xId_Factura As Integer) As String
-        Dim Retorno As String
         Dim Consulta As String = "SELECT Facturas_Relaciones_Detalles.Id_Factura AS Id FROM Facturas_Relaciones INNER JOIN Facturas_Relaciones_Detalles ON Facturas_Relaciones.Id = Facturas_Relaciones_Detalles.Id_Facturas_Relaciones WHERE (Facturas_Relaciones.Id_Factura = " + xId_Factura.ToString + ")"
         Dim xCadena As String = ""
 
@@ -255,10 +254,8 @@ Public Class D_Facturas_Relaciones
                 ' Drops the trailing comma. With no rows the string is empty, Mid gets a length of
                 ' -1 and throws, and the Catch turns that into "".
                 xCadena = Mid(xCadena, 1, xCadena.Length - 1)
-                Retorno = "(" + xCadena + ")"
+                Return "(" + xCadena + ")"
             End If
-
-            Return Retorno
         Catch ex As Exception
             ConexionBase.Close()
             ' Any failure gives "", which the caller reads as nothing to exclude.

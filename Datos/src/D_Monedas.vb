@@ -355,7 +355,6 @@ Public Class D_Monedas
         ' row read is returned.
         Dim R As Integer = 0
         Try
-            Dim Obj As New Moneda
             Using cmd As New OleDbCommand(SQL, ConexionBase)
                 cmd.CommandType = CommandType.Text
                 ConexionBase.Open()
@@ -363,9 +362,7 @@ Public Class D_Monedas
                 Using DR = cmd.ExecuteReader
                     If DR.HasRows Then
                         While DR.Read
-                            With Obj
-                                R = IIf(IsNumeric(DR("Id")), DR("Id"), 0)
-                            End With
+                            R = IIf(IsNumeric(DR("Id")), DR("Id"), 0)
                         End While
                     End If
 
@@ -391,7 +388,6 @@ Public Class D_Monedas
         ' Stays 0 when the Id is not found or Decimales is null.
         Dim R As Integer = 0
         Try
-            Dim Obj As New Moneda
             Using cmd As New OleDbCommand(SQL, ConexionBase)
                 cmd.CommandType = CommandType.Text
                 ConexionBase.Open()
@@ -399,9 +395,7 @@ Public Class D_Monedas
                 Using DR = cmd.ExecuteReader
                     If DR.HasRows Then
                         While DR.Read
-                            With Obj
-                                R = IIf(IsNumeric(DR("Decimales")), DR("Decimales"), 0)
-                            End With
+                            R = IIf(IsNumeric(DR("Decimales")), DR("Decimales"), 0)
                         End While
                     End If
 

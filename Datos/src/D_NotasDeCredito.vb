@@ -232,8 +232,6 @@ Public Class D_NotasDeCredito
                        "FROM NotasDeCredito " &
                        "WHERE (Id = " & Id.ToString() & ")"
 
-        Dim c As New Integer
-
         Try
             ' If no row matches, the object is returned as constructed, with none of these fields
             ' assigned. Callers can detect this by checking Id.
@@ -250,7 +248,6 @@ Public Class D_NotasDeCredito
                                 ' missing column name raises an error even when the default would
                                 ' have been used.
                                 .Id = IIf(IsNumeric(dr("Id")), dr("Id"), 0)
-                                c = .Id
                                 .Id_Factura = IIf(IsNumeric(dr("Id_Factura")), dr("Id_Factura"), 0)
                                 .Tipo_Relacion = IIf(Not IsDBNull(dr("Tipo_Relacion")), dr("Tipo_Relacion"), "")
                                 ' When Fecha is null or not a date, the current date and time is

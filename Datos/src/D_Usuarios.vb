@@ -198,7 +198,6 @@ Public Class D_Usuarios
         "FROM Usuarios"
 
         Try
-            Dim Obj As New Entidades.Usuarios
             Dim cant As Integer
             Dim usr As String = ""
             Dim pass As String = ""
