@@ -1,5 +1,5 @@
 Public Class DGV_Paginado
-    Private _DT_Todos_Los_Datos As Object = New DataTable()
+    Private _DT_Todos_Los_Datos As DataTable = New DataTable()
     Private _Total As Integer = 0
     Private _Pagina As Integer = 0
     Private _Maximo_Paginas As Integer = 0
@@ -13,12 +13,12 @@ Public Class DGV_Paginado
         ' Page count rounds up: 60 rows at 25 per page gives 3 pages.
         _Maximo_Paginas = CInt(Math.Ceiling(CDbl(_Total) / CDbl(Items_Por_Paginas)))
 
-        DGV_Vista.DataSource = Split(_DT_Todos_Los_Datos)
+        DGV_Vista.DataSource = ObtenerPagina(_DT_Todos_Los_Datos)
         DGV_Vista.Columns(0).Visible = False
         HabilitarBotonesDePaginado()
     End Sub
 
-    Private Function Split(dt As DataTable) As DataTable
+    Private Function ObtenerPagina(dt As DataTable) As DataTable
         Dim cartel = "Pág. " & (_Pagina + 1).ToString & " de " & _Maximo_Paginas.ToString & " - " & _Total.ToString & " registros"
         lblCartel.Text = cartel
 
@@ -52,22 +52,22 @@ Public Class DGV_Paginado
 
     Private Sub btPrimero_Click(sender As Object, e As EventArgs) Handles btPrimero.Click
         _Pagina = 0
-        DGV_Vista.DataSource = Split(_DT_Todos_Los_Datos)
+        DGV_Vista.DataSource = ObtenerPagina(_DT_Todos_Los_Datos)
     End Sub
 
     Private Sub btPrevio_Click(sender As Object, e As EventArgs) Handles btPrevio.Click
         _Pagina -= 1
-        DGV_Vista.DataSource = Split(_DT_Todos_Los_Datos)
+        DGV_Vista.DataSource = ObtenerPagina(_DT_Todos_Los_Datos)
     End Sub
 
     Private Sub btSiguiente_Click(sender As Object, e As EventArgs) Handles btSiguiente.Click
         _Pagina += 1
-        DGV_Vista.DataSource = Split(_DT_Todos_Los_Datos)
+        DGV_Vista.DataSource = ObtenerPagina(_DT_Todos_Los_Datos)
     End Sub
 
     Private Sub btUltimo_Click(sender As Object, e As EventArgs) Handles btUltimo.Click
         _Pagina = Math.Max(_Maximo_Paginas - 1, 0)
-        DGV_Vista.DataSource = Split(_DT_Todos_Los_Datos)
+        DGV_Vista.DataSource = ObtenerPagina(_DT_Todos_Los_Datos)
     End Sub
 
     Private Sub DGV_Paginado2_Load(sender As Object, e As EventArgs) Handles MyBase.Load

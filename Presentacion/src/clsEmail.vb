@@ -37,17 +37,17 @@ Public Class clsEmail
             With Correo
                 .From = New MailAddress("notificaciones@correo.example", "Envios Rentarex CFDI 4.0", System.Text.Encoding.UTF8)
 
-                Dim Usuario As String()
+                Dim Destinatarios As String()
 
                 ' Both ';' and ',' work as separators between addresses.
                 strTo = Replace(strTo, ";", ",")
-                Usuario = strTo.Split(", ")
+                Destinatarios = strTo.Split(", ")
 
                 ' Pieces can keep surrounding spaces, hence Trim. Empty pieces from ",," or a
                 ' trailing separator are skipped.
-                For Each correos As String In Usuario
-                    If Trim(correos) <> "" Then
-                        .To.Add(Trim(correos))
+                For Each Destinatario As String In Destinatarios
+                    If Trim(Destinatario) <> "" Then
+                        .To.Add(Trim(Destinatario))
                     End If
                 Next
 

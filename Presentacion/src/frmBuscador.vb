@@ -112,7 +112,7 @@ L2:
 
             ' The text is wrapped in "*" so Like matches it anywhere in the cell. Any "?", "#" or
             ' "[" the user types still acts as a Like pattern character.
-            pstexto = "*" & strConvert(pstexto) & "*"
+            pstexto = "*" & NormalizarTexto(pstexto) & "*"
 
             Dim liBusca As Integer = 0
 
@@ -130,7 +130,7 @@ L2:
                 For liFila = liBusca To pdgv.RowCount - 1
                     For liColumna = 0 To pdgv.ColumnCount - 1
                         If pdgv.Columns(liColumna).Visible = True Then
-                            If strConvert(pdgv.Item(liColumna, liFila).Value.ToString) Like pstexto Then
+                            If NormalizarTexto(pdgv.Item(liColumna, liFila).Value.ToString) Like pstexto Then
                                 pdgv.Rows(liFila).Selected = True
                                 pdgv.CurrentCell = pdgv.Item(liColumna, liFila)
                                 gId_Seleccionado = Grilla.SelectedCells(0).Value
@@ -147,7 +147,7 @@ L2:
 
 
                 For liFila = liBusca To pdgv.RowCount - 1
-                    If strConvert(pdgv.Rows(liFila).Cells(pscolumna).Value.ToString) Like pstexto Then
+                    If NormalizarTexto(pdgv.Rows(liFila).Cells(pscolumna).Value.ToString) Like pstexto Then
                         pdgv.Rows(liFila).Selected = True
                         pdgv.CurrentCell = pdgv.Rows(liFila).Cells(pscolumna)
                         gId_Seleccionado = Grilla.SelectedCells(0).Value
@@ -200,14 +200,14 @@ L2:
         End If
 
     End Sub
-    Public Function strConvert(pstexto As String) As String
+    Public Function NormalizarTexto(pstexto As String) As String
         pstexto = pstexto.Trim.ToLower
         Dim str As New StringBuilder()
         ' FormKD splits accented letters into a base letter plus a combining mark, and the loop
         ' below drops the marks. For example, "Ñandú" becomes "nandu".
-        Dim stFormD = pstexto.Normalize(NormalizationForm.FormKD)
-        For i As Integer = 0 To stFormD.Length - 1
-            Dim ch As Char = stFormD(i)
+        Dim stFormKD = pstexto.Normalize(NormalizationForm.FormKD)
+        For i As Integer = 0 To stFormKD.Length - 1
+            Dim ch As Char = stFormKD(i)
             Dim uc As UnicodeCategory = CharUnicodeInfo.GetUnicodeCategory(ch)
             If uc = UnicodeCategory.NonSpacingMark Then
             ElseIf uc = UnicodeCategory.SpacingCombiningMark Then
@@ -216,7 +216,7 @@ L2:
                 str.Append(ch)
             End If
         Next
-        strConvert = str.ToString()
+        NormalizarTexto = str.ToString()
     End Function
 
     Private Sub Grilla_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles Grilla.CellContentClick

@@ -61,16 +61,16 @@ Public Class frmCRUD_CP
     Private Sub btEditar_Click(sender As Object, e As EventArgs) Handles btEditar.Click
         If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells(0).Value) Then
             Dim r As Integer = dgvListado.CurrentCell.RowIndex
-            Dim Id_Permiso As Integer = CInt(dgvListado.SelectedCells(0).Value)
+            Dim Id_CP As Integer = CInt(dgvListado.SelectedCells(0).Value)
 
-            frmEditarCP.Id_Entidad = Id_Permiso
+            frmEditarCP.Id_Entidad = Id_CP
             frmEditarCP.ShowDialog()
 
             Buscar()
             ' Column 1 is used because column 0 is hidden, and a hidden cell cannot become the
             ' current cell.
             For Each fila As DataGridViewRow In dgvListado.Rows
-                If IsNumeric(fila.Cells(0).Value) AndAlso CInt(fila.Cells(0).Value) = Id_Permiso Then
+                If IsNumeric(fila.Cells(0).Value) AndAlso CInt(fila.Cells(0).Value) = Id_CP Then
                     dgvListado.CurrentCell = fila.Cells(1)
                     Exit For
                 End If
@@ -88,12 +88,12 @@ Public Class frmCRUD_CP
     End Sub
     Private Sub btBorrar_Click(sender As Object, e As EventArgs) Handles btBorrar.Click
         If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells(0).Value) Then
-            Dim Id_Permiso As Integer = CInt(dgvListado.SelectedCells(0).Value)
+            Dim Id_CP As Integer = CInt(dgvListado.SelectedCells(0).Value)
 
             If MsgBox("¿Confirma borrar el registro seleccionado?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Confirmar operación.") = MsgBoxResult.Yes Then
                 Dim l As New Negocio.N_CP
                 Dim res As Boolean
-                res = l.Eliminar(Id_Permiso)
+                res = l.Eliminar(Id_CP)
                 If res = True Then
                     MsgBox("Registro eliminado", MsgBoxStyle.Information, "Borrado de registro.")
                     Listar()
@@ -109,9 +109,9 @@ Public Class frmCRUD_CP
         Try
             ' A header double-click gives RowIndex -1, and the empty Catch swallows the resulting
             ' exception.
-            Dim Id_Permiso As Integer = dgvListado.Rows(e.RowIndex).Cells(0).Value
-            If Id_Permiso > 0 Then
-                frmEditarCP.Id_Entidad = Id_Permiso
+            Dim Id_CP As Integer = dgvListado.Rows(e.RowIndex).Cells(0).Value
+            If Id_CP > 0 Then
+                frmEditarCP.Id_Entidad = Id_CP
                 frmEditarCP.ShowDialog()
                 Buscar()
             End If

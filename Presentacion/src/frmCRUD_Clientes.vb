@@ -117,12 +117,12 @@ Public Class frmCRUD_Clientes
 
     Private Sub btBorrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btBorrar.Click
         If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells.Item(0).Value) Then
-            Dim Numfila As Integer = CInt(dgvListado.SelectedCells.Item(0).Value)
+            Dim Id_Cliente As Integer = CInt(dgvListado.SelectedCells.Item(0).Value)
             If MsgBox("¿Confirma borrar el cliente seleccionado?",
                        MsgBoxStyle.YesNo Or MsgBoxStyle.Question,
                        "Confirmar operación.") = MsgBoxResult.Yes Then
                 Dim Objeto As New Negocio.N_Clientes
-                If Objeto.Eliminar(Numfila) Then
+                If Objeto.Eliminar(Id_Cliente) Then
                     MsgBox("Cliente eliminado", MsgBoxStyle.OkOnly, gNombrePrograma)
                     If txtBuscar.Text = "" Then
                         Listar()

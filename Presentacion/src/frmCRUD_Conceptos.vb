@@ -84,12 +84,12 @@ Public Class frmCRUD_Conceptos
     Private Sub btEditar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btEditar.Click
         'Salvo el id del concepto en caso que exista
         If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells.Item(0).Value) Then
-            Dim NumFila As Integer = CInt(dgvListado.SelectedCells.Item(0).Value)
+            Dim Id_Concepto As Integer = CInt(dgvListado.SelectedCells.Item(0).Value)
             ' El código del concepto está en la celda 0 de la fila seleccionada
             ' Recupero el id de la fila activa para poder regresar el cursor a ella al finalizar la edición
             Dim PosFilaActiva As Integer = dgvListado.CurrentCell.RowIndex
             Dim frmEditar As New frmEditarConcepto
-            frmEditar.Id_Entidad = NumFila
+            frmEditar.Id_Entidad = Id_Concepto
             frmEditar.ShowDialog()
             frmEditar.Dispose()
             Listar()
@@ -113,15 +113,15 @@ Public Class frmCRUD_Conceptos
     End Sub
 
     Private Sub btBorrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btBorrar.Click
-        Dim Numfila As Integer
+        Dim Id_Concepto As Integer
         ' Salvo el id del concepto en caso que exista
         If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells.Item(0).Value) Then
-            Numfila = CInt(dgvListado.SelectedCells.Item(0).Value)
+            Id_Concepto = CInt(dgvListado.SelectedCells.Item(0).Value)
             If MsgBox("¿Confirma borrar el concepto seleccionado?", _
                        MsgBoxStyle.YesNo Or MsgBoxStyle.Question, _
                        "Confirmar operación.") = MsgBoxResult.Yes Then
                 Dim Objeto As New Negocio.N_Conceptos
-                If Objeto.Eliminar(Numfila) Then
+                If Objeto.Eliminar(Id_Concepto) Then
                     MsgBox("Concepto eliminado", MsgBoxStyle.OkOnly, gNombrePrograma)
                     CalcularPaginasTotales()
                     If PaginaActual > CantPaginas AndAlso CantPaginas > 0 Then

@@ -14,8 +14,8 @@ Public Class frmCRUD_Medidas
     End Sub
     Private Sub Listar()
         Try
-            Dim _N_Clases As New Negocio.N_UnidadesDeMedida
-            dgvListado.DataSource = _N_Clases.Listar()
+            Dim _N_UnidadesDeMedida As New Negocio.N_UnidadesDeMedida
+            dgvListado.DataSource = _N_UnidadesDeMedida.Listar()
             ' DataSource is read late-bound here, so whatever Listar returns must expose
             ' Rows.Count at run time.
             lblCantRegistros.Text = "# Registros: " & dgvListado.DataSource.rows.count.ToString
@@ -26,11 +26,11 @@ Public Class frmCRUD_Medidas
     End Sub
     Private Sub Buscar()
         Try
-            Dim _N_Clases As New Negocio.N_UnidadesDeMedida
+            Dim _N_UnidadesDeMedida As New Negocio.N_UnidadesDeMedida
             If Trim(txtBuscar.Text) = "" Then
-                dgvListado.DataSource = _N_Clases.Listar
+                dgvListado.DataSource = _N_UnidadesDeMedida.Listar
             Else
-                dgvListado.DataSource = _N_Clases.Buscar(txtBuscar.Text)
+                dgvListado.DataSource = _N_UnidadesDeMedida.Buscar(txtBuscar.Text)
             End If
             formato()
             lblCantRegistros.Text = "# Registros: " & dgvListado.DataSource.rows.count.ToString

@@ -99,7 +99,7 @@ Public Class frmCRUD_Meses
 
     Private Sub btEditar_Click(sender As Object, e As EventArgs) Handles btEditar.Click
         Dim CurrRow As Integer
-        Dim Id_Moneda As Integer
+        Dim Id_Mes As Integer
 
         'valida tabla vacia
         If dgvListado.Rows.Count = 0 Then
@@ -111,9 +111,9 @@ Public Class frmCRUD_Meses
             ' The row index is saved before Buscar rebinds the grid, so the cursor can return to
             ' the same position.
             CurrRow = dgvListado.CurrentCell.RowIndex
-            Id_Moneda = dgvListado.SelectedCells(0).Value
+            Id_Mes = dgvListado.SelectedCells(0).Value
 
-            My.Forms.frmEditarMeses.Id_Entidad = Id_Moneda
+            My.Forms.frmEditarMeses.Id_Entidad = Id_Mes
             My.Forms.frmEditarMeses.ShowDialog()
 
             Buscar()
@@ -139,7 +139,7 @@ Public Class frmCRUD_Meses
     End Sub
 
     Private Sub btBorrar_Click(sender As Object, e As EventArgs) Handles btBorrar.Click
-        Dim Id_Moneda As Integer
+        Dim Id_Mes As Integer
         Dim objcN_Meses As Negocio.N_Meses
 
         'valida tabla vacia
@@ -148,12 +148,12 @@ Public Class frmCRUD_Meses
         End If
 
         If IsNumeric(dgvListado.SelectedCells(0).Value) Then
-            Id_Moneda = dgvListado.SelectedCells(0).Value
+            Id_Mes = dgvListado.SelectedCells(0).Value
 
             If MsgBox("¿Confirma borrar el registro seleccionado?", vbQuestion + vbYesNo, "Confirmar operación.") = MsgBoxResult.Yes Then
                 objcN_Meses = New Negocio.N_Meses
                 ' The list is refreshed only when Eliminar reports success.
-                If objcN_Meses.Eliminar(Id_Moneda) Then
+                If objcN_Meses.Eliminar(Id_Mes) Then
                     MsgBox("Registro eliminado", vbInformation, "Borrado de registro.")
                     Listar()
                 End If

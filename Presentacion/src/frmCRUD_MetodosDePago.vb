@@ -24,8 +24,8 @@ Public Class frmCRUD_MetodosDePago
     End Sub
     Private Sub Listar()
         Try
-            Dim dt As New N_Metodos_de_Pago
-            dgvListado.DataSource = dt.Listar
+            Dim nMetodosDePago As New N_Metodos_de_Pago
+            dgvListado.DataSource = nMetodosDePago.Listar
             ' The count is read late-bound, so Listar must return an object with Rows.
             lblCantRegistros.Text = "# Registros: " & dgvListado.DataSource.rows.count.ToString
             ' Formatting must run after binding, because the named columns exist only once
@@ -37,12 +37,12 @@ Public Class frmCRUD_MetodosDePago
     End Sub
     Private Sub Buscar()
         Try
-            Dim dt As New N_Metodos_de_Pago
+            Dim nMetodosDePago As New N_Metodos_de_Pago
             ' Text that is only spaces lists everything instead of searching.
             If Trim(txtBuscar.Text) = "" Then
-                dgvListado.DataSource = dt.Listar
+                dgvListado.DataSource = nMetodosDePago.Listar
             Else
-                dgvListado.DataSource = dt.Buscar(txtBuscar.Text)
+                dgvListado.DataSource = nMetodosDePago.Buscar(txtBuscar.Text)
             End If
             formato()
             lblCantRegistros.Text = "# Registros: " & dgvListado.DataSource.rows.count.ToString
@@ -99,9 +99,9 @@ Public Class frmCRUD_MetodosDePago
             R = MsgBox("¿Confirma borrar el método de pago seleccionado?", _
                        MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Confirmar operación.")
             If R = MsgBoxResult.Yes Then
-                Dim dt As New N_Metodos_de_Pago
+                Dim nMetodosDePago As New N_Metodos_de_Pago
                 ' The list reloads only when Eliminar returns True.
-                If dt.Eliminar(id) Then
+                If nMetodosDePago.Eliminar(id) Then
                     MsgBox("Método de pago eliminado", MsgBoxStyle.Information, "Borrado de registro.")
                     Buscar()
                 End If
@@ -118,10 +118,10 @@ Public Class frmCRUD_MetodosDePago
         Try
             ' Double-clicking the header gives RowIndex -1. Rows(-1) throws, and the error is
             ' swallowed.
-            Dim vIdEmp As Integer = dgvListado.Rows(e.RowIndex).Cells(0).Value
+            Dim Id As Integer = dgvListado.Rows(e.RowIndex).Cells(0).Value
 
-            If vIdEmp > 0 Then
-                frmEditarMetodoDePago.Id_Entidad = vIdEmp
+            If Id > 0 Then
+                frmEditarMetodoDePago.Id_Entidad = Id
                 frmEditarMetodoDePago.ShowDialog()
                 Buscar()
             End If

@@ -79,8 +79,8 @@ Public Class frmCRUD_Monedas
     Private Sub btEditar_Click(sender As Object, e As EventArgs) Handles btEditar.Click
         If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells.Item(0).Value) = True Then
             Dim fila As Integer = dgvListado.CurrentCell.RowIndex
-            Dim cod As Integer = dgvListado.SelectedCells.Item(0).Value
-            frmEditarMoneda.Id_Entidad = cod
+            Dim Id_Moneda As Integer = dgvListado.SelectedCells.Item(0).Value
+            frmEditarMoneda.Id_Entidad = Id_Moneda
             frmEditarMoneda.ShowDialog()
             Call Buscar()
             ' Column 0 holds the hidden Id, and a hidden cell cannot become the current cell, so
@@ -102,10 +102,10 @@ Public Class frmCRUD_Monedas
 
     Private Sub btBorrar_Click(sender As Object, e As EventArgs) Handles btBorrar.Click
         If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells.Item(0).Value) = True Then
-            Dim cod As Integer = dgvListado.SelectedCells.Item(0).Value
+            Dim Id_Moneda As Integer = dgvListado.SelectedCells.Item(0).Value
             If MsgBox("¿Confirma borrar la moneda seleccionada?", vbQuestion + vbYesNo, "Confirmar operación.") = vbYes Then
                 Dim obj As New Negocio.N_Monedas
-                If obj.Eliminar(cod) Then
+                If obj.Eliminar(Id_Moneda) Then
                     MsgBox("Moneda eliminada", vbInformation + vbOKOnly, "Borrado de registro.")
                     ' The list reloads only when Eliminar reports success.
                     Call Listar()
@@ -122,10 +122,10 @@ Public Class frmCRUD_Monedas
         Try
             ' A header double-click gives RowIndex -1, so Rows throws and the empty Catch ignores
             ' it.
-            Dim cod As Integer = dgvListado.Rows(e.RowIndex).Cells(0).Value
+            Dim Id_Moneda As Integer = dgvListado.Rows(e.RowIndex).Cells(0).Value
             ' Only positive ids open the editor.
-            If cod > 0 Then
-                frmEditarMoneda.Id_Entidad = cod
+            If Id_Moneda > 0 Then
+                frmEditarMoneda.Id_Entidad = Id_Moneda
                 frmEditarMoneda.ShowDialog()
                 Call Buscar()
             End If

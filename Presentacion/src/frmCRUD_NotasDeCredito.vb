@@ -118,8 +118,8 @@ Public Class frmCRUD_NotasDeCredito
         If IsNumeric(dgvListado.SelectedCells(0).Value) Then
             Dim x As Integer = dgvListado.CurrentCell.RowIndex
 
-            Dim myvalue As Integer = CType(dgvListado.SelectedCells(0).Value, Integer)
-            frmEditarNotaDeCredito.Id_NotaCredito = myvalue
+            Dim Id_NotaCredito As Integer = CType(dgvListado.SelectedCells(0).Value, Integer)
+            frmEditarNotaDeCredito.Id_NotaCredito = Id_NotaCredito
             frmEditarNotaDeCredito.ShowDialog()
             Listar()
             ' This restores the row selected before the reload, using column 1 because column 0 is
@@ -135,7 +135,7 @@ Public Class frmCRUD_NotasDeCredito
         If dgvListado.Rows.Count = 0 Then Exit Sub
 
         If IsNumeric(dgvListado.SelectedCells(0).Value) Then
-            Dim myvalue As Integer = CType(dgvListado.SelectedCells(0).Value, Integer)
+            Dim Id_NotaCredito As Integer = CType(dgvListado.SelectedCells(0).Value, Integer)
             Dim Status As String = CType(dgvListado.SelectedCells(6).Value, String)
 
             ' Only notes whose status is "SIN TIMBRAR" after trimming and upper-casing can be
@@ -144,7 +144,7 @@ Public Class frmCRUD_NotasDeCredito
                 If MsgBox("¿Confirma borrar la nota de crédito seleccionada?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Confirmar operación.") = MsgBoxResult.Yes Then
 
                     Dim OBJ_Datos As New N_NotasDeCredito
-                    If OBJ_Datos.Eliminar(myvalue) = True Then
+                    If OBJ_Datos.Eliminar(Id_NotaCredito) = True Then
                         MsgBox("Comprobante eliminado.", MsgBoxStyle.Information, "Borrado de registro.")
                         CalcularPaginasTotales()
                         If PaginaActual > CantPaginas AndAlso CantPaginas > 0 Then
@@ -182,9 +182,9 @@ Public Class frmCRUD_NotasDeCredito
         If dgvListado.Rows.Count = 0 Then Exit Sub
 
         If IsNumeric(dgvListado.SelectedCells(0).Value) Then
-            Dim myvalue As Integer = CType(dgvListado.SelectedCells(0).Value, Integer)
+            Dim Id_NotaCredito As Integer = CType(dgvListado.SelectedCells(0).Value, Integer)
 
-            frmVerNotaDeCredito.Id_NotaCredito = myvalue
+            frmVerNotaDeCredito.Id_NotaCredito = Id_NotaCredito
             frmVerNotaDeCredito.ShowDialog()
 
         End If
@@ -199,9 +199,9 @@ Public Class frmCRUD_NotasDeCredito
         Try
             ' Double-clicking a header gives RowIndex -1, so Rows(-1) throws and the empty Catch
             ' ignores it.
-            Dim Id_Factura As Integer = dgvListado.Rows(e.RowIndex).Cells(0).Value
-            If Id_Factura > 0 Then
-                frmEditarNotaDeCredito.Id_NotaCredito = Id_Factura
+            Dim Id_NotaCredito As Integer = dgvListado.Rows(e.RowIndex).Cells(0).Value
+            If Id_NotaCredito > 0 Then
+                frmEditarNotaDeCredito.Id_NotaCredito = Id_NotaCredito
                 frmEditarNotaDeCredito.ShowDialog()
                 Listar()
             End If
@@ -216,7 +216,7 @@ Public Class frmCRUD_NotasDeCredito
         Dim archivoXML As String
         If IsNumeric(dgvListado.SelectedCells(0).Value) Then
 
-            Dim myvalue As Integer = CType(dgvListado.SelectedCells(0).Value, Integer)
+            Dim Id_NotaCredito As Integer = CType(dgvListado.SelectedCells(0).Value, Integer)
 
             Dim Status As String = CType(dgvListado.SelectedCells(6).Value, String)
 
@@ -225,7 +225,7 @@ Public Class frmCRUD_NotasDeCredito
                 Exit Sub
             End If
 
-            If myvalue > 0 Then
+            If Id_NotaCredito > 0 Then
                 ' Every call uses this same file path under the user's local application data
                 ' folder.
                 archivoXML = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\RentarexCBB\archivo.xml"
@@ -233,7 +233,7 @@ Public Class frmCRUD_NotasDeCredito
                 Dim ObjN_NotaDeCredito As New Negocio.N_NotasDeCredito
                 Dim ObjE_NotaDeCredito As Entidades.NotaDeCredito
 
-                ObjE_NotaDeCredito = ObjN_NotaDeCredito.Cargar(myvalue)
+                ObjE_NotaDeCredito = ObjN_NotaDeCredito.Cargar(Id_NotaCredito)
                 Dim ObjN_Emisor As New Negocio.N_Emisor
                 Dim ObjE_Emisor As Entidades.Emisor
                 ObjE_Emisor = ObjN_Emisor.Cargar
@@ -248,7 +248,7 @@ Public Class frmCRUD_NotasDeCredito
 
                 ' The stamped XML is written to archivoXML before frmVerXML opens it, so this must
                 ' run before ShowDialog.
-                ObjN_NotaDeCredito.Sacar_XML_Timbrado_De_BaseDeDatos(archivoXML, myvalue)
+                ObjN_NotaDeCredito.Sacar_XML_Timbrado_De_BaseDeDatos(archivoXML, Id_NotaCredito)
 
                 frmVerXML.frmOrigen = Me
                 frmVerXML.ArchivoXML = archivoXML

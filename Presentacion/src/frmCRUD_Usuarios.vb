@@ -64,14 +64,14 @@ Public Class frmCRUD_Usuarios
             ' Rebinding the grid resets the current cell, so the edited user is located again
             ' by id. Column 1 is used when reselecting because column 0 is hidden, and a hidden
             ' cell cannot be made current.
-            Dim intIdMov As Integer = dgvListado.SelectedCells.Item(0).Value
-            frmEditarUsuario.Id_Entidad = intIdMov
+            Dim idUsuario As Integer = dgvListado.SelectedCells.Item(0).Value
+            frmEditarUsuario.Id_Entidad = idUsuario
             frmEditarUsuario.ShowDialog()
             Me.Buscar()
 
             'volver a dejar el registro seleccionado
             For Each fila As DataGridViewRow In dgvListado.Rows
-                If Not fila.IsNewRow AndAlso IsNumeric(fila.Cells(0).Value) AndAlso CInt(fila.Cells(0).Value) = intIdMov Then
+                If Not fila.IsNewRow AndAlso IsNumeric(fila.Cells(0).Value) AndAlso CInt(fila.Cells(0).Value) = idUsuario Then
                     dgvListado.CurrentCell = fila.Cells(1)
                     Exit For
                 End If

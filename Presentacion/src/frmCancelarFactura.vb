@@ -248,12 +248,12 @@ Public Class frmCancelarFactura
         Dim ArchivoIni As String = emp.Path_Comprobantes_Timbrados & "\" & "CancelarFactura.ini"
         Dim RFC_Receptor As String = txtRFCCliente.Text
         Dim Total_Cbte As String = CDec(txtTotal.Text).ToString
-        Dim EsArchivoNoXML As String = "I"
+        Dim TipoComprobante As String = "I"
         Dim Timbre As String = txtUUID.Text
         Dim Str_Para_cancelacion As String
         Dim Motivo As String = Get_Motivo()
 
-        Str_Para_cancelacion = dll.armar_String_ArchivoIni_CancelaPAC_SECUNDARIO(RFC_Receptor, Total_Cbte, EsArchivoNoXML, Timbre, Motivo, txtUUID_Sustitucion.Text)
+        Str_Para_cancelacion = dll.armar_String_ArchivoIni_CancelaPAC_SECUNDARIO(RFC_Receptor, Total_Cbte, TipoComprobante, Timbre, Motivo, txtUUID_Sustitucion.Text)
 
         dll.Grabar_Archivo_Ini(Str_Para_cancelacion, ArchivoIni)
 
@@ -348,8 +348,8 @@ Public Class frmCancelarFactura
         Dim monto As Decimal
         Dim folio_fiscal As String
         Dim strStatus As String
-        Dim nwb As New N_Emisor
-        Dim emp As Entidades.Emisor = nwb.Cargar
+        Dim n_emp As New N_Emisor
+        Dim emp As Entidades.Emisor = n_emp.Cargar
         Dim ws As New WebServiceSAT
 
         rfc_emisor = emp.RFC

@@ -205,7 +205,7 @@ Public Class frmCancelarNotaCredito
         Dim objD As New Negocio.DLL_Integradora
 
         Dim strPath_Archivo_Ini As String
-        Dim strArchivoIni As String
+        Dim strContenidoIni As String
 
         Dim strMotivo As String
         Dim objEmisor As New N_Emisor
@@ -219,9 +219,9 @@ Public Class frmCancelarNotaCredito
 
         '====== Cancelar con el PAC principal ============
         strMotivo = Get_Motivo()
-        strArchivoIni = objD.Armar_String_ArchivoIni_Cancelacion(txtUUID.Text, strMotivo, txtUUID_Sustitucion.Text)
+        strContenidoIni = objD.Armar_String_ArchivoIni_Cancelacion(txtUUID.Text, strMotivo, txtUUID_Sustitucion.Text)
 
-        objD.Grabar_Archivo_Ini(strArchivoIni, strPath_Archivo_Ini)
+        objD.Grabar_Archivo_Ini(strContenidoIni, strPath_Archivo_Ini)
         If objD.CancelarFactura(strPath_Archivo_Ini) Then
             Dim objNC As New Negocio.N_NotasDeCredito
             Dim objENC As Entidades.NotaDeCredito
@@ -265,7 +265,7 @@ Public Class frmCancelarNotaCredito
     Private Sub Cancela_PAC_Respaldo()
         Dim objD As New Negocio.DLL_Integradora
         Dim strPath_Archivo_Ini As String
-        Dim strArchivoIni As String
+        Dim strContenidoIni As String
         Dim strMotivo As String
         Dim objEmisor As New N_Emisor
         Dim objE As Entidades.Emisor
@@ -283,9 +283,9 @@ Public Class frmCancelarNotaCredito
         ' Same currency-text to number conversion as in the SAT check.
         strTotal = CDec(txtTotal.Text).ToString
 
-        strArchivoIni = objD.armar_String_ArchivoIni_CancelaPAC_SECUNDARIO(txtRFCCliente.Text, strTotal, "P", txtUUID.Text, strMotivo, txtUUID_Sustitucion.Text)
+        strContenidoIni = objD.armar_String_ArchivoIni_CancelaPAC_SECUNDARIO(txtRFCCliente.Text, strTotal, "P", txtUUID.Text, strMotivo, txtUUID_Sustitucion.Text)
 
-        objD.Grabar_Archivo_Ini(strArchivoIni, strPath_Archivo_Ini)
+        objD.Grabar_Archivo_Ini(strContenidoIni, strPath_Archivo_Ini)
         If objD.CancelarFactura(strPath_Archivo_Ini) Then
             Dim objNC As New Negocio.N_NotasDeCredito
             Dim objENC As Entidades.NotaDeCredito

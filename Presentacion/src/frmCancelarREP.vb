@@ -251,12 +251,12 @@ Public Class frmCancelarREP
             'Actualizar el estatus del REP a cancelado
             'Actualizar el saldo de las facturas relacionadas
 
-            Dim obj_N_Facturas As New N_ComplementosPagos
+            Dim obj_N_Complementos As New N_ComplementosPagos
             ' The local record is changed only after the provider reports success, so a failed
             ' request leaves the REP status and the invoice balances as they were.
-            Dim obj_Factura As Complemento_Pago = obj_N_Facturas.Cargar(Id_REP)
-            obj_Factura.Status = "CANCELADO"
-            obj_N_Facturas.Actualizar(obj_Factura)
+            Dim obj_Complemento As Complemento_Pago = obj_N_Complementos.Cargar(Id_REP)
+            obj_Complemento.Status = "CANCELADO"
+            obj_N_Complementos.Actualizar(obj_Complemento)
 
             ' This runs after the REP is saved as CANCELADO, so each balance is recalculated once
             ' the status change is stored.
@@ -329,10 +329,10 @@ Public Class frmCancelarREP
             'Actualizar el estatus del REP a cancelado
             'Actualizar el saldo de las facturas relacionadas
 
-            Dim obj_N_Facturas As New N_ComplementosPagos
-            Dim obj_Factura As Complemento_Pago = obj_N_Facturas.Cargar(Id_REP)
-            obj_Factura.Status = "CANCELADO"
-            obj_N_Facturas.Actualizar(obj_Factura)
+            Dim obj_N_Complementos As New N_ComplementosPagos
+            Dim obj_Complemento As Complemento_Pago = obj_N_Complementos.Cargar(Id_REP)
+            obj_Complemento.Status = "CANCELADO"
+            obj_N_Complementos.Actualizar(obj_Complemento)
 
             ActualizarSaldosFacturas()
 

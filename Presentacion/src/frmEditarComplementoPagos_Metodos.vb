@@ -17,7 +17,7 @@ Partial Public Class frmEditarComplementoPagos
         Dim TotalTrasladosImpuesto_IVA8 As Decimal = 0
         Dim TotalTrasladosImpuesto_IVA0 As Decimal = 0
         Dim TotalTraslados_IVA_Exento As Decimal = 0
-        Dim Calculo As Decimal = 0
+        Dim Cotizacion As Decimal = 0
         Dim Base As Decimal = 0
         Dim Total_MXN As Decimal = 0
 
@@ -33,10 +33,10 @@ Partial Public Class frmEditarComplementoPagos
             Id_Factura = item.Cells(2).Value
 
             Importe = CDec(item.Cells(14).Value)
-            Calculo = CDec(item.Cells(10).Value)
+            Cotizacion = CDec(item.Cells(10).Value)
             ' Cell 10 holds the invoice's exchange rate (Cot), so Total is the collected amount in
             ' pesos. For example, 100.00 collected at 20.00 gives 2,000.00.
-            Total = CDec(Importe) * CDec(Calculo)
+            Total = CDec(Importe) * CDec(Cotizacion)
             Total_MXN = Total_MXN + Total
             ' Capturo el factor y lo invierto, para calcular el monto de la base del impuesto trasladado
 
@@ -526,11 +526,11 @@ Partial Public Class frmEditarComplementoPagos
         If ArchivoPDF_Existe And ArchivoXML_Existe Then
             Dim EnvioOk As Boolean
             Dim smtp As New clsEmail
-            Dim de As String = txtEmail.Text
+            Dim Destinatarios As String = txtEmail.Text
             Dim asunto As String = "Servicio de envío de Recibo Electrónico de Pagos (REP)"
             Dim mensaje As String = "Adjunto se envían los archivos correspondientes al REP " & txtCP_Serie.Text & txtCP_Folio.Text
 
-            EnvioOk = smtp.EnviarCorreo(de, asunto, mensaje, PathFilePDF, PathFileXML)
+            EnvioOk = smtp.EnviarCorreo(Destinatarios, asunto, mensaje, PathFilePDF, PathFileXML)
 
             If EnvioOk Then
                 Return True

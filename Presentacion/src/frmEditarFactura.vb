@@ -814,7 +814,7 @@ Partial Public Class frmEditarFactura
 
     Private Sub TotalizarConceptoSeleccionado()
 
-        Dim Cantidad, ValorUnitario, total, totaliva, Descuento As Decimal
+        Dim Cantidad, ValorUnitario, xSubTotal1, xTotalFinal, Descuento As Decimal
 
         ' Empty or partly typed input counts as zero so that recalculating on every keystroke does
         ' not throw.
@@ -836,11 +836,11 @@ Partial Public Class frmEditarFactura
             Descuento = 0
         End If
 
-        ' Worked example: quantity 2 at price 100 with discount 10 gives total 200 and Subtotal
-        ' 190. At a transferred VAT rate of 0.16 that is 30.40, and with an ISR withholding rate
-        ' of 0.10 it is 19.00, so the final total is 190 + 30.40 - 19.00 = 201.40.
-        total = Cantidad * ValorUnitario
-        Dim Subtotal As Decimal = total - Descuento
+        ' Worked example: quantity 2 at price 100 with discount 10 gives xSubTotal1 200 and
+        ' xSubTotalFinal 190. At a transferred VAT rate of 0.16 that is 30.40, and with an ISR
+        ' withholding rate of 0.10 it is 19.00, so the final total is 190 + 30.40 - 19.00 = 201.40.
+        xSubTotal1 = Cantidad * ValorUnitario
+        Dim xSubTotalFinal As Decimal = xSubTotal1 - Descuento
         Dim TrasladoIVA, RetensionIVA, RetensionISR As Decimal
         TrasladoIVA = 0
         RetensionIVA = 0
@@ -853,17 +853,17 @@ Partial Public Class frmEditarFactura
             If oConceptoDeVenta.Traslada_IVA = True Then
                 ' Taxes are not rounded here. They are rounded to 2 decimals only when the line is
                 ' added to the invoice.
-                TrasladoIVA = Subtotal * oConceptoDeVenta.TasaOCUota_TrasladoIVA
+                TrasladoIVA = xSubTotalFinal * oConceptoDeVenta.TasaOCUota_TrasladoIVA
             Else
                 TrasladoIVA = 0
             End If
 
             If oConceptoDeVenta.Retiene_IVA = True Then
-                RetensionIVA = Subtotal * oConceptoDeVenta.TasaOCUota_RetensionIVA
+                RetensionIVA = xSubTotalFinal * oConceptoDeVenta.TasaOCUota_RetensionIVA
             End If
 
             If oConceptoDeVenta.Retiene_ISR = True Then
-                RetensionISR = Subtotal * oConceptoDeVenta.TasaOCUota_Retension_ISR
+                RetensionISR = xSubTotalFinal * oConceptoDeVenta.TasaOCUota_Retension_ISR
             End If
 
             If oConceptoDeVenta.IVA_Excento = True Then
@@ -873,17 +873,17 @@ Partial Public Class frmEditarFactura
             End If
         End If
 
-        totaliva = Subtotal + TrasladoIVA - RetensionIVA - RetensionISR
+        xTotalFinal = xSubTotalFinal + TrasladoIVA - RetensionIVA - RetensionISR
 
         ' Every recalculation rewrites these boxes as currency text. Later CDec calls depend on
         ' that, and Descuento in particular is never checked on its own before being added.
         txtConceptoSeleccionado_Descuento.Text = Descuento.ToString("c")
-        txtConceptoSeleccionado_SubTotal1.Text = total.ToString("c")
+        txtConceptoSeleccionado_SubTotal1.Text = xSubTotal1.ToString("c")
         txtConceptoSeleccionado_IVA_Trasladado.Text = TrasladoIVA.ToString("c")
         txtConceptoSeleccionado_IVA_Retenido.Text = RetensionIVA.ToString("c")
         txtConceptoSeleccionado_ISR_Retenido.Text = RetensionISR.ToString("c")
-        txtConceptoSeleccionado_SubTotalFinal.Text = Subtotal.ToString("c")
-        txtConceptoSeleccionado_TotalFinal.Text = totaliva.ToString("c")
+        txtConceptoSeleccionado_SubTotalFinal.Text = xSubTotalFinal.ToString("c")
+        txtConceptoSeleccionado_TotalFinal.Text = xTotalFinal.ToString("c")
 
     End Sub
 
@@ -1262,7 +1262,7 @@ Partial Public Class frmEditarFactura
         If Trim(txtConceptoSeleccionado_SubTotal1.Text) = "" Then Exit Sub
         ' A zero subtotal exits before the prompt, so no discount can be entered on an empty line.
         If CDec(txtConceptoSeleccionado_SubTotal1.Text) = 0 Then Exit Sub
-        Dim tmpCantidad As Decimal = txtConceptoSeleccionado_SubTotal1.Text
+        Dim xSubTotal1 As Decimal = txtConceptoSeleccionado_SubTotal1.Text
         ' Cancelling the prompt returns an empty string, which fails IsNumeric and shows the
         ' invalid-number message.
         Dim x As String = InputBox("Ingrese el descuento que desea efectuar.", "Aplicar descuento a concepto", 0)
@@ -1277,7 +1277,7 @@ Partial Public Class frmEditarFactura
         ElseIf CDec(x) < 0 Then
             MsgBox("El importe del descuento debe ser maoyr que cero", MsgBoxStyle.Information, "Validación de datos.")
             txtConceptoSeleccionado_Descuento.Text = ""
-        ElseIf CDec(x) >= tmpCantidad Then
+        ElseIf CDec(x) >= xSubTotal1 Then
             MsgBox("El importe del descuento no puede superar al total del concepto.", MsgBoxStyle.Information, "Validación de datos.")
             txtConceptoSeleccionado_Descuento.Text = ""
         Else
@@ -1559,29 +1559,29 @@ Partial Public Class frmEditarFactura
         ' copied.
         If Trim(Me.txtFolder.Text) <> "" Then
 
-            Dim strNombreNotaPDF As String = Me.txtFolder.Text & "\Factura" & Me.txtSerie.Text & Me.txtFolio.Text & ".PDF"
+            Dim strNombreFacturaPDF As String = Me.txtFolder.Text & "\Factura" & Me.txtSerie.Text & Me.txtFolio.Text & ".PDF"
 
-            If System.IO.File.Exists(strNombreNotaPDF) = True Then
-                System.IO.File.Delete(strNombreNotaPDF)
+            If System.IO.File.Exists(strNombreFacturaPDF) = True Then
+                System.IO.File.Delete(strNombreFacturaPDF)
             End If
 
             frmVerFactura.Id_Factura = Me.Id_Entidad
             frmVerFactura.ExportarPDF = True
             frmVerFactura.MostrarNotificaciones = False
-            frmVerFactura.PathArchivoPDF = strNombreNotaPDF
+            frmVerFactura.PathArchivoPDF = strNombreFacturaPDF
             frmVerFactura.ShowDialog()
 
-            If System.IO.File.Exists(strNombreNotaPDF) Then
+            If System.IO.File.Exists(strNombreFacturaPDF) Then
                 blnExistePDF = True
             End If
 
-            Dim strNombreNotaXML As String = Me.txtFolder.Text & "\Factura" & Me.txtSerie.Text & Me.txtFolio.Text & ".XML"
+            Dim strNombreFacturaXML As String = Me.txtFolder.Text & "\Factura" & Me.txtSerie.Text & Me.txtFolio.Text & ".XML"
 
-            If System.IO.File.Exists(strNombreNotaXML) Then System.IO.File.Delete(strNombreNotaXML)
+            If System.IO.File.Exists(strNombreFacturaXML) Then System.IO.File.Delete(strNombreFacturaXML)
 
             'Copiar el XML del comprobante solo si el mismo está timbrado
             Dim NegFact As New Negocio.N_Facturas
-            blnExisteXML = NegFact.Sacar_XML_Timbrado_De_BaseDeDatos(strNombreNotaXML, Me.Id_Entidad)
+            blnExisteXML = NegFact.Sacar_XML_Timbrado_De_BaseDeDatos(strNombreFacturaXML, Me.Id_Entidad)
         End If
 
         'agregué este mensaje de error en cada caso para que resulte claro para el usuario
@@ -1623,10 +1623,9 @@ Partial Public Class frmEditarFactura
         Dim Neg_Emisor As New Negocio.N_Emisor
         Dim reg_Emisor As Entidades.Emisor = Neg_Emisor.Cargar
 
-        ' This local oNegocio hides the form field of the same name within this method.
-        Dim oNegocio As New Negocio.DLL_Integradora
+        Dim oDll As New Negocio.DLL_Integradora
 
-        Dim ok As Boolean = oNegocio.ECODEX_RecuperarAcuseCancelacion(reg_Emisor.RFC, txtUUID.Text)
+        Dim ok As Boolean = oDll.ECODEX_RecuperarAcuseCancelacion(reg_Emisor.RFC, txtUUID.Text)
 
         If ok = False Then
 

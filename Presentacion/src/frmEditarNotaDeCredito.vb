@@ -77,9 +77,9 @@ Partial Public Class frmEditarNotaDeCredito
         ' only for a saved, unstamped note.
         Me.btTimbrar.Enabled = False
 
-        Dim dtClientes As New N_Clientes
+        Dim nClientes As New N_Clientes
         frmBuscador.FormularioSeleccionado = Me
-        frmBuscador.Grilla.DataSource = dtClientes.ListadoReducido()
+        frmBuscador.Grilla.DataSource = nClientes.ListadoReducido()
         frmBuscador.ShowDialog()
 
         ' A value above zero is taken as a picked row. Anything else clears the client along with
@@ -92,8 +92,8 @@ Partial Public Class frmEditarNotaDeCredito
     End Sub
 
     Private Sub MostrarCliente(xId As Integer)
-        Dim dtClientes As New N_Clientes
-        Dim oCliente As Clientes = dtClientes.Cargar(xId)
+        Dim nClientes As New N_Clientes
+        Dim oCliente As Clientes = nClientes.Cargar(xId)
         ' The client id is kept as text in the Tag. An empty Tag means no client, and Int() turns
         ' it back into a number for the invoice list.
         Me.txtCliente.Tag = xId.ToString
@@ -106,23 +106,23 @@ Partial Public Class frmEditarNotaDeCredito
             MsgBox("Primero debe seleccionar el  cliente.", MsgBoxStyle.Information, "Validación de Datos.")
             Exit Sub
         End If
-        Dim dtClientes As New N_Clientes
+        Dim nClientes As New N_Clientes
         Me.btTimbrar.Enabled = False
 
         frmBuscador.FormularioSeleccionado = Me
         ' Only invoices of the selected client are offered.
-        frmBuscador.Grilla.DataSource = dtClientes.ListarFacturasDeCliente(Int(Me.txtCliente.Tag))
+        frmBuscador.Grilla.DataSource = nClientes.ListarFacturasDeCliente(Int(Me.txtCliente.Tag))
         frmBuscador.ShowDialog()
 
         If gId_Seleccionado > 0 Then
             '-------------------------------------------------------
             '   VERIFICO DUPLICIDAD DE NOTAS DE CREDITO POR FACTURA
             '-------------------------------------------------------
-            Dim dtNC As New N_NotasDeCredito
+            Dim nNC As New N_NotasDeCredito
             Dim ahora_Tiene As Boolean
             ' Only one unstamped credit note may exist per invoice. On refusal, whatever invoice
             ' was shown before stays on screen.
-            ahora_Tiene = dtNC.ExistenNCSinTimbrarParaFactura(gId_Seleccionado)
+            ahora_Tiene = nNC.ExistenNCSinTimbrarParaFactura(gId_Seleccionado)
             If ahora_Tiene = True Then
                 MsgBox("La factura seleccionada tiene una NOTA DE CRÉDITO sin timbrar.", MsgBoxStyle.Information, gNombrePrograma)
                 Exit Sub
@@ -155,8 +155,8 @@ Partial Public Class frmEditarNotaDeCredito
     End Sub
 
     Private Sub MostrarFacturaOriginal(Id_Factura As Integer)
-        Dim dtFacturas As New N_Facturas
-        Dim fc As Factura = dtFacturas.Cargar(Id_Factura)
+        Dim nFacturas As New N_Facturas
+        Dim fc As Factura = nFacturas.Cargar(Id_Factura)
         With fc
             ' The text box shows the UUID while its Tag keeps the numeric invoice id. The other
             ' selectors test this Text to decide whether an invoice is chosen, so an invoice with
@@ -180,15 +180,15 @@ Partial Public Class frmEditarNotaDeCredito
             MsgBox("Primero debe seleccionar la factura original.", MsgBoxStyle.Information, "Validación de Datos.")
             Exit Sub
         End If
-        Dim dtFormasDePago As New N_FormasDePago
+        Dim nFormasDePago As New N_FormasDePago
         Me.btTimbrar.Enabled = False
         frmBuscador.FormularioSeleccionado = Me
-        frmBuscador.Grilla.DataSource = dtFormasDePago.Listar
+        frmBuscador.Grilla.DataSource = nFormasDePago.Listar
         frmBuscador.ShowDialog()
         If gId_Seleccionado > 0 Then
             ' The picker returns a row id, but the code is what gets kept. The Tag holds the code
             ' and the Text shows "code - description", as in the other catalog selectors.
-            Dim fp As FormasDePago = dtFormasDePago.Cargar(gId_Seleccionado)
+            Dim fp As FormasDePago = nFormasDePago.Cargar(gId_Seleccionado)
             MostrarFormaDePago(fp.Codigo)
         Else
             Me.txtFormaPago.Text = ""
@@ -197,8 +197,8 @@ Partial Public Class frmEditarNotaDeCredito
     End Sub
 
     Private Sub MostrarFormaDePago(xCodigo As String)
-        Dim dtFormasDePago As New N_FormasDePago
-        Dim fp As FormasDePago = dtFormasDePago.CargarPorCodigo(xCodigo)
+        Dim nFormasDePago As New N_FormasDePago
+        Dim fp As FormasDePago = nFormasDePago.CargarPorCodigo(xCodigo)
         Me.txtFormaPago.Text = fp.Codigo & " - " & fp.FormaDePago
         Me.txtFormaPago.Tag = fp.Codigo
     End Sub
@@ -208,14 +208,14 @@ Partial Public Class frmEditarNotaDeCredito
             MsgBox("Primero debe seleccionar la factura original.", MsgBoxStyle.Information, "Validación de Datos.")
             Exit Sub
         End If
-        Dim dtMetodoDePago As New N_Metodos_de_Pago
+        Dim nMetodoDePago As New N_Metodos_de_Pago
         Me.btTimbrar.Enabled = False
         frmBuscador.FormularioSeleccionado = Me
-        frmBuscador.Grilla.DataSource = dtMetodoDePago.Listar
+        frmBuscador.Grilla.DataSource = nMetodoDePago.Listar
         frmBuscador.ShowDialog()
         If gId_Seleccionado > 0 Then
-            Dim fp As MetodosDePagos = dtMetodoDePago.Cargar(gId_Seleccionado)
-            MostrarMetodoDePago(fp.Codigo)
+            Dim mp As MetodosDePagos = nMetodoDePago.Cargar(gId_Seleccionado)
+            MostrarMetodoDePago(mp.Codigo)
         Else
             Me.txtMetodoPago.Text = ""
             Me.txtMetodoPago.Tag = ""
@@ -223,10 +223,10 @@ Partial Public Class frmEditarNotaDeCredito
     End Sub
 
     Private Sub MostrarMetodoDePago(xCodigo As String)
-        Dim dtMetodoDePago As New N_Metodos_de_Pago
-        Dim fp As MetodosDePagos = dtMetodoDePago.CargarPorCodigo(xCodigo)
-        Me.txtMetodoPago.Text = fp.Codigo & " - " & fp.Metodo
-        Me.txtMetodoPago.Tag = fp.Codigo
+        Dim nMetodoDePago As New N_Metodos_de_Pago
+        Dim mp As MetodosDePagos = nMetodoDePago.CargarPorCodigo(xCodigo)
+        Me.txtMetodoPago.Text = mp.Codigo & " - " & mp.Metodo
+        Me.txtMetodoPago.Tag = mp.Codigo
     End Sub
 
     Private Sub btSelUsoCFDI_Click(sender As Object, e As EventArgs) Handles btSelUsoCFDI.Click
@@ -234,13 +234,13 @@ Partial Public Class frmEditarNotaDeCredito
             MsgBox("Primero debe seleccionar la factura original.", MsgBoxStyle.Information, "Validación de Datos.")
             Exit Sub
         End If
-        Dim dtCFDI As New N_Uso_CFDI
+        Dim nCFDI As New N_Uso_CFDI
         Me.btTimbrar.Enabled = False
         frmBuscador.FormularioSeleccionado = Me
-        frmBuscador.Grilla.DataSource = dtCFDI.Listar
+        frmBuscador.Grilla.DataSource = nCFDI.Listar
         frmBuscador.ShowDialog()
         If gId_Seleccionado > 0 Then
-            Dim cfdi As Uso_CFDI = dtCFDI.Cargar(gId_Seleccionado)
+            Dim cfdi As Uso_CFDI = nCFDI.Cargar(gId_Seleccionado)
             MostrarUsoCFDI(cfdi.Codigo)
         Else
             Me.txtUso_Del_CFDI.Text = ""
@@ -249,8 +249,8 @@ Partial Public Class frmEditarNotaDeCredito
     End Sub
 
     Private Sub MostrarUsoCFDI(xCodigo As String)
-        Dim dtCFDI As New N_Uso_CFDI
-        Dim cfdi As Uso_CFDI = dtCFDI.CargarPorCodigo(xCodigo)
+        Dim nCFDI As New N_Uso_CFDI
+        Dim cfdi As Uso_CFDI = nCFDI.CargarPorCodigo(xCodigo)
         Me.txtUso_Del_CFDI.Text = cfdi.Codigo & " - " & cfdi.Uso
         Me.txtUso_Del_CFDI.Tag = cfdi.Codigo
     End Sub
@@ -260,13 +260,13 @@ Partial Public Class frmEditarNotaDeCredito
             MsgBox("Primero debe seleccionar la factura original.", MsgBoxStyle.Information, "Validación de Datos.")
             Exit Sub
         End If
-        Dim dtTipoRelacion As New N_Tipo_Relacion
+        Dim nTipoRelacion As New N_Tipo_Relacion
         Me.btTimbrar.Enabled = False
         frmBuscador.FormularioSeleccionado = Me
-        frmBuscador.Grilla.DataSource = dtTipoRelacion.Listar
+        frmBuscador.Grilla.DataSource = nTipoRelacion.Listar
         frmBuscador.ShowDialog()
         If gId_Seleccionado > 0 Then
-            Dim tr As Tipo_Relacion = dtTipoRelacion.Cargar(gId_Seleccionado)
+            Dim tr As Tipo_Relacion = nTipoRelacion.Cargar(gId_Seleccionado)
             MostrarTipoDeRelacion(tr.Codigo)
         Else
             Me.txtTipoRelacion.Tag = ""
@@ -275,8 +275,8 @@ Partial Public Class frmEditarNotaDeCredito
     End Sub
 
     Private Sub MostrarTipoDeRelacion(Codigo_TipoRel As String)
-        Dim dtTipoRelacion As New N_Tipo_Relacion
-        Dim tr As Tipo_Relacion = dtTipoRelacion.CargarPorCodigo(Codigo_TipoRel)
+        Dim nTipoRelacion As New N_Tipo_Relacion
+        Dim tr As Tipo_Relacion = nTipoRelacion.CargarPorCodigo(Codigo_TipoRel)
         Me.txtTipoRelacion.Tag = Codigo_TipoRel
         Me.txtTipoRelacion.Text = tr.Codigo & " - " & tr.Relacion
     End Sub
@@ -286,9 +286,9 @@ Partial Public Class frmEditarNotaDeCredito
             MsgBox("Primero debe seleccionar la factura original.", MsgBoxStyle.Information, "Validación de Datos.")
             Exit Sub
         End If
-        Dim dtMonedas As New N_Monedas
+        Dim nMonedas As New N_Monedas
         frmBuscador.FormularioSeleccionado = Me
-        frmBuscador.Grilla.DataSource = dtMonedas.Listar()
+        frmBuscador.Grilla.DataSource = nMonedas.Listar()
         frmBuscador.ShowDialog()
 
         If gId_Seleccionado > 0 Then
@@ -302,8 +302,8 @@ Partial Public Class frmEditarNotaDeCredito
     End Sub
 
     Private Sub MostrarMoneda(xid_moneda As Integer)
-        Dim dtMonedas As New N_Monedas
-        Dim oMoneda As Moneda = dtMonedas.Cargar(xid_moneda)
+        Dim nMonedas As New N_Monedas
+        Dim oMoneda As Moneda = nMonedas.Cargar(xid_moneda)
         Me.txtMoneda.Text = oMoneda.Codigo
         ' The exchange rate is shown as currency text, in the same format as the default set for
         ' new notes.
@@ -387,11 +387,11 @@ Partial Public Class frmEditarNotaDeCredito
     End Sub
 
     Private Sub NuevaNotaDeCredito()
-        Dim dtFolios As New N_Folios
+        Dim nFolios As New N_Folios
         ' Folio and series come from N_Folios and are filled when the form opens, not when the
         ' note is saved.
-        Me.txtFolio.Text = dtFolios.SiguienteNotadeCredito
-        Me.txtSerie.Text = dtFolios.Get_Serie_NotasDeCredito
+        Me.txtFolio.Text = nFolios.SiguienteNotadeCredito
+        Me.txtSerie.Text = nFolios.Get_Serie_NotasDeCredito
         Me.dtFecha.Value = Date.Now
         Me.txtMoneda.Text = "MXN"
         ' The default currency is MXN with an exchange rate of 1. A digit count of -1 takes the
@@ -408,9 +408,9 @@ Partial Public Class frmEditarNotaDeCredito
             MsgBox("Primero debe seleccionar la factura original.", MsgBoxStyle.Information, "Validación de Datos.")
             Exit Sub
         End If
-        Dim dtConceptos As New N_Conceptos
+        Dim nConceptos As New N_Conceptos
         frmBuscador.FormularioSeleccionado = Me
-        frmBuscador.Grilla.DataSource = dtConceptos.ListarConceptos()
+        frmBuscador.Grilla.DataSource = nConceptos.ListarConceptos()
         frmBuscador.ShowDialog()
 
         If gId_Seleccionado > 0 Then
@@ -435,8 +435,8 @@ Partial Public Class frmEditarNotaDeCredito
     End Sub
 
     Private Sub MostrarConceptoSeleccionado(xId As Integer)
-        Dim dtConceptos As New N_Conceptos
-        oConceptoDeVenta = dtConceptos.Cargar(xId)
+        Dim nConceptos As New N_Conceptos
+        oConceptoDeVenta = nConceptos.Cargar(xId)
         Me.txtConceptoSeleccionado_Codigo.Text = oConceptoDeVenta.Codigo
         Me.txtConceptoSeleccionado_Codigo.Tag = xId.ToString
         ' The quantity starts at 1, so the line total equals the unit price until the user changes
@@ -562,7 +562,7 @@ Partial Public Class frmEditarNotaDeCredito
         Else
             Dim dbConceptos = New N_NotasDeCredito_Conceptos()
             dbConceptos.Insertar(xNotaDeCreditoConcepto)                                    'Agrega la FacturaCOnceptos a la base de datos.
-            MostrarGrillaConFacturaDetalles()
+            MostrarGrillaConNotaCreditoDetalles()
             TotalizarNotaCredito()
         End If
         LimpiarTextBoxsDeSeleccionDeComprobante()
@@ -713,7 +713,7 @@ Partial Public Class frmEditarNotaDeCredito
     Private Sub btDescuento_Click(sender As Object, e As EventArgs) Handles btDescuento.Click
         If Trim(txtConceptoSeleccionado_SubTotal1.Text) = "" Then Exit Sub
         If CDec(txtConceptoSeleccionado_SubTotal1.Text) = 0 Then Exit Sub
-        Dim tmpCantidad As Decimal = txtConceptoSeleccionado_SubTotal1.Text
+        Dim xSubTotal1 As Decimal = txtConceptoSeleccionado_SubTotal1.Text
         Dim x As String = InputBox("Ingrese el descuento que desea efectuar.", "Aplicar descuento a concepto", 0)
 
         If Not IsNumeric(x) Then
@@ -724,7 +724,7 @@ Partial Public Class frmEditarNotaDeCredito
         ElseIf CDec(x) < 0 Then
             MsgBox("El importe del descuento debe ser maoyr que cero", MsgBoxStyle.Information, "Validación de datos.")
             txtConceptoSeleccionado_Descuento.Text = ""
-        ElseIf CDec(x) >= tmpCantidad Then
+        ElseIf CDec(x) >= xSubTotal1 Then
             MsgBox("El importe del descuento no puede superar al total del concepto.", MsgBoxStyle.Information, "Validación de datos.")
             txtConceptoSeleccionado_Descuento.Text = ""
         Else
@@ -956,7 +956,7 @@ Partial Public Class frmEditarNotaDeCredito
 
         ' The grid is reloaded from the database before totalling, so the totals match what is
         ' stored.
-        MostrarGrillaConFacturaDetalles()
+        MostrarGrillaConNotaCreditoDetalles()
         TotalizarNotaCredito()
     End Sub
 
@@ -964,7 +964,7 @@ Partial Public Class frmEditarNotaDeCredito
     ''' The grid is switched from unbound rows to rows bound to the saved items. Dropping the old
     ''' source and columns first lets the new table's columns be generated fresh.
     ''' </summary>
-    Private Sub MostrarGrillaConFacturaDetalles()
+    Private Sub MostrarGrillaConNotaCreditoDetalles()
 
         Dim dbNotasDeCredito_Conceptos = New N_NotasDeCredito_Conceptos
 
@@ -1126,27 +1126,27 @@ Partial Public Class frmEditarNotaDeCredito
         ' removed, and stays so until the buttons are enabled again.
         btTimbrar.Enabled = False
 
-        Dim IdFacturaConcepto As Int32
+        Dim IdNotaCreditoConcepto As Int32
 
         ' The first selected cell is read as the concept Id; a non-numeric value leaves the grid
         ' untouched.
         If IsNumeric(GrillaNC.SelectedCells(0).Value) Then
 
-            IdFacturaConcepto = GrillaNC.SelectedCells(0).Value
+            IdNotaCreditoConcepto = GrillaNC.SelectedCells(0).Value
 
             ' A positive Id means the concept is stored, so it is deleted in the database and the
             ' grid reloaded. Zero means the row exists only in the grid and is removed there.
-            If IdFacturaConcepto > 0 Then
+            If IdNotaCreditoConcepto > 0 Then
                 Dim oNC As New Negocio.N_NotasDeCredito_Conceptos
-                If oNC.Eliminar(IdFacturaConcepto) = True Then
+                If oNC.Eliminar(IdNotaCreditoConcepto) = True Then
                     ' The grid is reloaded before totals are recalculated so the totals match the
                     ' rows that remain stored.
-                    MostrarGrillaConFacturaDetalles()
+                    MostrarGrillaConNotaCreditoDetalles()
                     TotalizarNotaCredito()
                     btTimbrar.Enabled = False
                 End If
             Else
-                'IdFacturaConcepto = 0: quiere decir que el dato no fue guardado en la base de datos
+                'IdNotaCreditoConcepto = 0: quiere decir que el dato no fue guardado en la base de datos
                 'y no hace falta eliminarlo físicamente
                 Dim n As Int32
                 n = GrillaNC.CurrentRow.Index
@@ -1165,10 +1165,10 @@ Partial Public Class frmEditarNotaDeCredito
     ''' </summary>
     Private Sub btTimbrar_Click(sender As Object, e As EventArgs) Handles btTimbrar.Click
         ' Confirmar - Timbrar Nota de Crédito
-        Dim oNC As New Negocio.DLL_Integradora
+        Dim oDll As New Negocio.DLL_Integradora
 
         Cursor.Current = Cursors.WaitCursor
-        Dim Resultado As Boolean = oNC.TimbrarNotaDeCredito(Id_NotaCredito)
+        Dim Resultado As Boolean = oDll.TimbrarNotaDeCredito(Id_NotaCredito)
         If Resultado = True Then
             'OK, se ha podido timbrar la nota de crédito
             CargarNotaCredito()
@@ -1292,9 +1292,9 @@ Partial Public Class frmEditarNotaDeCredito
                 System.IO.File.Delete(NArchivo)
             End If
 
-            Dim oFact As New Negocio.N_NotasDeCredito
+            Dim oNC As New Negocio.N_NotasDeCredito
             ' The XML comes from the stamped copy kept in the database, not rebuilt from the form.
-            Archivo_XML_Copiado = oFact.Sacar_XML_Timbrado_De_BaseDeDatos(NArchivo, Id_NotaCredito)
+            Archivo_XML_Copiado = oNC.Sacar_XML_Timbrado_De_BaseDeDatos(NArchivo, Id_NotaCredito)
 
         End If
 
@@ -1398,8 +1398,8 @@ Partial Public Class frmEditarNotaDeCredito
         End If
 
         Dim Archivo_XML_Copiado As Boolean
-        Dim oFact As New Negocio.N_NotasDeCredito
-        Archivo_XML_Copiado = oFact.Sacar_XML_Timbrado_De_BaseDeDatos(ArchivoXML, Id_NotaCredito)
+        Dim oNC As New Negocio.N_NotasDeCredito
+        Archivo_XML_Copiado = oNC.Sacar_XML_Timbrado_De_BaseDeDatos(ArchivoXML, Id_NotaCredito)
 
         If Archivo_PDF_Copiado = False And Archivo_XML_Copiado = False Then
             MessageBox.Show("Hubo un error al procesar los archivos PDF y XML de la nota de crédito.", "No pudo enviarse el correo", MessageBoxButtons.OK)

@@ -107,10 +107,10 @@ Public Class frmFacturas_Relaciones
 
             Dim tablaFacts As DataTable = nFactRel.Lista_Ids_FacturasRelacionadas(rowRel("Id"))
             For Each rowF As DataRow In tablaFacts.Rows
-                Dim [oF] As Entidades.Factura = nFact.Cargar(rowF("Id_Factura"))
+                Dim oFac As Entidades.Factura = nFact.Cargar(rowF("Id_Factura"))
 
-                Dim detFac As String = "Factura " & [oF].Serie & [oF].Folio.ToString & ", total: " & [oF].Total.ToString("c") & ", del " & [oF].Fecha & ", MP: " & [oF].MetodoPago & ", FP: " & [oF].FormaPago
-                Dim dataFact As String = [oF].UUID
+                Dim detFac As String = "Factura " & oFac.Serie & oFac.Folio.ToString & ", total: " & oFac.Total.ToString("c") & ", del " & oFac.Fecha & ", MP: " & oFac.MetodoPago & ", FP: " & oFac.FormaPago
+                Dim dataFact As String = oFac.UUID
 
                 Dim nodoFac As New TreeNode
                 nodoFac.Text = detFac
@@ -187,9 +187,9 @@ Public Class frmFacturas_Relaciones
 
             If gId_Seleccionado > 0 Then
                 Dim nFact As New Negocio.N_Facturas
-                Dim [oF] As Entidades.Factura = nFact.Cargar(gId_Seleccionado)
-                Dim detFac As String = "Factura " & [oF].Serie & [oF].Folio.ToString & ", total: " & [oF].Total.ToString("c") & ", del " & [oF].Fecha & ", MP: " & [oF].MetodoPago & ", FP: " & [oF].FormaPago
-                Dim dataFact As String = [oF].UUID
+                Dim oFac As Entidades.Factura = nFact.Cargar(gId_Seleccionado)
+                Dim detFac As String = "Factura " & oFac.Serie & oFac.Folio.ToString & ", total: " & oFac.Total.ToString("c") & ", del " & oFac.Fecha & ", MP: " & oFac.MetodoPago & ", FP: " & oFac.FormaPago
+                Dim dataFact As String = oFac.UUID
 
                 Dim nodoSelecc As TreeNode = TreeView1.SelectedNode
                 If Not nodoSelecc Is Nothing Then
@@ -280,13 +280,13 @@ Public Class frmFacturas_Relaciones
 
                         For Each NodoHijo As TreeNode In nodo.Nodes
 
-                            Dim oRet As New Entidades.Facturas_Relaciones_Detalles
-                            oRet.Id_Facturas_Relaciones = LastId_FacturasRelaciones
+                            Dim oDetalle As New Entidades.Facturas_Relaciones_Detalles
+                            oDetalle.Id_Facturas_Relaciones = LastId_FacturasRelaciones
                             ' Each child Tag holds a UUID, which is turned back into an invoice id
                             ' here.
-                            oRet.Id_Factura = nFact.Get_Id_Factura(NodoHijo.Tag)  ''' si averiguo el id_Factura por cada UUID
+                            oDetalle.Id_Factura = nFact.Get_Id_Factura(NodoHijo.Tag)  ''' si averiguo el id_Factura por cada UUID
 
-                            Dim result2 As Boolean = nFactDet.Insertar(oRet)
+                            Dim result2 As Boolean = nFactDet.Insertar(oDetalle)
                             If result2 = True Then
                                 cont = cont + 1
                             Else

@@ -136,7 +136,7 @@ Public Class frmREP_Rapido
         Dim Imp_Pagado As Decimal = CDec(txtImporteCobrado.Text)
         ' Converts the payment to MXN so every tax base below is in pesos. For example, 1,160.00
         ' at a rate of 17.50 gives 20,300.00.
-        Dim Calculo As Decimal = CDec(txtImporteCobrado.Text) * CDec(txtCotizacion.Text)
+        Dim Importe_MXN As Decimal = CDec(txtImporteCobrado.Text) * CDec(txtCotizacion.Text)
         Dim Base As Decimal = 0
 
         With Com_Pago
@@ -161,7 +161,7 @@ Public Class frmREP_Rapido
 
                 ' The base is rounded to cents, but the tax amount is not. For example, 20,300.00
                 ' / 1.16 gives a base of 17,500.00 and a tax of 2,800.00.
-                Base = Calculo / 1.16
+                Base = Importe_MXN / 1.16
                 Base = Math.Round(Base, 2)
                 .TotalTrasladosBaseIVA16 = Base
                 .TotalTrasladosImpuestoIVA16 = Base * 0.16
@@ -171,7 +171,7 @@ Public Class frmREP_Rapido
             ' Each rate treats the whole converted amount as its own gross, not a share of it.
             ' Base is overwritten here, so only the field set inside each block keeps its value.
             If nImpuestos.TrasladaIVA8(Factura.Id) = True Then
-                Base = Calculo / 1.08
+                Base = Importe_MXN / 1.08
                 Base = Math.Round(Base, 2)
                 .TotalTrasladosBaseIVA8 = Base
                 .TotalTrasladosImpuestoIVA8 = Base * 0.08
@@ -180,7 +180,7 @@ Public Class frmREP_Rapido
             ' At the zero rate the base is the full converted amount rounded to cents, and the tax
             ' is zero.
             If nImpuestos.TrasladaIVA0(Factura.Id) = True Then
-                Base = Math.Round(Calculo, 2)
+                Base = Math.Round(Importe_MXN, 2)
                 .TotalTrasladosBaseIVA0 = Base
                 .TotalTrasladosImpuestoIVA0 = 0
             End If
@@ -188,23 +188,23 @@ Public Class frmREP_Rapido
             If nImpuestos.RetIVA(Factura.Id) = True Then
                 ' The retained amount comes from the tax summary using the converted amount, not
                 ' the typed importe.
-                .TotalRetencionesIVA = nImpuestos.Get_ImporteDR_IVA_Retenido(Factura.Id, Calculo)
+                .TotalRetencionesIVA = nImpuestos.Get_ImporteDR_IVA_Retenido(Factura.Id, Importe_MXN)
             End If
 
             If nImpuestos.RetISR(Factura.Id) = True Then
-                .TotalRetencionesISR = nImpuestos.Get_ImporteDR_ISR_Retenido(Factura.Id, Calculo)
+                .TotalRetencionesISR = nImpuestos.Get_ImporteDR_ISR_Retenido(Factura.Id, Importe_MXN)
             End If
 
             'Exentos
-            Dim bExento As Decimal = nImpuestos.TotalTrasladosBaseIVA_Exento(Factura.Id)
+            Dim BaseExento As Decimal = nImpuestos.TotalTrasladosBaseIVA_Exento(Factura.Id)
 
             ' The positive check keeps the division by the exempt total below from ever dividing
             ' by zero.
-            If bExento > 0 Then
+            If BaseExento > 0 Then
                 Dim p As Decimal = 100
 
-                Dim BZ As Decimal = nImpuestos.Obtener_Factor_Inverso(Factura.Id)
-                Base = CDec(Calculo / BZ)
+                Dim Factor As Decimal = nImpuestos.Obtener_Factor_Inverso(Factura.Id)
+                Base = CDec(Importe_MXN / Factor)
                 Base = Math.Round(Base, 2)
                 ' Scales the rounded base by 100 divided by the invoice's exempt base total.
                 .TotalTrasladosBaseIVAExento = (p / nImpuestos.TotalTrasladosBaseIVA_Exento(Factura.Id)) * Base

@@ -2,11 +2,11 @@ Imports Negocio
 Public Class frmRptImpuestos
     Private Reporte As New N_Reportes
     Private Sub FechasIniciales()
-        Dim xFMIn As Date = Reporte.Get_Fact_FechaMinima
-        dtDesde.Value = xFMIn
+        Dim FechaInicial As Date = Reporte.Get_Fact_FechaMinima
+        dtDesde.Value = FechaInicial
         ' The form opens on a one-day window from the earliest invoice date; a minimum on the 5th
         ' gives the 5th to the 6th.
-        dtHasta.Value = DateAdd("d", 1, xFMIn)
+        dtHasta.Value = DateAdd("d", 1, FechaInicial)
     End Sub
 
     Private Sub btTodasLasFechas_Click(sender As Object, e As EventArgs) Handles btTodasLasFechas.Click

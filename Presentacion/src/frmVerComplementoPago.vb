@@ -169,11 +169,11 @@ Public Class frmVerComplementoPago
         ' ----------------------------------------------------------------
         ' Children
         ' ----------------------------------------------------------------
-        Dim N_Ventas As New N_ComplementosPagos
-        Dim R_Ventas As Complemento_Pago
-        Dim ListaCompVentas(0) As Complemento_Pago  ' Debe ser tipo array
-        R_Ventas = N_Ventas.Cargar(Id_CP)
-        ListaCompVentas(0) = R_Ventas
+        Dim N_Complemento As New N_ComplementosPagos
+        Dim R_Complemento As Complemento_Pago
+        Dim ListaComplementos(0) As Complemento_Pago  ' Debe ser tipo array
+        R_Complemento = N_Complemento.Cargar(Id_CP)
+        ListaComplementos(0) = R_Complemento
 
         ' -----------------------------
         ' Detalles del REP
@@ -206,7 +206,7 @@ Public Class frmVerComplementoPago
             rds = New Microsoft.Reporting.WinForms.ReportDataSource("DataSet1", master)
             ' The names DataSet1, DataSet2 and DataSet3 must match the dataset names defined in
             ' rptREP.rdlc, or the report cannot bind its data.
-            rds2 = New Microsoft.Reporting.WinForms.ReportDataSource("DataSet2", ListaCompVentas)
+            rds2 = New Microsoft.Reporting.WinForms.ReportDataSource("DataSet2", ListaComplementos)
             rds3 = New Microsoft.Reporting.WinForms.ReportDataSource("DataSet3", dt_ComplementoPago_Detalle)
 
             Me.ReportViewer1.LocalReport.DataSources.Add(rds)

@@ -50,11 +50,11 @@ Public Class frmVerNotaDeCredito
         Dim imgLogo As Byte() = Nothing
         ' The logo is optional; if the file is missing, ArrByteLogo stays Nothing.
         If File.Exists(EEmisor.Logo) Then
-            Dim pathLogo As FileStream = New FileStream(EEmisor.Logo, FileMode.Open, FileAccess.Read)
-            Dim LogoArr(CInt(pathLogo.Length) - 1) As Byte
-            pathLogo.Read(LogoArr, 0, CInt(pathLogo.Length))
-            pathLogo.Close()
-            pathLogo = Nothing
+            Dim fsLogo As FileStream = New FileStream(EEmisor.Logo, FileMode.Open, FileAccess.Read)
+            Dim LogoArr(CInt(fsLogo.Length) - 1) As Byte
+            fsLogo.Read(LogoArr, 0, CInt(fsLogo.Length))
+            fsLogo.Close()
+            fsLogo = Nothing
             imgLogo = LogoArr
         End If
 
@@ -133,18 +133,18 @@ Public Class frmVerNotaDeCredito
     Private Sub Cargar()
         Cursor.Current = Cursors.WaitCursor
 
-        Dim DN_F As New Negocio.N_NotasDeCredito
-        Dim Registros As Entidades.NotaDeCredito = DN_F.Cargar(Me.Id_NotaCredito)
+        Dim DN_NC As New Negocio.N_NotasDeCredito
+        Dim RegistroNC As Entidades.NotaDeCredito = DN_NC.Cargar(Me.Id_NotaCredito)
         ' Report data sources take a collection, so the single note record is wrapped in a
         ' one-element array.
-        Dim dt(0) As NotaDeCredito
-        dt(0) = Registros
+        Dim arrNC(0) As NotaDeCredito
+        arrNC(0) = RegistroNC
 
-        Dim dt2(0) As clsRPT_NotaDeCredito
+        Dim arrDetalles(0) As clsRPT_NotaDeCredito
         Dim Detalles As clsRPT_NotaDeCredito = Get_Detalles_NC()
-        dt2(0) = Detalles
+        arrDetalles(0) = Detalles
 
-        Dim DT3 As List(Of Entidades.NotasDeCredito_Conceptos) = DN_F.Get_Lista_Conceptos(Id_NotaCredito)
+        Dim ListaConceptos As List(Of Entidades.NotasDeCredito_Conceptos) = DN_NC.Get_Lista_Conceptos(Id_NotaCredito)
 
         Dim strNombre As String = GetNombreArchivo()
 
@@ -157,9 +157,9 @@ Public Class frmVerNotaDeCredito
             ReportViewer1.LocalReport.DisplayName = strNombre
 
             ' These names must match the datasets defined in rptNotaDeCredito.rdlc.
-            Dim rdsRegistros1 As New Microsoft.Reporting.WinForms.ReportDataSource("DataSet1", dt)
-            Dim rdsRegistros2 As New Microsoft.Reporting.WinForms.ReportDataSource("DataSet2", dt2)
-            Dim rdsRegistros3 As New Microsoft.Reporting.WinForms.ReportDataSource("DataSet3", DT3)
+            Dim rdsRegistros1 As New Microsoft.Reporting.WinForms.ReportDataSource("DataSet1", arrNC)
+            Dim rdsRegistros2 As New Microsoft.Reporting.WinForms.ReportDataSource("DataSet2", arrDetalles)
+            Dim rdsRegistros3 As New Microsoft.Reporting.WinForms.ReportDataSource("DataSet3", ListaConceptos)
 
             Me.ReportViewer1.LocalReport.DataSources.Add(rdsRegistros1)
             Me.ReportViewer1.LocalReport.DataSources.Add(rdsRegistros2)

@@ -18,7 +18,7 @@ Public Class frmVerRptComprobantesEmitidos
     Private Function dt_Grilla() As DataTable
         Dim dt As DataTable = Reporte.Get_Reporte_TodosLosComprobantes(FechaDesde, FechaHasta)
 
-        Dim productoFinalRecortado As String
+        Dim NombreReceptor As String
         For Each fila As DataRow In dt.Rows
             ' Labels are compared case-insensitively, and each check sees the value left by the
             ' one before. A type matching none keeps its original text.
@@ -39,13 +39,13 @@ Public Class frmVerRptComprobantesEmitidos
 
 
             'recorto la receptor cuando son más de 30 caracteres para que no se desconfigure el reporte
-            productoFinalRecortado = fila.Item("Nombre")
+            NombreReceptor = fila.Item("Nombre")
             ' Names over 30 characters keep their first 30, so a 45-character name loses its last
             ' 15.
-            If productoFinalRecortado.Length > 30 Then
+            If NombreReceptor.Length > 30 Then
 
                 'recorte la cadena a 30 caracteres
-                fila.Item("Nombre") = Strings.Mid(productoFinalRecortado, 1, 30)
+                fila.Item("Nombre") = Strings.Mid(NombreReceptor, 1, 30)
 
             End If
 

@@ -732,14 +732,14 @@ Module mod_General
     ''' <summary> 
     ''' Saca el XML timbrado de la factura a un archivo temporal en la carpeta de datos locales de RentarexCBB.
     ''' </summary>
-    Function Get_NumCertificadoEmisorFactura(xId_Factura As Integer) As String
+    Function Sacar_XML_Factura_A_Temporal(xId_Factura As Integer) As String
         Dim Neg As New Negocio.N_Facturas()
 
-        Dim folderDatosRentarex As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
+        Dim ArchivoXMLTemporal As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
         ' Every call targets the same file name in the local application data folder.
-        folderDatosRentarex = folderDatosRentarex & "\RentarexCBB\fac_temporal.xml"
+        ArchivoXMLTemporal = ArchivoXMLTemporal & "\RentarexCBB\fac_temporal.xml"
 
-        Neg.Sacar_XML_Timbrado_De_BaseDeDatos(folderDatosRentarex, xId_Factura)
+        Neg.Sacar_XML_Timbrado_De_BaseDeDatos(ArchivoXMLTemporal, xId_Factura)
 
         Return ""
     End Function
