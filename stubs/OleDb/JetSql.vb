@@ -15,8 +15,9 @@ Namespace Global.System.Data.OleDb
         Private ReadOnly Marcas As New Regex(Literal & "|@@IDENTITY\b|@\w+|\?|\b(?:True|False|DISTINCTROW)\b", RegexOptions.IgnoreCase)
         Private ReadOnly Concatenaciones As New Regex("(?<op>" & Operando & ")(?:\s*&\s*(?<op>" & Operando & "))+|" & Literal)
         Private ReadOnly Sumas As New Regex("(?<a>" & Operando & ")\s*\+\s*(?<b>" & Operando & ")|" & Literal)
-        Private ReadOnly FechaGuardada As New Regex("^\d{4}-\d\d-\d\d \d\d:\d\d:\d\d$")
-        Private Const FormatoFecha As String = "yyyy-MM-dd HH:mm:ss"
+        ' Friend, not Private, because JetFormat below reads dates the same way.
+        Friend ReadOnly FechaGuardada As New Regex("^\d{4}-\d\d-\d\d \d\d:\d\d:\d\d$")
+        Friend Const FormatoFecha As String = "yyyy-MM-dd HH:mm:ss"
 
         ''' <summary>
         ''' Placeholders ("?" or "@name") become @p0, @p1... in order, and their number is returned in
@@ -115,8 +116,8 @@ Namespace Global.System.Data.OleDb
             If Valor Is Nothing OrElse TypeOf Valor Is DBNull Then Return DBNull.Value
             If TypeOf Valor Is String Then
                 Dim Texto As String = CStr(Valor)
-                If Regex.IsMatch(Texto, "^\d{4}-\d\d-\d\d \d\d:\d\d:\d\d$") Then
-                    Valor = Date.ParseExact(Texto, "yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture)
+                If JetSql.FechaGuardada.IsMatch(Texto) Then
+                    Valor = Date.ParseExact(Texto, JetSql.FormatoFecha, CultureInfo.InvariantCulture)
                 ElseIf IsNumeric(Texto) Then
                     Valor = CDbl(Texto)
                 End If

@@ -81,14 +81,14 @@ Namespace Global.System.Data.OleDb
     End Class
 
     Public Class OleDbTransaction
-        Private ReadOnly _Sqlite As SqliteTransaction
+        Private ReadOnly _Transaccion As SqliteTransaction
 
         Friend Sub New(Transaccion As SqliteTransaction)
-            _Sqlite = Transaccion
+            _Transaccion = Transaccion
         End Sub
 
         Public Sub Commit()
-            _Sqlite.Commit()
+            _Transaccion.Commit()
         End Sub
     End Class
 

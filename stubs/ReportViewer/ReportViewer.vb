@@ -18,7 +18,6 @@ Namespace Microsoft.Reporting.WinForms
         Public ReadOnly Property LocalReport As New LocalReport()
         Public ReadOnly Property ServerReport As New ServerReport()
         Public Property ProcessingMode As ProcessingMode = ProcessingMode.Local
-        Private displayModeValue As DisplayMode = DisplayMode.Normal
 
         Public Sub New()
             Controls.Add(body)
@@ -33,7 +32,7 @@ Namespace Microsoft.Reporting.WinForms
         End Sub
 
         Public Sub SetDisplayMode(mode As DisplayMode)
-            displayModeValue = mode
+            ' The stand-in draws a single layout, so the mode is accepted and ignored.
         End Sub
 
         Public Sub RefreshReport()
