@@ -70,7 +70,7 @@ Public Class DGV_Paginado
         DGV_Vista.DataSource = ObtenerPagina(_DT_Todos_Los_Datos)
     End Sub
 
-    Private Sub DGV_Paginado2_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub DGV_Paginado_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Nothing is 0 for an Integer, so the default of 25 applies only when no other size was
         ' set.
         If Items_Por_Paginas = Nothing Then

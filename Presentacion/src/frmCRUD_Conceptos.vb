@@ -165,7 +165,7 @@ Public Class frmCRUD_Conceptos
     ''' <summary>
     ''' The totals are computed first because Listar prints them in the label.
     ''' </summary>
-    Private Sub frmCRUD_Meses_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCRUD_Conceptos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         CalcularPaginasTotales()
         Listar()
     End Sub

@@ -58,7 +58,7 @@ Public Class frmCRUD_Uso_CFDI
         End Try
     End Sub
 
-    Private Sub frmCRUD_Bancos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmCRUD_Uso_CFDI_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Listar()
     End Sub
 

@@ -1297,7 +1297,7 @@ Partial Public Class frmEditarFactura
         MostrarDatosCabeceraFactura()
     End Sub
 
-    Private Sub btVer_Click(sender As Object, e As EventArgs) Handles btImprimir.Click
+    Private Sub btImprimir_Click(sender As Object, e As EventArgs) Handles btImprimir.Click
         ' Only the text "factura" (trimmed, any case) opens the invoice report. Any other value
         ' opens the sales note report.
         If Trim(Me.txtComprobante.Text.ToLower) = "factura" Then

@@ -24,7 +24,7 @@ Public Class frmEditarFormaDePago
     ''' Only an edit loads data. An insert keeps the blank entity and shows the controls' own
     ''' initial state.
     ''' </summary>
-    Private Sub frmEditarUso_CFDI_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmEditarFormaDePago_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         If Id_Entidad > 0 Then
             oEntidad = oNegocio.Cargar(Id_Entidad)

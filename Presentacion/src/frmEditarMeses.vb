@@ -25,7 +25,7 @@ Public Class frmEditarMeses
         End With
     End Sub
 
-    Private Sub frmEditarUso_CFDI_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmEditarMeses_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If Id_Entidad > 0 Then
 
             ' Members not shown on the form keep their loaded values when updating.

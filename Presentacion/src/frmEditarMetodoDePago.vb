@@ -15,7 +15,7 @@ Public Class frmEditarMetodoDePago
         txtCodigo.Focus()
     End Sub
 
-    Private Sub frmEditarUso_CFDI_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmEditarMetodoDePago_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' An Id_Entidad of zero or less means a new record: nothing is loaded and oEntidad stays
         ' the blank instance created with the form.

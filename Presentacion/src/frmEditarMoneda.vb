@@ -22,7 +22,7 @@ Public Class frmEditarMoneda
         txtCodigo.Focus()
     End Sub
 
-    Private Sub frmEditarUso_CFDI_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmEditarMoneda_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' An Id above zero means editing an existing currency; otherwise the fields stay empty for
         ' a new one.
         If Id_Entidad > 0 Then

@@ -34,7 +34,7 @@ Public Class frmEditarObjetoImponible
         txtDescripcion.Focus()
     End Sub
 
-    Private Sub frmEditarBanco_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmEditarObjetoImponible_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Carga la entidad a Editar (Id_Entidad > 0)
         If Id_Entidad > 0 Then
             oEntidad = oNegocio.Cargar(Id_Entidad)

@@ -28,7 +28,7 @@ Public Class frmEditarPaises
         End With
     End Sub
 
-    Private Sub frmEditarUso_CFDI_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmEditarPaises_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If Id_Entidad > 0 Then
             ' Replaces the empty entity, so the later update works on the stored record.
             oEntidad = oNegocio.Cargar(Id_Entidad)

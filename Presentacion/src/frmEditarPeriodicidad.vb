@@ -28,7 +28,7 @@ Public Class frmEditarPeriodicidad
     ''' The loaded record replaces the blank one, so a later update sends it back with the edited
     ''' fields.
     ''' </summary>
-    Private Sub frmEditarUso_CFDI_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmEditarPeriodicidad_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If Me.Id_Entidad > 0 Then
             oEntidad = oNegocio.Cargar(Me.Id_Entidad)
             MostrarDatos()

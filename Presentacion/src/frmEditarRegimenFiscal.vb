@@ -27,7 +27,7 @@ Public Class frmEditarRegimenFiscal
     ''' Replacing oEntidad keeps the loaded record, so Actualizar receives it with only the two
     ''' fields changed.
     ''' </summary>
-    Private Sub frmEditarUso_CFDI_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmEditarRegimenFiscal_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If Me.Id_Entidad > 0 Then
             oEntidad = oNegocio.Cargar(Me.Id_Entidad)
             MostrarDatos()

@@ -16,7 +16,7 @@ Public Class frmEditarTipoDeRelacion
         End With
     End Sub
 
-    Private Sub frmEditarUso_CFDI_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmEditarTipoDeRelacion_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Only a positive Id_Entidad loads a record; zero or less leaves a new, empty entity, so
         ' the caller must set the id before the form is shown.
         If Id_Entidad > 0 Then

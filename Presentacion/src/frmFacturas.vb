@@ -234,7 +234,7 @@ Public Class frmFacturas
         Listar()
     End Sub
 
-    Private Sub btVer_Click(sender As Object, e As EventArgs) Handles btImprimir.Click
+    Private Sub btImprimir_Click(sender As Object, e As EventArgs) Handles btImprimir.Click
 
         If Me.dgvListado.Rows.Count = 0 Then Exit Sub
 

@@ -10,7 +10,7 @@ Public Class frmVerRptComprobantesEmitidos
     Public Property FechaHasta As DateTime
     Dim Reporte As New Negocio.N_Reportes
 
-    Private Sub frmVerComprobantesEmitidos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmVerRptComprobantesEmitidos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CargarDatos()
         Me.ReportViewer1.RefreshReport()
     End Sub
