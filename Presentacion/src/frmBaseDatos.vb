@@ -17,11 +17,11 @@ Public Class frmBaseDatos
     Private Sub MostrarDatos()
         ' Clearing the control here removes old items and columns, so calling MostrarDatos again
         ' after a change does not duplicate rows.
-        Call ConfigurarViewList()
+        Call ConfigurarListView()
         Call LeerArchivoIni()
     End Sub
 
-    Private Sub ConfigurarViewList()
+    Private Sub ConfigurarListView()
         'limpiamos el control
         ListView1.Clear()
         'estableicmeos las propiedades del control

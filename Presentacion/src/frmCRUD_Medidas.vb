@@ -3,9 +3,9 @@ Public Class frmCRUD_Medidas
     Private Sub formato()
 
         With dgvListado
-            ' Column 0 holds the code. It is hidden, but the delete, edit and double-click
-            ' handlers still read the id from it.
-            .Columns(0).Visible = False ' codigo
+            ' Column 0 holds the id. It is hidden, but the delete, edit and double-click
+            ' handlers still read it.
+            .Columns(0).Visible = False ' Id
             .ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             .RowsDefaultCellStyle.BackColor = Color.Bisque
             .AlternatingRowsDefaultCellStyle.BackColor = Color.Beige

@@ -260,7 +260,7 @@ Public Class frmCancelarNotaCredito
 
 
 
-#Region "Metodo para reducir tamanhio"
+#Region "Cancelación con PAC de respaldo"
 
     Private Sub Cancela_PAC_Respaldo()
         Dim objD As New Negocio.DLL_Integradora

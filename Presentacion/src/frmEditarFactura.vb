@@ -395,7 +395,7 @@ Partial Public Class frmEditarFactura
 
 #End Region
 
-#Region "Métodos para guardar la entidad en la tabla SAP3"
+#Region "Métodos para guardar la entidad en la tabla Facturas"
     ''' <summary>
     ''' Checks run in this order, and the first failure shows its message and returns False, so
     ''' later checks are skipped.

@@ -479,8 +479,8 @@ Partial Public Class frmEditarNotaDeCredito
         btTimbrar.Enabled = False
         Dim xNotaDeCreditoConcepto As New NotasDeCredito_Conceptos()
         With xNotaDeCreditoConcepto
-            .Id = 0                                                                      'Se está agregando un item nuevo a la factura
-            .Id_NotaDeCredito = Int(Id_NotaCredito)                                      'ID de la factura que estoy editando, si es 0 es una factura nueva
+            .Id = 0                                                                      'Se está agregando un item nuevo a la nota de crédito
+            .Id_NotaDeCredito = Int(Id_NotaCredito)                                      'ID de la nota de crédito que estoy editando, si es 0 es una nota de crédito nueva
             .Codigo = oConceptoDeVenta.Codigo
             .NoIdentificacion = oConceptoDeVenta.NoIdentificacion
             .ClaveProdServ = "84111506 "                                                 'Se usa siempre este Código para los conceptos de NC, descuentos y bonificaciones. (No esta en concepto de venta)
@@ -545,7 +545,7 @@ Partial Public Class frmEditarNotaDeCredito
         ' writes them later. A saved note gets each item inserted at once, and then the grid is
         ' reloaded from the database. The insert must come first so the reload shows the new row,
         ' and totals must come after the reload.
-        If Id_NotaCredito = 0 Then                                                          'Es una factura nueva, la está editando antes de grabar el ID, el ID es provisorio
+        If Id_NotaCredito = 0 Then                                                          'Es una nota de crédito nueva, la está editando antes de grabar el ID, el ID es provisorio
             With xNotaDeCreditoConcepto
                 ' The value order here sets the column positions that TotalizarNotaCredito and
                 ' ConceptosDeLaGrilla2List read by index.
@@ -561,7 +561,7 @@ Partial Public Class frmEditarNotaDeCredito
             End With
         Else
             Dim dbConceptos = New N_NotasDeCredito_Conceptos()
-            dbConceptos.Insertar(xNotaDeCreditoConcepto)                                    'Agrega la FacturaCOnceptos a la base de datos.
+            dbConceptos.Insertar(xNotaDeCreditoConcepto)                                    'Agrega el concepto de la nota de crédito a la base de datos.
             MostrarGrillaConNotaCreditoDetalles()
             TotalizarNotaCredito()
         End If

@@ -5,7 +5,7 @@ Public Class frmElegirBD
         ' Makes the form visible before the list is filled.
         Show()
 
-        ConfigurarViewList()
+        ConfigurarListView()
 
         LeerIni()
 
@@ -13,7 +13,7 @@ Public Class frmElegirBD
     ''' <summary>
     ''' Clear() also removes the designer's columns and items, so both columns are added again here.
     ''' </summary>
-    Private Sub ConfigurarViewList()
+    Private Sub ConfigurarListView()
         ' Limpiar el ListView antes de configurarlo
         ListView1.Clear()
 

@@ -11,7 +11,6 @@ Public Class frmRelacionarREPconREP_Cancelado
     Private Sub btSelREPCancelado_Click(sender As Object, e As EventArgs) Handles btSelREPCancelado.Click
         Dim oN_ComplementoPago_Relaciones As New N_ComplementoPago_Relaciones
         frmBuscador.FormularioSeleccionado = Me
-        'Usa el grid del returntobuscador2
         frmBuscador.Grilla.DataSource = oN_ComplementoPago_Relaciones.Get_DT_PosiblesREPs2Relacionar(Int(txtId_Cliente.Tag), Me.Id_Rep_Padre)
         frmBuscador.ShowDialog()
 

@@ -28,13 +28,11 @@ Public Class frmRptCxC
             .Columns("Saldo").DefaultCellStyle.Format = "C2"
             .Columns("CantFact").HeaderText = "# Fact."
 
-            'Punto 9
             .RowsDefaultCellStyle.BackColor = Color.Bisque
             .AlternatingRowsDefaultCellStyle.BackColor = Color.Beige
 
         End With
 
-        'Punto 4
         For Each DRow As DataRow In Dt.Rows
             ' Total is never reset, so it matches the grid's sum only while CargarGrilla runs once
             ' per form instance.

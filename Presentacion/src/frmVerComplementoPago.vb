@@ -185,7 +185,7 @@ Public Class frmVerComplementoPago
         '   Data Sources
         ' ----------------------------------------------------------------
         Dim rds As Microsoft.Reporting.WinForms.ReportDataSource
-        ' Se requiere declararlo con este nombre porque asi lo espera la programacion de report.rdlc
+        ' Su origen de datos se llama DataSet2 porque así lo espera rptREP.rdlc
         Dim rds2 As Microsoft.Reporting.WinForms.ReportDataSource
         Dim rds3 As Microsoft.Reporting.WinForms.ReportDataSource
 

@@ -216,7 +216,7 @@ Module mod_General
         Return strConex
     End Function
 
-    ''' <summary>Regresa la lista de Bases de Datos del archivo de configuración Archivo_INI_Config
+    ''' <summary>Regresa la lista de Bases de Datos del archivo de configuración gArchivoIni
     ''' </summary>
     Function Obtener_ListaDeBasesDeDatos() As List(Of String)
         Dim listaBD As New List(Of String)
