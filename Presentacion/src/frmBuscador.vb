@@ -32,8 +32,8 @@ Public Class frmBuscador
         ' "TODAS" must stay equal to the check in dgvBusca, which treats it as all columns.
         Dim lstColumnas As New List(Of String) From {"TODAS"}
         For Each columna As DataGridViewColumn In Grilla.Columns
-            If Not columna.Name.ToString.ToLower = "id" Then
-                lstColumnas.Add(columna.Name.ToString)
+            If Not columna.Name.ToLower = "id" Then
+                lstColumnas.Add(columna.Name)
             End If
         Next
         cmbColumnas.DataSource = lstColumnas

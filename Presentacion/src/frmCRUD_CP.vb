@@ -60,7 +60,6 @@ Public Class frmCRUD_CP
     End Sub
     Private Sub btEditar_Click(sender As Object, e As EventArgs) Handles btEditar.Click
         If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells(0).Value) Then
-            Dim r As Integer = dgvListado.CurrentCell.RowIndex
             Dim Id_CP As Integer = CInt(dgvListado.SelectedCells(0).Value)
 
             frmEditarCP.Id_Entidad = Id_CP

@@ -38,11 +38,6 @@ Public Class frmCRUD_Emisor
         btSelArchivoKEY.Enabled = blEstado
         btSelLogo.Enabled = blEstado
         btSelPathXMLs.Enabled = blEstado
-
-        btSelArchivoCER.Enabled = blEstado
-        btSelArchivoKEY.Enabled = blEstado
-
-        btSelPathXMLs.Enabled = blEstado
         btSelRegimenFiscal.Enabled = blEstado
         btSelPeriodicidad.Enabled = blEstado
 
@@ -186,7 +181,6 @@ Public Class frmCRUD_Emisor
             .RFC = txtRFC.Text
             .Telefonos = txtTelefonos.Text
             .Logo = txtLogo.Text
-            .Nombre_Comercial = txtNombre_Comercial.Text
             .FacAtrAdquierente = txtFacAtrAdquierente.Text
             .Id_Periodicidad = Int(txtId_Periodicidad.Tag)
 

@@ -65,7 +65,6 @@ Public Class frmCRUD_MetodosDePago
     Private Sub btEditar_Click(sender As Object, e As EventArgs) Handles btEditar.Click
         ' The id comes from the first selected cell. If it is not numeric, nothing opens.
         If dgvListado.SelectedCells.Count > 0 AndAlso IsNumeric(dgvListado.SelectedCells(0).Value) Then
-            Dim del As Integer = dgvListado.CurrentCell.RowIndex
             Dim id As Integer = CInt(dgvListado.SelectedCells(0).Value)
             frmEditarMetodoDePago.Id_Entidad = id
             frmEditarMetodoDePago.ShowDialog()

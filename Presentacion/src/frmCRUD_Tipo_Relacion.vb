@@ -3,7 +3,7 @@ Public Class frmCRUD_Tipo_Relacion
     Private Sub formato()
         With dgvListado
             ' The hidden column 0 still holds the id that the double-click handler reads.
-            CType(dgvListado.Columns(0), DataGridViewColumn).Visible = False
+            .Columns(0).Visible = False
             .ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
             .Columns("Codigo").Width = 50

@@ -331,20 +331,15 @@ Public Class frmEditarCliente
     ''' Vialidad:" with those markers gives "64000".
     ''' </summary>
     Private Function GetCadena_entre_CadA_y_CadB(Cadena As String, CadA As String, CadB As String) As String
-        Dim Str1 As String = Cadena
-        Dim Str2 As String = CadA
-        Dim Str3 As String = CadB
-
         If Trim(Cadena) = "" Then
             Return ""
         End If
-        If Str1.Contains(Str2) AndAlso Str1.Contains(Str3) Then
-            Dim startIndex As Integer = Str1.IndexOf(Str2) + Str2.Length
+        If Cadena.Contains(CadA) AndAlso Cadena.Contains(CadB) Then
+            Dim startIndex As Integer = Cadena.IndexOf(CadA) + CadA.Length
             ' The search starts after CadA, so an earlier CadB is skipped.
-            Dim EndIndex As Integer = Str1.IndexOf(Str3, startIndex)
+            Dim EndIndex As Integer = Cadena.IndexOf(CadB, startIndex)
             If EndIndex < 0 Then Return ""
-            Dim Cadena0 As String = Str1.Substring(startIndex, EndIndex - startIndex)
-            Return Cadena0
+            Return Cadena.Substring(startIndex, EndIndex - startIndex)
         Else
             Return ""
         End If

@@ -713,7 +713,6 @@ Partial Public Class frmEditarComplementoPagos
         btTimbrar.Enabled = False
         Dim oEntidad As New Entidades.ComplementoPago_Detalles
 
-        Dim N_ComplementoPagos As New N_ComplementosPagos
         With oEntidad
             .Id = 0
 

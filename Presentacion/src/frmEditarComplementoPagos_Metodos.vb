@@ -7,7 +7,6 @@ Partial Public Class frmEditarComplementoPagos
         Dim TipoCambio As Decimal
         Dim Total As Decimal
         Dim Id_Factura As Integer
-        Dim oNegocio As New Negocio.N_Fact_ResumenImpuestos
         Dim TotalRetIVA As Decimal = 0
         Dim TotalRetISR As Decimal = 0
         Dim TotalTrasladosBase_IVA16 As Decimal = 0
@@ -36,7 +35,7 @@ Partial Public Class frmEditarComplementoPagos
             Cotizacion = CDec(item.Cells(10).Value)
             ' Cell 10 holds the invoice's exchange rate (Cot), so Total is the collected amount in
             ' pesos. For example, 100.00 collected at 20.00 gives 2,000.00.
-            Total = CDec(Importe) * CDec(Cotizacion)
+            Total = Importe * Cotizacion
             Total_MXN = Total_MXN + Total
             ' Capturo el factor y lo invierto, para calcular el monto de la base del impuesto trasladado
 
@@ -51,7 +50,7 @@ Partial Public Class frmEditarComplementoPagos
                 Base = Math.Round(Base, 2)
 
                 TotalTrasladosBase_IVA16 += Base
-                TotalTrasladosImpuesto_IVA16 += CDec(Math.Round(CDec(Base) * 0.16, 2))
+                TotalTrasladosImpuesto_IVA16 += CDec(Math.Round(Base * 0.16, 2))
             End If
 
             If oImpuestos.TrasladaIVA8(Id_Factura) Then
@@ -61,7 +60,7 @@ Partial Public Class frmEditarComplementoPagos
                 Base = Math.Round(Base, 2)
 
                 TotalTrasladosBase_IVA8 += Base
-                TotalTrasladosImpuesto_IVA8 += CDec(Math.Round(CDec(Base) * 0.08, 2))
+                TotalTrasladosImpuesto_IVA8 += CDec(Math.Round(Base * 0.08, 2))
             End If
 
             If oImpuestos.TrasladaIVA0(Id_Factura) Then
@@ -88,39 +87,37 @@ Partial Public Class frmEditarComplementoPagos
                 TotalRetISR += Ret
             End If
 
-            If CDec(oImpuestos.TotalTrasladosBaseIVA_Exento(Id_Factura)) > 0 Then
-                Base = CDec(Importe / Factor)
+            If oImpuestos.TotalTrasladosBaseIVA_Exento(Id_Factura) > 0 Then
+                Base = Importe / Factor
                 Base = Math.Round(Base, 2)
 
-                TotalTraslados_IVA_Exento += (100 / CDec(oImpuestos.TotalTrasladosBaseIVA_Exento(Id_Factura))) * Base
-            Else
-                TotalTraslados_IVA_Exento += CDec(0)
+                TotalTraslados_IVA_Exento += (100 / oImpuestos.TotalTrasladosBaseIVA_Exento(Id_Factura)) * Base
             End If
         Next
 
-        Total = CDec(0)
-        If CDec(Total_MXN) > 0 And CDec(TipoCambio) > 0 Then
+        Total = 0
+        If Total_MXN > 0 And TipoCambio > 0 Then
             ' Converts the summed pesos back into the payment currency, so 2,000.00 at a payment
             ' rate of 20.00 gives 100.00. A zero total or zero rate leaves the total at zero
             ' instead of dividing.
-            Total = CDec(Total_MXN) / CDec(TipoCambio)
+            Total = Total_MXN / TipoCambio
         End If
 
         ' "c" uses the current culture's currency pattern with the separators set in
         ' IniciarCultura, so 1234.5 shows as $1,234.50. This formatted text is checked by
         ' SePuedeGrabar and written into the invoice notes.
-        txtCP_Total.Text = CDec(Total).ToString("c")
-        txtCP_TotalRetIVA.Text = CDec(TotalRetIVA).ToString("c")
-        txtCP_TotalRetISR.Text = CDec(TotalRetISR).ToString("c")
+        txtCP_Total.Text = Total.ToString("c")
+        txtCP_TotalRetIVA.Text = TotalRetIVA.ToString("c")
+        txtCP_TotalRetISR.Text = TotalRetISR.ToString("c")
 
-        txtCP_TotalTrasladoBaseIVA16.Text = CDec(TotalTrasladosBase_IVA16).ToString("c")
-        txtCP_TotalTrasladoBaseIVA8.Text = CDec(TotalTrasladosBase_IVA8).ToString("c")
-        txtCP_TotalTrasladoBaseIVA0.Text = CDec(TotalTrasladosBase_IVA0).ToString("c")
-        txtCP_TotalTrasladoBaseIVAExcento.Text = CDec(TotalTraslados_IVA_Exento).ToString("c")
+        txtCP_TotalTrasladoBaseIVA16.Text = TotalTrasladosBase_IVA16.ToString("c")
+        txtCP_TotalTrasladoBaseIVA8.Text = TotalTrasladosBase_IVA8.ToString("c")
+        txtCP_TotalTrasladoBaseIVA0.Text = TotalTrasladosBase_IVA0.ToString("c")
+        txtCP_TotalTrasladoBaseIVAExcento.Text = TotalTraslados_IVA_Exento.ToString("c")
 
-        txtCP_TotalTrasladosImpuestoIVA16.Text = CDec(TotalTrasladosImpuesto_IVA16).ToString("c")
-        txtCP_TotalTrasladosImpuestoIVA8.Text = CDec(TotalTrasladosImpuesto_IVA8).ToString("c")
-        txtCP_TotalTrasladosImpuestoIVA0.Text = CDec(TotalTrasladosImpuesto_IVA0).ToString("c")
+        txtCP_TotalTrasladosImpuestoIVA16.Text = TotalTrasladosImpuesto_IVA16.ToString("c")
+        txtCP_TotalTrasladosImpuestoIVA8.Text = TotalTrasladosImpuesto_IVA8.ToString("c")
+        txtCP_TotalTrasladosImpuestoIVA0.Text = TotalTrasladosImpuesto_IVA0.ToString("c")
     End Sub
 
     Private Sub btSalir_Click(sender As Object, e As EventArgs) Handles btSalir.Click

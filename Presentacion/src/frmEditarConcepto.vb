@@ -398,7 +398,6 @@ Public Class frmEditarConcepto
                 .Concepto = txtConcepto.Text
                 .ObjetoImp = txtObjImponible.Text
                 .CuentaPredial = txtCuentaPredial.Text
-                .ObjetoImp = txtObjImponible.Text
 
                 ' Validation checked only that the price is not blank. Text that cannot be parsed
                 ' throws here and is handled by the Catch block.

@@ -110,8 +110,6 @@ Partial Public Class frmEditarFactura
 
 #Region "Métodos de traspaso de datos desde las clases a pantalla"
     Private Sub MostrarDatosCabeceraFactura()
-        Dim xSegundo As String
-        xSegundo = Date.Now.Second.ToString
         With oEntidad
 
             txtComprobante.Text = .Comprobante.ToUpper
@@ -290,7 +288,6 @@ Partial Public Class frmEditarFactura
     End Sub
 
     Private Sub TotalizarFactura()
-        Dim xId_Factura_Detalle As Integer
         Dim xSubTotal1 As Decimal
         Dim xDescuento As Decimal
         Dim xSubTotalFinal As Decimal
@@ -304,7 +301,6 @@ Partial Public Class frmEditarFactura
             For Each Row As System.Windows.Forms.DataGridViewRow In GrillaFactura.Rows
                 ' Cells are read by position (11 to 17), so this depends on the column order of
                 ' the table that Listar returns. Hiding columns does not shift these indexes.
-                xId_Factura_Detalle = Row.Cells(0).Value
                 ' Each line is rounded to 2 decimals before adding, using banker's rounding: 2.345
                 ' becomes 2.34 and 2.355 becomes 2.36. The sums can therefore differ from rounding
                 ' the raw total once.
@@ -512,7 +508,6 @@ Partial Public Class frmEditarFactura
         Dim Resultado As Boolean = True
         Dim Lista_Conceptos As List(Of Facturas_Conceptos)
         Try
-            Lista_Conceptos = New List(Of Facturas_Conceptos)
             Lista_Conceptos = ConceptosDeLaGrilla2List(xId_Factura)
 
             n_Factura_Concepto = New N_Factura_Conceptos
@@ -661,7 +656,7 @@ Partial Public Class frmEditarFactura
         With oConceptoSeleccionado
             .Id = 0
             ' This is 0 for an invoice that has not been stored yet.
-            .Id_Factura = Int(oEntidad.Id)
+            .Id_Factura = oEntidad.Id
             .Codigo = oConceptoDeVenta.Codigo
             .NoIdentificacion = oConceptoDeVenta.NoIdentificacion
             .ClaveProdServ = oConceptoDeVenta.ClaveProdServ
@@ -1207,7 +1202,7 @@ Partial Public Class frmEditarFactura
             oEntidad = oNegocio.Cargar(Me.Id_Entidad)
 
             Dim NegResumenImpuestos As New Negocio.N_Fact_ResumenImpuestos
-            Dim ok As Boolean = NegResumenImpuestos.Hacer_ResumenImpuestos(oEntidad.Id)
+            NegResumenImpuestos.Hacer_ResumenImpuestos(oEntidad.Id)
             MostrarDatosCabeceraFactura()
 
             ' The cursor is reset on both outcomes before any message box is shown.

@@ -480,7 +480,7 @@ Partial Public Class frmEditarNotaDeCredito
         Dim xNotaDeCreditoConcepto As New NotasDeCredito_Conceptos()
         With xNotaDeCreditoConcepto
             .Id = 0                                                                      'Se está agregando un item nuevo a la nota de crédito
-            .Id_NotaDeCredito = Int(Id_NotaCredito)                                      'ID de la nota de crédito que estoy editando, si es 0 es una nota de crédito nueva
+            .Id_NotaDeCredito = Id_NotaCredito                                           'ID de la nota de crédito que estoy editando, si es 0 es una nota de crédito nueva
             .Codigo = oConceptoDeVenta.Codigo
             .NoIdentificacion = oConceptoDeVenta.NoIdentificacion
             .ClaveProdServ = "84111506 "                                                 'Se usa siempre este Código para los conceptos de NC, descuentos y bonificaciones. (No esta en concepto de venta)
@@ -591,7 +591,6 @@ Partial Public Class frmEditarNotaDeCredito
     End Sub
 
     Private Sub TotalizarNotaCredito()
-        Dim xId As Integer
         Dim xSubTotal1 As Decimal
         Dim xDescuento As Decimal
         Dim xSubTotalFinal As Decimal
@@ -606,7 +605,6 @@ Partial Public Class frmEditarNotaDeCredito
                 ' This method and ConceptosDeLaGrilla2List both read cells by position, so any
                 ' column reordering must be made in all three places. The DataTable from Listar
                 ' must also keep that order.
-                xId = oRow.Cells(0).Value
                 ' Each row is rounded to two decimals with banker's rounding before it is added,
                 ' so 2.345 counts as 2.34 and 2.355 counts as 2.36. The card totals can therefore
                 ' differ by cents from rounding the raw sums.

@@ -25,7 +25,7 @@ Public Class frmExportarConceptos
     Private Sub ProcesarArticulos()
         Dim strDBOrigen As String = txtPath.Text
         Dim tbl As DataTable
-        Dim intCuantos As Integer = 0, Registros As Integer
+        Dim intCuantos As Integer = 0
         Dim objConversor As New Negocio.N_Conexion_CuentasClaras()
         Dim dImporteConIVA As Decimal, dPrecio_SIN_IVA As Decimal
 
@@ -33,7 +33,6 @@ Public Class frmExportarConceptos
             tbl = objConversor.Get_DT_Articulos(strDBOrigen)
             ' A missing table ends the process without any message.
             If tbl Is Nothing Then Exit Sub
-            Registros = CInt(tbl.Rows.Count)
         Catch ex As Exception
             MsgBox(ex.Message)
             Exit Sub

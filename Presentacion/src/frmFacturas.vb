@@ -4,9 +4,6 @@ Public Class frmFacturas
     'NOTA: También sirve para notas de venta, cuando todavia no están timbradas
     '*********************************************************************************
 
-    Dim oEntidad As Entidades.Factura
-    Dim oNegocio As Negocio.N_Facturas
-
     Dim CantPaginas As Integer
     Dim PaginaActual As Integer = 1
     Dim RegistrosPorPaginas As Integer = 100

@@ -74,15 +74,14 @@ Public Class frmFacturas_Relaciones
 
         If ListaNC_Relacionadas.Count > 0 Then
             For Each nc As Entidades.NotaDeCredito In ListaNC_Relacionadas
-                ' Folio is truncated to an integer and zero-padded to eight digits, e.g. 123 shows
-                ' as "00000123".
-                DataGridView1.Rows.Add(nc.Id, "NC", nc.Serie, String.Format("{0:00000000}", Int(nc.Folio)), nc.FechaTimbrado, nc.Total, nc.Status)
+                ' Folio is zero-padded to eight digits, e.g. 123 shows as "00000123".
+                DataGridView1.Rows.Add(nc.Id, "NC", nc.Serie, String.Format("{0:00000000}", nc.Folio), nc.FechaTimbrado, nc.Total, nc.Status)
             Next
         End If
 
         If ListaREP_Relacionados.Count > 0 Then
             For Each rep As Entidades.Complemento_Pago In ListaREP_Relacionados
-                DataGridView1.Rows.Add(rep.Id, "REP", rep.Serie, String.Format("{0:00000000}", Int(rep.Folio)), rep.FechaTimbrado, rep.Monto, rep.Status)
+                DataGridView1.Rows.Add(rep.Id, "REP", rep.Serie, String.Format("{0:00000000}", rep.Folio), rep.FechaTimbrado, rep.Monto, rep.Status)
             Next
         End If
     End Sub

@@ -59,7 +59,6 @@ Public Class frmNuevaBD
         ' The name is rewritten before the existence check, so the check and CrearBD_Click both
         ' use the underscored name; "Mi Emisor" in C:\Datos becomes C:\Datos\Mi_Emisor.mdb.
         txtBaseDeDatos.Text = Replace(txtBaseDeDatos.Text, " ", "_")
-        txtBaseDeDatos.Text = Replace(txtBaseDeDatos.Text, " ", "_")
 
         Dim NuevaBaseDeDatos As String = txtCarpeta.Text & "\" & txtBaseDeDatos.Text & ".mdb"
 

@@ -204,7 +204,7 @@ Public Class frmREP_Rapido
                 Dim p As Decimal = 100
 
                 Dim Factor As Decimal = nImpuestos.Obtener_Factor_Inverso(Factura.Id)
-                Base = CDec(Importe_MXN / Factor)
+                Base = Importe_MXN / Factor
                 Base = Math.Round(Base, 2)
                 ' Scales the rounded base by 100 divided by the invoice's exempt base total.
                 .TotalTrasladosBaseIVAExento = (p / nImpuestos.TotalTrasladosBaseIVA_Exento(Factura.Id)) * Base

@@ -76,7 +76,6 @@ Public Class frmRelacionarREPconREP_Cancelado
     Private Sub MostrarDatos()
         Dim oN_ComplementosPagos As New N_ComplementosPagos
         Dim oN_Cliente As New N_Clientes
-        Dim oN_FormasDePago As New N_FormasDePago
 
         Dim oComplemento_Pago As Complemento_Pago = oN_ComplementosPagos.Cargar(Me.Id_Rep_Padre)
         Dim oCliente As Clientes = oN_Cliente.Cargar(oComplemento_Pago.Id_Cliente)

@@ -45,7 +45,6 @@ Public Class frmVerComplementoPago
         Dim N_Complemento As New N_ComplementosPagos
         Dim N_Emisor As New N_Emisor
         Dim N_FPago As New N_FormasDePago
-        Dim n_MPago As New N_Metodos_de_Pago
         Dim n_RFiscal As New N_RegimenFiscal
         Dim N_Cliente As New N_Clientes
 
@@ -84,11 +83,11 @@ Public Class frmVerComplementoPago
         Dim o_complemento As New clsRPT_ComplementoPago
         With o_complemento
             If Reg.Serie <> "" Then
-                ' The folio is truncated and zero-padded to 8 digits, e.g. series "A" and folio
-                ' 123 give "Serie y Folio: A 00000123".
-                .Folio = "Serie y Folio: " & Reg.Serie & " " & String.Format("{0:00000000}", Int(Reg.Folio))
+                ' The folio is zero-padded to 8 digits, e.g. series "A" and folio 123 give
+                ' "Serie y Folio: A 00000123".
+                .Folio = "Serie y Folio: " & Reg.Serie & " " & String.Format("{0:00000000}", Reg.Folio)
             Else
-                .Folio = "Folio: " & String.Format("{0:00000000}", Int(Reg.Folio))
+                .Folio = "Folio: " & String.Format("{0:00000000}", Reg.Folio)
             End If
             .EmisorNombre = RegEmisor.Nombre.ToUpper
             .EmisorDomicilio = "DOMICILIO: " & RegEmisor.DomicilioFiscal.ToUpper & " - CP LUGAR DE EMISIÓN: " & RegEmisor.CP
@@ -146,7 +145,7 @@ Public Class frmVerComplementoPago
         R_Comp = N_Comp.Cargar(Me.Id_CP)
         ' The name is "REP" plus the series plus an 8-digit folio, e.g. series "A" and folio 45
         ' give "REPA00000045". "_CANCELADO" is appended only when Status is exactly "CANCELADO".
-        ReportName = "REP" & R_Comp.Serie & String.Format("{0:00000000}", Int(R_Comp.Folio))
+        ReportName = "REP" & R_Comp.Serie & String.Format("{0:00000000}", R_Comp.Folio)
         If R_Comp.Status = "CANCELADO" Then
             ReportName = ReportName & "_CANCELADO"
         End If

@@ -188,7 +188,7 @@ Public Class frmVerFactura
         ' before binding.
         If gConfig.Habilitar_Resumen_Impuestos_Conceptos Then
             For Each rw As DataRow In dtConceptos.Rows
-                Dim Id_DetalleFactura As Integer = CInt(CStr(rw("Id")))
+                Dim Id_DetalleFactura As Integer = CInt(rw("Id"))
                 rw("Concepto") = rw("Concepto") & vbNewLine & Get_Resumen_ImpuestosDelConcepto(Id_DetalleFactura)
             Next
         End If

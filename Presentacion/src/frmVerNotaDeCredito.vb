@@ -76,9 +76,9 @@ Public Class frmVerNotaDeCredito
         With Detalles
             If ENC.Serie <> "" Then
                 ' Folio is padded to 8 digits, e.g. serie "A", folio 42 gives "A - 00000042".
-                .Folio = ENC.Serie + " - " + String.Format("{0:00000000}", Int(ENC.Folio))
+                .Folio = ENC.Serie + " - " + String.Format("{0:00000000}", ENC.Folio)
             Else
-                .Folio = String.Format("{0:00000000}", Int(ENC.Folio))
+                .Folio = String.Format("{0:00000000}", ENC.Folio)
             End If
             .Emisor_Nombre = EEmisor.Nombre
             .Emisor_Domicilio = EEmisor.DomicilioFiscal + " CP: " + EEmisor.CP + " País: " + EEmisor.Pais
@@ -123,7 +123,7 @@ Public Class frmVerNotaDeCredito
 
         ' Serie and folio are joined with no separator, e.g. "NOTA_DE_CREDITO_A00000042", with
         ' "_CANCELADO" added for cancelled notes.
-        Dim strNombre As String = "NOTA_DE_CREDITO_" + ENC.Serie + String.Format("{0:00000000}", Int(ENC.Folio))
+        Dim strNombre As String = "NOTA_DE_CREDITO_" + ENC.Serie + String.Format("{0:00000000}", ENC.Folio)
         If ENC.Status = "CANCELADO" Then
             strNombre += "_CANCELADO"
         End If

@@ -70,7 +70,7 @@ Public Class frmVerNotaDeVenta
 
         Detalles = New clsRPT_NotaDeVenta
         With Detalles
-            If Trim(oFactura.Serie <> "") Then
+            If oFactura.Serie <> "" Then
                 ' The folio is padded to 8 digits, so series "A" and folio 42 give "A - 00000042".
                 .Folio = oFactura.Serie + " - " + String.Format("{0:00000000}", Int(oFactura.Folio))
             Else
@@ -112,9 +112,7 @@ Public Class frmVerNotaDeVenta
 
         ' Series and folio are joined with no separator here, so the same note gives
         ' "NOTA_DE_VENTA_A00000042".
-        Dim sTitulo As String = "NOTA_DE_VENTA_" + oFactura.Serie + String.Format("{0:00000000}", Int(oFactura.Folio))
-
-        Return sTitulo
+        Return "NOTA_DE_VENTA_" + oFactura.Serie + String.Format("{0:00000000}", Int(oFactura.Folio))
     End Function
 
     Private Sub Cargar()
@@ -141,7 +139,7 @@ Public Class frmVerNotaDeVenta
         If gConfig.Habilitar_Resumen_Impuestos_Conceptos Then
             For Each row As DataRow In DT_Conceptos.Rows
                 ' The Id column must hold a value that converts to an integer.
-                Dim Id_Concepto As Integer = CInt(CStr(row("Id")))
+                Dim Id_Concepto As Integer = CInt(row("Id"))
                 row("Concepto") = row("Concepto") & vbCrLf & Get_Resumen_ImpuestosDelConcepto(Id_Concepto)
             Next
         End If

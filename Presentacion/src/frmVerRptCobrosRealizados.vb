@@ -16,16 +16,11 @@ Public Class frmVerRptCobrosRealizados
     End Sub
 
     Private Function dt_Grilla() As DataTable
-        Dim dt As DataTable = Reporte.Get_Reporte_CobrosRealizados(FechaDesde, FechaHasta)
-
-        Return dt
+        Return Reporte.Get_Reporte_CobrosRealizados(FechaDesde, FechaHasta)
     End Function
 
     Private Function GetNombreArchivo()
-        Dim Reporte As String
-        Reporte = "Reporte de Cobros Realizados"
-
-        Return Reporte
+        Return "Reporte de Cobros Realizados"
     End Function
 
     Public Sub CargarDatos()

@@ -11,16 +11,13 @@ Public Class frmVerRptCuentaSaldoCliente
     Dim Reporte As New Negocio.N_Reportes
 
     Private Function dt_Grilla() As DataTable
-        Dim dt As DataTable = Reporte.Get_CuentaDeCliente(Id_Cliente)
-
-        Return dt
+        Return Reporte.Get_CuentaDeCliente(Id_Cliente)
     End Function
 
     Private Function GetNombreArchivo() As String
 
         ' Every export of this report gets the same default name.
-        Dim NombreReporte = "Saldo de Cliente"
-        Return NombreReporte
+        Return "Saldo de Cliente"
 
     End Function
 

@@ -9,9 +9,7 @@ Public Class frmVerRptCxC
     Dim Reporte As New Negocio.N_Reportes
 
     Private Function dt_Grilla() As DataTable
-        Dim dt As DataTable = Reporte.Get_ClientesConSaldos()
-
-        Return dt
+        Return Reporte.Get_ClientesConSaldos()
     End Function
 
     ''' <summary>
@@ -19,8 +17,7 @@ Public Class frmVerRptCxC
     ''' read.
     ''' </summary>
     Private Function GetNombreArchivo()
-        Dim NombreReporte = "Clientes con Cuenta por Cobrar"
-        Return NombreReporte
+        Return "Clientes con Cuenta por Cobrar"
 
     End Function
 

@@ -27,16 +27,12 @@ Public Class frmVerRptImpuestos
         ' Parts are not zero-padded: 9:05:07 gives "_Hora_9_5_7". The name becomes the DisplayName
         ' offered on export.
         Dim FechaYHora As String = dia & "-" & mes & "-" & anio & "_Hora_" & hora & "_" & min & "_" & seg
-        Dim NomArchivo As String
-        NomArchivo = "Reporte de Impuestos_" & FechaYHora
-        Return NomArchivo
+        Return "Reporte de Impuestos_" & FechaYHora
 
     End Function
     Private Function dt_Grilla() As DataTable
         Dim Reporte As New N_Reportes
-        Dim dt As DataTable
-        dt = Reporte.Get_Reporte_Impuestos(fDesde, fHasta)
-        Return dt
+        Return Reporte.Get_Reporte_Impuestos(fDesde, fHasta)
     End Function
 
     Private Sub Cargar()

@@ -40,9 +40,7 @@ Public Class frmVerRptVentas
     ''' Fixed name with no timestamp, so every export of this report suggests the same file name.
     ''' </summary>
     Private Function GetNombreArchivo()
-        Dim NomArchivo As String
-        NomArchivo = "Resumen de Ventas"
-        Return NomArchivo
+        Return "Resumen de Ventas"
     End Function
 
     Sub CargarDatos()

@@ -378,16 +378,16 @@ Module mod_General
 
         ' A leading minus is removed and becomes the prefix "menos ".
         If Mid$(numero, 1, 1) = "-" Then
-            numero = Mid$(numero, 2, numero.ToString.Length - 1).ToString
+            numero = Mid$(numero, 2, numero.Length - 1)
             NumeroTem = "menos "
         End If
 
         ' Leading zeros are stripped, so "007" is read as "7". If nothing remains, the prefix is
         ' cleared.
-        For i = 1 To numero.ToString.Length
+        For i = 1 To numero.Length
             If Mid$(numero, 1, 1) = "0" Then
-                numero = Trim$(Mid$(numero, 2, numero.ToString.Length).ToString)
-                If Trim$(numero.ToString.Length) = 0 Then
+                numero = Trim$(Mid$(numero, 2, numero.Length))
+                If numero.Length = 0 Then
                     NumeroTem = ""
                 End If
             Else
