@@ -192,7 +192,7 @@ Public Class D_Facturas
             Return IdInsertado
 
         Catch ex As Exception
-            If ConexionBase.State = ConnectionState.Open Then ConexionBase.Close()
+            ConexionBase.Close()
             Throw ex
         End Try
 
@@ -262,7 +262,7 @@ Public Class D_Facturas
             Return objFactura
 
         Catch ex As Exception
-            If ConexionBase.State = ConnectionState.Open Then ConexionBase.Close()
+            ConexionBase.Close()
             Throw ex
         End Try
     End Function
