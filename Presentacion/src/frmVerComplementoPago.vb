@@ -238,7 +238,6 @@ Public Class frmVerComplementoPago
                     ' FileMode.Create overwrites any existing file at PathArchivoPDF.
                     Using archivonuevo As New System.IO.FileStream(PathArchivoPDF, IO.FileMode.Create)
                         archivonuevo.Write(pdf, 0, pdf.Length) 'se escribe lo que tiene pdf en el archivo nuevo
-                        archivonuevo.Close()
                     End Using
 
                     System.Windows.Forms.Cursor.Current = Cursors.Default

@@ -229,7 +229,6 @@ Public Class frmVerFactura
                     Using fs As New FileStream(PathArchivoPDF, FileMode.Create)
 
                         fs.Write(bytes, 0, bytes.Length)
-                        fs.Close()
                     End Using
 
                     If MostrarNotificaciones Then MsgBox("Archivo " + PathArchivoPDF + " creado con éxito.", MsgBoxStyle.Information, "Exportar a PDF")

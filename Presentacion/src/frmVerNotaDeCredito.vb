@@ -177,7 +177,6 @@ Public Class frmVerNotaDeCredito
                     ' FileMode.Create overwrites any existing file at this path.
                     Using Stream As New FileStream(Me.PathArchivoPDF, FileMode.Create)
                         Stream.Write(Bytes, 0, Bytes.Length)
-                        Stream.Close()
                     End Using
 
                     Cursor.Current = Cursors.Default

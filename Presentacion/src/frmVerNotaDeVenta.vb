@@ -178,7 +178,6 @@ Public Class frmVerNotaDeVenta
                     ' FileMode.Create replaces any existing file at this path.
                     Using Fs As New FileStream(Me.PathArchivoPDF, FileMode.Create)
                         Fs.Write(bytes, 0, bytes.Length)
-                        Fs.Close()
                     End Using
 
                     If MostrarNotificaciones = True Then
