@@ -8,8 +8,8 @@ Public Class D_GestionSaldoCFDI
 
 
     Public Function ActualizarSaldoFactura(ByVal xId_Factura As Integer) As Boolean
-        ' Both totals are read before the Try. Each helper returns 0 on any error, so a failed
-        ' query counts as nothing applied.
+        ' Both totals are read before the Try. A failed query throws, so the invoice is left as
+        ' it is.
         Dim Pagado As Decimal = Me.Get_TotalEnReps(xId_Factura)
         Dim TotalNCs As Decimal = Me.Get_TotalEnNC(xId_Factura)
         Try
@@ -56,8 +56,7 @@ Public Class D_GestionSaldoCFDI
             Return TotalNC
         Catch ex As Exception
             Me.ConexionBase.Close()
-            MsgBox(ex.Message)
-            Return 0
+            Throw
         End Try
     End Function
 
@@ -87,7 +86,7 @@ Public Class D_GestionSaldoCFDI
             Return Pagos
         Catch ex As Exception
             Me.ConexionBase.Close()
-            Return 0
+            Throw
         End Try
     End Function
 End Class
