@@ -29,7 +29,7 @@ Public Class FacturasTests
     End Sub
 
     ''' <summary>Cantidad at Precio less Descuento, 16% IVA and, when Retiene, 10.6667% IVA and 10% ISR withheld, as the form works a line out.</summary>
-    Private Shared Function Linea(Cantidad As Decimal, Precio As Decimal, Descuento As Decimal, Retiene As Boolean) As Facturas_Conceptos
+    Friend Shared Function Linea(Cantidad As Decimal, Precio As Decimal, Descuento As Decimal, Retiene As Boolean) As Facturas_Conceptos
         Dim Base As Decimal = Cantidad * Precio - Descuento
         Dim L As New Facturas_Conceptos With {.Codigo = "SERV01", .NoIdentificacion = "SERV01", .ClaveProdServ = "84111506", .ClaveUnidad = "E48",
             .UnidadMedida = "Servicio", .Concepto = "Servicio de ejemplo", .ObjImponible = "02", .PrecioUnitario = Precio, .Cantidad = Cantidad,
@@ -44,7 +44,7 @@ Public Class FacturasTests
     End Function
 
     ''' <summary>A sales note saved as frmEditarFactura.Grabar saves a new one: header, lines, then the note's folio.</summary>
-    Private Shared Function NotaDeVenta(Cliente As Integer, Metodo As String, Moneda As String, Cotizacion As Decimal, ParamArray Lineas As Facturas_Conceptos()) As Integer
+    Friend Shared Function NotaDeVenta(Cliente As Integer, Metodo As String, Moneda As String, Cotizacion As Decimal, ParamArray Lineas As Facturas_Conceptos()) As Integer
         Dim Fol As New N_Folios
         Dim F As New Factura With {.Id_Cliente = Cliente, .Fecha = Date.Today, .Comprobante = "NOTA DE VENTA", .Status = "ACTIVO",
             .Serie = Fol.Get_Serie_NotasDeVentas, .Folio = Fol.SiguienteNotaDeVenta, .MetodoPago = Metodo, .FormaPago = If(Metodo = "PUE", "03", "99"),
@@ -64,7 +64,7 @@ Public Class FacturasTests
     End Function
 
     ''' <summary>As frmEditarFactura.btTimbrar: stamp, take the folio, sum the taxes up.</summary>
-    Private Shared Function Timbrar(Id As Integer) As Factura
+    Friend Shared Function Timbrar(Id As Integer) As Factura
         Assert.True(New DLL_Integradora().TimbrarFactura(Id))
         Call New N_Folios().ActualizarFolioFactura()
         Call New N_Fact_ResumenImpuestos().Hacer_ResumenImpuestos(Id)
@@ -106,6 +106,29 @@ Public Class FacturasTests
             Function(i) iTextSharp.text.pdf.parser.PdfTextExtractor.GetTextFromPage(R, i, New iTextSharp.text.pdf.parser.SimpleTextExtractionStrategy())))
         R.Close()
         Assert.Contains(F.Cadena_Imagen_QR_Code, Text.RegularExpressions.Regex.Replace(Texto, "\s", ""))
+    End Sub
+
+    ''' <summary>A line without IVA transferred that withholds IVA and ISR writes each rate as it is.</summary>
+    <Fact>
+    Public Sub Factura_SinIVATrasladadoConAmbasRetenciones_LlevaSusTasas()
+        Dim L As Facturas_Conceptos = Linea(1, 1000D, 0D, True)
+        L.Traslada_IVA = False : L.Tasa_IVA_Trasladado = 0D : L.Base_IVA_Trasladado = 0D : L.IVA_Trasladado = 0D
+        L.Tasa_ISR_Retenido = 0.0125D : L.ISR_Retenido = 12.5D : L.TotalFinal = 1000D - L.IVA_Retenido - L.ISR_Retenido
+        Dim R = Xml(Timbrar(NotaDeVenta(1, "PUE", "MXN", 1D, L))).<cfdi:Conceptos>...<cfdi:Retencion>
+        Assert.Equal({"0.106667", "0.012500"}, R.Select(Function(x) x.@TasaOCuota).ToArray())
+    End Sub
+
+    ''' <summary>frmEditarFactura's PDF button exports an unstamped sales note with the sales note's report.</summary>
+    <Fact>
+    Public Sub NotaDeVenta_SeExportaAPDFConSuReporte()
+        Dim Id As Integer = NotaDeVenta(1, "PUE", "MXN", 1D, Linea(1, 100D, 0D, False))
+        Using Dialogos As New Usuario, F As New frmEditarFactura With {.Id_Entidad = Id}
+            F.Show()
+            Dialogos.Pulsa(F.btPDF)
+        End Using
+        Dim R As New iTextSharp.text.pdf.PdfReader(Path.Combine(Carpeta, "NOTA_DE_VENTA_NV1.PDF"))
+        Assert.StartsWith("NOTA_DE_VENTA_NV00000001", iTextSharp.text.pdf.parser.PdfTextExtractor.GetTextFromPage(R, 1, New iTextSharp.text.pdf.parser.SimpleTextExtractionStrategy()))
+        R.Close()
     End Sub
 
     <Fact>

@@ -175,6 +175,14 @@ Public Class NotasYPagosTests
     Public Sub REPRapido_TimbraUnaParcialidadTrasOtra()
         Dim A As Integer = Factura(10, "PPD")
         NotaDeCredito(A, 1).Dispose()
+        Dim SinMoneda As New frmREP_Rapido With {.Id_Factura = A}
+        SinMoneda.Show()
+        SinMoneda.txtImporteCobrado.Text = "500"
+        Usuario.Elige(Forma("03")) : Usuario.Pulsa(SinMoneda.btSelFormaDePago)
+        Usuario.Elige(0) : Usuario.Pulsa(SinMoneda.btSelMoneda)   ' left without a choice
+        Usuario.Pulsa(SinMoneda.btTimbrar)
+        Assert.Contains("Debe seleccionar una moneda.", Usuario.Mensajes)
+        SinMoneda.Dispose()
         For Each Importe As Decimal In {500D, 44D}
             Dim R As New frmREP_Rapido With {.Id_Factura = A}
             R.Show()
@@ -189,6 +197,20 @@ Public Class NotasYPagosTests
         Assert.Equal({1D, 1160D, 1044D, 500D, 544D}, {D1.NumParcialidad, D1.Total, D1.SaldoAnterior, D1.ImporteCobrado, D1.SaldoInsoluto})
         Assert.Equal({2D, 544D, 44D, 500D}, {D2.NumParcialidad, D2.SaldoAnterior, D2.ImporteCobrado, D2.SaldoInsoluto})
         Assert.Equal(500D, Saldo(A))
+    End Sub
+
+    ''' <summary>In a REP of two invoices that withhold IVA and ISR, each one's retentions come from what is paid on it.</summary>
+    <Fact>
+    Public Sub REP_LasRetencionesDeCadaFacturaSalenDeSuPago()
+        Dim A As Integer = FacturasTests.Timbrar(FacturasTests.NotaDeVenta(1, "PPD", "MXN", 1D, FacturasTests.Linea(10, 100D, 0D, True))).Id
+        Dim B As Integer = FacturasTests.Timbrar(FacturasTests.NotaDeVenta(1, "PPD", "MXN", 1D, FacturasTests.Linea(5, 100D, 0D, True))).Id
+        Dim F As frmEditarComplementoPagos = REP(A, 500D, B, 200D)
+        Usuario.Pulsa(F.btTimbrar)
+        Dim Texto As String = Xml(F)
+        ' 524.475708 x 0.106667 = 55.944..., cut to cents as the IVA withheld is.
+        Assert.Contains("BaseDR=""524.475708"" ImpuestoDR=""002"" TipoFactorDR=""Tasa"" TasaOCuotaDR=""0.106667"" ImporteDR=""55.94""", Texto)
+        Assert.Contains("BaseDR=""209.790283"" ImpuestoDR=""001"" TipoFactorDR=""Tasa"" TasaOCuotaDR=""0.100000"" ImporteDR=""20.98""", Texto)
+        F.Dispose()
     End Sub
 
     <Fact>

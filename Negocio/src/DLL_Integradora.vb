@@ -215,8 +215,8 @@ Public Class DLL_Integradora
 
     End Function
     ''' <summary>
-    ''' Builds the balance-query INI; only the emitter RFC varies. No return type is declared, so
-    ''' the result is an Object that the caller uses as a String.
+    ''' Builds the balance-query INI; only the emitter RFC and, by Modo, the service vary. No
+    ''' return type is declared, so the result is an Object that the caller uses as a String.
     ''' </summary>
     Private Function Armar_String_ArchivoIni_SaldoTimbres()
         Dim strCadena As String = ""
@@ -228,7 +228,11 @@ Public Class DLL_Integradora
         strCadena += "PAC=ECODEX" & vbNewLine
         strCadena += "Bitacora=" & vbNewLine
         strCadena += "[ECODEX]" & vbNewLine
-        strCadena += "Servicio=Prueba" & vbNewLine
+        If ConfigSistema.Modo = "DEMO" Then
+            strCadena += "Servicio=Prueba" & vbNewLine
+        Else
+            strCadena += "Servicio=Produccion" & vbNewLine
+        End If
         strCadena += "RFC=" & Dt_Em.RFC & vbNewLine
         Return strCadena
     End Function
@@ -1592,7 +1596,7 @@ Public Class DLL_Integradora
                 stCadena += "RetencionImpuesto2=001" & vbNewLine
 
                 stCadena += "RetencionTipoFactor2=Tasa" & vbNewLine
-                stCadena += "RetencionTasaOCuota2=" & Math.Round(cr.Tasa_ISR_Retenido, 2) & vbNewLine
+                stCadena += "RetencionTasaOCuota2=" & cr.Tasa_ISR_Retenido.ToString & vbNewLine
                 stCadena += "RetencionImporte2= " & cr.ISR_Retenido.ToString & vbNewLine
                 stCadena += vbNewLine
                 TotalIsrRetenido_Base += cr.Base_ISR_Retenido
@@ -2456,7 +2460,7 @@ Public Class DLL_Integradora
             If ImporteISRRet > 0 And ImporteIVARET = 0 Then
                 For Each RISR As DataRow In dtISR.Rows
                     contador_IRet += 1
-                    BaseDR = MontoTotal / Factor_ITCE
+                    BaseDR = ImporteAPagar / Factor_ITCE
                     BaseDR = Math.Round(BaseDR, 6)
                     ImporteImpuestoAPagar = (BaseDR * CDec(RISR("Tasa")))
 
@@ -2479,7 +2483,7 @@ Public Class DLL_Integradora
 
                 For Each Ri As DataRow In dtIRET.Rows 'Aqui se inician los atributos de declaracion de importes a la factura.
                     contador_IRet += 1
-                    BaseDR = MontoTotal / Factor_ITCE
+                    BaseDR = ImporteAPagar / Factor_ITCE
                     BaseDR = Math.Round(BaseDR, 6)
 
 
@@ -2491,8 +2495,6 @@ Public Class DLL_Integradora
                     centesima = 0.01
                     If ImporteRedondeado > ImporteImpuestoAPagar Then
                         ImporteRedondeado = ImporteRedondeado - centesima
-                    ElseIf ImporteRedondeado < ImporteImpuestoAPagar Then
-                        ImporteRedondeado = ImporteRedondeado + centesima
                     End If
                     ' F2 always prints two decimals, using the current culture's decimal
                     ' separator: 5.1 becomes 5.10.
@@ -2509,7 +2511,7 @@ Public Class DLL_Integradora
                 Next
                 For Each RISR As DataRow In dtISR.Rows
                     contador_IRet += 1
-                    BaseDR = MontoTotal / Factor_ITCE
+                    BaseDR = ImporteAPagar / Factor_ITCE
                     BaseDR = Math.Round(BaseDR, 6)
                     ImporteImpuestoAPagar = (BaseDR * CDec(RISR("Tasa")))
 
