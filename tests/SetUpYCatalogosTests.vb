@@ -31,6 +31,12 @@ Public Class SetUpYCatalogosTests
         Assert.Matches("Disponibles: \d+", Motor.ConsultarSaldoTimbres())
         ' Serial 0x3330303031... (ASCII digits, as SAT issues them) gives the certificate number.
         Assert.Equal("30001000000500003416", mod_General.Get_Certificado_SerialNumer(Cer))
+        Using Dialogos As New Usuario, F As New frmCRUD_Emisor   ' its Vencimiento button, on the key chosen by mistake
+            F.Show()
+            F.txtArchivo_CER.Text = Key
+            Dialogos.Pulsa(F.btvencimientoCER)
+            Assert.Equal({"Erro al leer el archivo " & Key}, Dialogos.Mensajes)
+        End Using
     End Sub
 
     ''' <summary>frmActivacion stores the text as typed, then N_ReiniciarBD clears the demo data.</summary>
@@ -167,6 +173,23 @@ Public Class SetUpYCatalogosTests
         Assert.True(M.Actualizar(USD))
         Assert.Equal(USD.Id, M.Get_Id_Moneda_Default())
         Assert.False(M.CargarxCodigo("MXN").PorDefecto)
+    End Sub
+
+    ''' <summary>The currency's edit window refuses decimals that are no number and saves the rate back with all its decimals.</summary>
+    <Fact>
+    Public Sub Moneda_LaVentanaDeEdicionConservaLaCotizacion()
+        Dim M As New N_Monedas, USD = M.CargarxCodigo("USD")
+        USD.Cotizacion = 17.1234D
+        Assert.True(M.Actualizar(USD))
+        Using Dialogos As New Usuario, F As New frmEditarMoneda With {.Id_Entidad = USD.Id}
+            F.Show()
+            F.txtDecimales.Text = "dos"
+            Dialogos.Pulsa(F.btAceptar)
+            Assert.Equal({"La cotización y los decimales deben ser números."}, Dialogos.Mensajes)
+            F.txtDecimales.Text = "2"
+            Dialogos.Pulsa(F.btAceptar)
+        End Using
+        Assert.Equal(17.1234D, M.CargarxCodigo("USD").Cotizacion)
     End Sub
 
     ''' <summary>The month catalogue's edit window saves through its Aceptar button.</summary>

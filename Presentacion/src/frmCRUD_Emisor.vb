@@ -311,10 +311,15 @@ Public Class frmCRUD_Emisor
 
             If OFD.FileName <> "" Then
                 xRuta = OFD.FileName
-                txtLogo.Text = xRuta
-                ' The path is written before the image loads. A file that is not a valid image
-                ' makes FromFile throw.
-                PicLogo.Image = Image.FromFile(xRuta)
+                ' The path is written only once the image loads; the old image is released.
+                Try
+                    Dim Logo As Image = Image.FromFile(xRuta)
+                    If PicLogo.Image IsNot Nothing Then PicLogo.Image.Dispose()
+                    PicLogo.Image = Logo
+                    txtLogo.Text = xRuta
+                Catch ex As Exception
+                    MsgBox("No se pudo leer la imagen " & xRuta, MsgBoxStyle.Critical, "Error al leer logotipo.")
+                End Try
             End If
         End Using
     End Sub
@@ -323,15 +328,19 @@ Public Class frmCRUD_Emisor
         Dim archivoCER As String = txtArchivo_CER.Text
 
         If System.IO.File.Exists(archivoCER) = True Then
-            ' The file is read as an X.509 certificate. If the file exists but is not a
-            ' certificate, this throws.
-            Dim certificadoEmisor As System.Security.Cryptography.X509Certificates.X509Certificate = System.Security.Cryptography.X509Certificates.X509Certificate.CreateFromCertFile(archivoCER)
+            Try
+                ' The file is read as an X.509 certificate. A file that is not a certificate
+                ' throws, and the read error is shown.
+                Dim certificadoEmisor As System.Security.Cryptography.X509Certificates.X509Certificate = System.Security.Cryptography.X509Certificates.X509Certificate.CreateFromCertFile(archivoCER)
 
-            ' The date is returned as text in local time and in the current culture's format.
-            Dim fechaVencimiento As String = certificadoEmisor.GetExpirationDateString()
+                ' The date is returned as text in local time and in the current culture's format.
+                Dim fechaVencimiento As String = certificadoEmisor.GetExpirationDateString()
 
 
-            MsgBox("La fecha de vecimiento del CSD es " & fechaVencimiento, MsgBoxStyle.OkCancel + vbInformation, "Fecha de Vencimiento de tu CSD.")
+                MsgBox("La fecha de vecimiento del CSD es " & fechaVencimiento, MsgBoxStyle.OkCancel + vbInformation, "Fecha de Vencimiento de tu CSD.")
+            Catch ex As Exception
+                MsgBox("Erro al leer el archivo " & archivoCER, MsgBoxStyle.Critical, "Error al leer CSD.")
+            End Try
         Else
             MsgBox("Erro al leer el archivo " & archivoCER, MsgBoxStyle.Critical, "Error al leer CSD.")
         End If

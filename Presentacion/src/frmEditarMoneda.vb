@@ -12,9 +12,8 @@ Public Class frmEditarMoneda
         With oEntidad
             txtCodigo.Text = .Codigo
             txtMoneda.Text = .Moneda
-            ' -1 takes the decimal places from the regional settings; negatives show in
-            ' parentheses.
-            txtCotizacion.Text = FormatCurrency(.Cotizacion, -1, TriState.UseDefault, TriState.True, TriState.True)
+            ' The rate shows with all its stored decimals, as it is saved back.
+            txtCotizacion.Text = .Cotizacion.ToString
             chkPorDefecto.Checked = .PorDefecto
             txtDecimales.Text = .Decimales.ToString
 
@@ -50,7 +49,11 @@ Public Class frmEditarMoneda
         If Trim(txtCotizacion.Text) = "" Then
             txtCotizacion.Text = "0"
         End If
-
+        If Not IsNumeric(txtDecimales.Text) Or Not IsNumeric(txtCotizacion.Text) Then
+            MsgBox("La cotización y los decimales deben ser números.", MsgBoxStyle.Information, "Validación de Datos.")
+            txtDecimales.Focus()
+            Return False
+        End If
 
         Return True
     End Function
