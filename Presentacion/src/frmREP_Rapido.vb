@@ -116,6 +116,12 @@ Public Class frmREP_Rapido
             Return False
         End If
 
+        If Not IsNumeric(txtCotizacion.Text) Then
+            MsgBox("Debe seleccionar una moneda.", vbInformation, "Validación de Datos.")
+            btSelMoneda.Focus()
+            Return False
+        End If
+
         Return True
 
     End Function
