@@ -1691,25 +1691,28 @@ Partial Public Class frmEditarFactura
             Dim oNegEmisor As New Negocio.N_Emisor
             Dim oEntEmisor As Entidades.Emisor = oNegEmisor.Cargar
             Dim strNombre As String = ""
+            Dim Visor As Object
 
-            ' The file prefix depends on the UUID, but the folder always comes from the issuer
-            ' settings. Serie and folio are trimmed here, unlike in the other file names.
+            ' The file prefix and the report depend on the UUID, but the folder always comes from
+            ' the issuer settings. Serie and folio are trimmed here, unlike in the other file names.
             If Trim(Me.txtUUID.Text) = "" Then
                 'Es una nota de venta
                 strNombre = oEntEmisor.Path_Comprobantes_Timbrados & "\NOTA_DE_VENTA_" & Me.txtSerie.Text.Trim & Me.txtFolio.Text.Trim & ".PDF"
+                Visor = frmVerNotaDeVenta
             Else
                 strNombre = oEntEmisor.Path_Comprobantes_Timbrados & "\FACTURA_" & Me.txtSerie.Text.Trim & Me.txtFolio.Text.Trim & ".PDF"
+                Visor = frmVerFactura
             End If
             ' An existing file with the same name is removed before export.
             If System.IO.File.Exists(strNombre) = True Then
                 System.IO.File.Delete(strNombre)
             End If
-            frmVerFactura.Id_Factura = Me.Id_Entidad
-            frmVerFactura.ExportarPDF = True
-            frmVerFactura.MostrarNotificaciones = False
-            frmVerFactura.PathArchivoPDF = strNombre
-            frmVerFactura.ShowDialog()
-            frmVerFactura.Dispose()
+            Visor.Id_Factura = Me.Id_Entidad
+            Visor.ExportarPDF = True
+            Visor.MostrarNotificaciones = False
+            Visor.PathArchivoPDF = strNombre
+            Visor.ShowDialog()
+            Visor.Dispose()
             MessageBox.Show("Archivo " & strNombre & " creado con éxito", "Exportación a PDF", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error al exportar documento a formato PDF", MessageBoxButtons.OK, MessageBoxIcon.Error)
