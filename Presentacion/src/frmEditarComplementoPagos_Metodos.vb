@@ -199,8 +199,9 @@ Partial Public Class frmEditarComplementoPagos
 
                         btRelacionar.Enabled = True
                     Else
-                        ' The header is already inserted at this point and Id_Entidad stays 0, so
-                        ' the form still treats the receipt as new.
+                        ' The header inserted above goes again, so saving once more inserts one
+                        ' header only; Id_Entidad stays 0 and the receipt is still new.
+                        oNegocio.Eliminar(NewId_CP)
                         MsgBox("Se produjo un error de base de datos al grabar los conceptos del comprobante.", MsgBoxStyle.Critical, "Error al grabar comprobante en base de datos.")
                     End If
                 Else
