@@ -77,6 +77,15 @@ Public Class FacturasTests
         Return XDocument.Load(Archivo).Root
     End Function
 
+    ''' <summary>The text of every page of a PDF, in order.</summary>
+    Private Shared Function TextoPDF(Archivo As String) As String
+        Dim R As New iTextSharp.text.pdf.PdfReader(Archivo)
+        Dim Texto As String = String.Concat(Enumerable.Range(1, R.NumberOfPages).Select(
+            Function(i) iTextSharp.text.pdf.parser.PdfTextExtractor.GetTextFromPage(R, i, New iTextSharp.text.pdf.parser.SimpleTextExtractionStrategy())))
+        R.Close()
+        Return Texto
+    End Function
+
     ''' <summary>A relation saved as frmFacturas_Relaciones.btAceptar saves one node and its invoice.</summary>
     Private Shared Sub Relacionar(Id As Integer, Tipo As String, UUID As String)
         Dim IdRel As Integer = New N_Facturas_Relaciones().Insertar(New Facturas_Relaciones With {.Id_Factura = Id, .TipoRelacion = Tipo})
@@ -101,11 +110,7 @@ Public Class FacturasTests
         Using V As New frmVerFactura With {.Id_Factura = Id, .ExportarPDF = True, .MostrarNotificaciones = False, .PathArchivoPDF = Pdf}
             V.ShowDialog()
         End Using
-        Dim R As New iTextSharp.text.pdf.PdfReader(Pdf)
-        Dim Texto As String = String.Concat(Enumerable.Range(1, R.NumberOfPages).Select(
-            Function(i) iTextSharp.text.pdf.parser.PdfTextExtractor.GetTextFromPage(R, i, New iTextSharp.text.pdf.parser.SimpleTextExtractionStrategy())))
-        R.Close()
-        Assert.Contains(F.Cadena_Imagen_QR_Code, Text.RegularExpressions.Regex.Replace(Texto, "\s", ""))
+        Assert.Contains(F.Cadena_Imagen_QR_Code, Text.RegularExpressions.Regex.Replace(TextoPDF(Pdf), "\s", ""))
     End Sub
 
     ''' <summary>A line without IVA transferred that withholds IVA and ISR writes each rate as it is.</summary>
@@ -126,9 +131,7 @@ Public Class FacturasTests
             F.Show()
             Dialogos.Pulsa(F.btPDF)
         End Using
-        Dim R As New iTextSharp.text.pdf.PdfReader(Path.Combine(Carpeta, "NOTA_DE_VENTA_NV1.PDF"))
-        Assert.StartsWith("NOTA_DE_VENTA_NV00000001", iTextSharp.text.pdf.parser.PdfTextExtractor.GetTextFromPage(R, 1, New iTextSharp.text.pdf.parser.SimpleTextExtractionStrategy()))
-        R.Close()
+        Assert.StartsWith("NOTA_DE_VENTA_NV00000001", TextoPDF(Path.Combine(Carpeta, "NOTA_DE_VENTA_NV1.PDF")))
     End Sub
 
     <Fact>
